@@ -1,0 +1,2958 @@
+using Microsoft.VisualBasic;
+using System;
+using System.IO;
+using System.Reflection;
+using System.Text;
+using System.Threading;
+using System.Windows.Forms;
+
+internal class clsRegi
+{
+    public int m_i明細_LineNo;
+    public int m_i会計_LineNo;
+    /// <summary>
+    /// Matches the 10-slot payment array below.
+    /// </summary>
+    public const int m_i会計_LineMax = 10;
+    public int m_i値割引_LineNo;
+    public int m_iサ券値引_LineNo;
+    /// <summary>
+    /// Payment type codes. The same numbers appear as literals in Set_POS_Calc, Set_会計_現金最終行へ and
+    /// Get_入金区分, so a change here must be matched in those places.
+    /// </summary>
+    private const int m_iC会計タイプ_現金 = 1;
+    private const int m_iC会計タイプ_クレ非連動 = 20;
+    private const int m_iC会計タイプ_クレ連動 = 21;
+    private const int m_iC会計タイプ_金券 = 51;
+    private const int m_iC会計タイプ_Pカード連動 = 81;
+    private const int m_iC会計タイプ_Pカード非連動 = 80;
+    private const int m_iC会計タイプ_掛先 = 41;
+    /// <summary>
+    /// -1 means no slip number has been reserved yet.
+    /// </summary>
+    public int m_iDEN_No = -1;
+    public int m_iSHOP_ID = global.m_iShopCode;
+    public int m_iTERM_ID = global.m_iTermCode;
+    public int m_iKUBUN = 1;
+    public string m_sUSER_NAME = "";
+    public int m_iUSER_ID;
+    public int m_iUSER_SHOP_ID;
+    public int m_iMAIN_STAFF_ID;
+    public string m_sMAIN_STAFF_NAME = "";
+    public int m_i指名FLG;
+    public int m_i新顔FLG;
+    public string m_sCI = "";
+    public string m_sCO = "";
+    /// <summary>
+    /// Fixed-capacity buffers. Adding past the end throws IndexOutOfRangeException, because the Add
+    /// methods do not check bounds.
+    /// </summary>
+    public m_obj明細[] m_oRs明細 = new m_obj明細[99];
+    public m_obj会計[] m_oRs会計 = new m_obj会計[10];
+    public m_obj値割引[] m_oRs値割引 = new m_obj値割引[99];
+    public m_objサ券値引[] m_oRsサ券値引 = new m_objサ券値引[99];
+    public m_obj合計 m_oRs合計;
+    public string m_sP_No1 = "";
+    public bool m_b確定FLG;
+    public int m_iYOYAKU_ID;
+    /// <summary>
+    /// Transaction kinds stored in the KUBUN column. The receipt copy writes 20 and the void writes
+    /// 3 as literals.
+    /// </summary>
+    public const int KUBUN_URI = 1;
+    public const int KUBUN_HENPIN = 2;
+    public const int KUBUN_REGMINUS = 3;
+    public const int KUBUN_HAIKI = 5;
+    public const int KUBUN_TRAINING = 19;
+    public const int KUBUN_RYOSYUSYO = 20;
+    public const int KUBUN_RYOSYUSYO_BUNKATSU = 21;
+    public const int KUBUN_KEISANSHO = 6;
+    public const int KUBUN_BCD_JOIN_MOTO = 87;
+    public const int KUBUN_KOBETSU = 22;
+    public const int KUBUN_KOBETSU_MOTO = 88;
+    public const int KUBUN_DRAWER_OPNE = 25;
+    public const int KUBUN_KOBETSU_TRAINING = 26;
+    public const int KUBUN_MNT = 27;
+    public const int KUBUN_ORDER = 28;
+    public const int KUBUN_SPLIT = 29;
+    public const int KUBUN_ZANSU = 31;
+    public const int KUBUN_GENKIN_ARIDAKA_PRINT = 40;
+    public const int KUBUN_GENKIN_JYUNBIKIN = 41;
+    public const int KUBUN_GENKIN_SYUKKIN = 42;
+    public const int KUBUN_GENKIN_NYUUKIN = 43;
+    public const int KUBUN_GENKIN_KAISYUU = 44;
+    public const int KUBUN_GENKIN_RYOUGAE = 45;
+    public const int KUBUN_GENKIN_ARIDAKA_TENYUURYOKU_RECEIPT = 46;
+    public const int KUBUN_GENKIN_KIKAI_SEISA = 47;
+    public const int KUBUN_GENKIN_ARIDAKA = 48;
+    public const int KUBUN_GENKIN_SEISAN = 49;
+    public const int KUBUN_GENKIN_HOJYUU = 50;
+    public const int KUBUN_GENKIN_KAISYUU_END_ALL = 55;
+    public const int KUBUN_TENKEN_X = 80;
+    public const int KUBUN_KAIKEI_TORIKESHI = 89;
+    public const int MAX_TOUROKU = 100;
+    public const int MAX_TRAN_ITEM = 400;
+    public const int MAX_TRAN_ITEM_SUB = 0;
+    public const int MAX_TRAN_KAIKEI = 50;
+    public const int MAX_TRAN_NEWARIBIKI = 10;
+    public const int MAX_MST_POS_KAIKEI = 100;
+    public const int MAX_MST_POS_NEWARIBIKI = 300;
+    public const int MAX_MST_POS_KYAKUSOU = 100;
+    public const int MAX_TAX_KUBUN = 100;
+    public const int MAX_SURYO = 199;
+
+    private clsIniFile GetIniFile()
+    {
+        return global.cINI;
+    }
+
+    private clsDB GetDB()
+    {
+        return global.m_objDB;
+    }
+
+    /// <summary>
+    /// Returns the digits of a whole number, or the word NULL for anything that does not parse.
+    /// Non-numeric input therefore becomes the SQL keyword and not quoted text. A comparison like
+    /// DEN_NO=NULL matches no rows.
+    /// </summary>
+    private static string ToSqlNumber(string sValue)
+    {
+        long lValue;
+        if (long.TryParse(sValue, out lValue))
+        {
+            return lValue.ToString();
+        }
+
+        return "NULL";
+    }
+
+    /// <summary>
+    /// Clears the slip number, point-card number, line counters and the settled flag for a new
+    /// sale. It does not reset the service-voucher counter or the array contents. Stale lines past
+    /// the counters remain until they are overwritten.
+    /// </summary>
+    public void Init()
+    {
+        this.m_iDEN_No = -1;
+        this.m_sP_No1 = "";
+        this.m_i明細_LineNo = 0;
+        this.m_i会計_LineNo = 0;
+        this.m_i値割引_LineNo = 0;
+        this.m_b確定FLG = false;
+    }
+
+    /// <summary>
+    /// Point-card reset. It keeps the line counters and arrays as they are.
+    /// </summary>
+    public void Init_Pカード()
+    {
+        this.m_iDEN_No = -1;
+        this.m_sP_No1 = "";
+        this.m_b確定FLG = false;
+    }
+
+    /// <summary>
+    /// Reserves the next slip number in memory only, as the stored value plus one. It is not
+    /// written back until Set_New_DEN_No_UPDATE runs, so two calls in between return the same
+    /// number.
+    /// </summary>
+    public int Set_New_DEN_No()
+    {
+        int num;
+        num = global.Get_DB_INI_Int("SYSTEM", "DEN_No");
+        num++;
+        this.m_iDEN_No = num;
+        return this.m_iDEN_No;
+    }
+
+    /// <summary>
+    /// Saves the current slip number as the last one used, then reloads the terminal master. A
+    /// failed save only shows a message, and the reload still runs.
+    /// </summary>
+    public void Set_New_DEN_No_UPDATE()
+    {
+        bool flag;
+        flag = global.Set_DB_INI("SYSTEM", "DEN_No", this.m_iDEN_No.ToString());
+        if (!flag)
+        {
+            MessageBox.Show("DB更新時にエラーが発生しました。\nエラー伝票No：>>" + this.m_iDEN_No.ToString());
+        }
+
+        global.cMST.Load_MST_TERM();
+    }
+
+    /// <summary>
+    /// Recomputes the item totals, then the payment split, change, tax and the settled flag, from
+    /// the current item and payment lines. The item and payment passes must run in this order,
+    /// because the payment split starts from the item total.
+    /// </summary>
+    public void Set_POS_Calc()
+    {
+        this.m_oRs合計.SHOP_ID = global.m_iShopCode;
+        this.m_oRs合計.TERM_NO = global.m_iTermCode;
+        this.m_oRs合計.EOD_DATE = global.m_sEOD_DATE;
+        this.m_oRs合計.EOD_NO = global.m_iEOD_No;
+        this.m_oRs合計.DEN_NO = this.m_iDEN_No;
+        this.m_oRs合計.KUBUN = this.m_iKUBUN;
+        this.m_oRs合計.Item_GyouSu = 0;
+        this.m_oRs合計.Goukei_Kingaku_Komi = decimal.Zero;
+        this.m_oRs合計.Goukei_Kingaku_Nuki = decimal.Zero;
+        this.m_oRs合計.TURI = decimal.Zero;
+        // Item lines are read until the first slot whose SHOP_ID is 0. Lines marked deleted are
+        // recalculated but left out of the count and totals.
+        for (int num3 = 0; num3 < this.m_oRs明細.GetUpperBound(0); num3++)
+        {
+            if (this.m_oRs明細[num3].SHOP_ID == 0)
+            {
+                break;
+            }
+
+            // Line amounts are rebuilt from quantity and unit prices before they are summed, so
+            // any direct edit to a line's amounts is overwritten here.
+            this.m_oRs明細[num3].Calc_Kingaku();
+
+            if (this.m_oRs明細[num3].LINE_DELETE_FLG == 0)
+            {
+                this.m_oRs合計.Item_GyouSu = this.m_oRs合計.Item_GyouSu + 1;
+                this.m_oRs合計.Goukei_Kingaku_Komi += this.m_oRs明細[num3].Kingaku_Komi;
+                this.m_oRs合計.Goukei_Kingaku_Nuki += this.m_oRs明細[num3].Kingaku_Nuki;
+            }
+        }
+
+        bool flag;
+        flag = false;
+
+        decimal num6;
+        num6 = this.m_oRs合計.Goukei_Kingaku_Komi;
+        // Spreads the remaining amount due over the payment lines in order. Each line takes up to
+        // its tendered amount. Once a line covers what is left, every later line is cleared by
+        // setting SHOP_ID to 0. For example, with a total of 10000, a card line of 6000 records
+        // 6000 and leaves 4000. A following cash line of 5000 then records 4000 sold and 1000
+        // change.
+        for (int num3 = 0; num3 < this.m_oRs会計.GetUpperBound(0); num3++)
+        {
+            // Empty slots are skipped rather than ending the loop, because earlier passes may have
+            // cleared a slot in the middle of the list.
+            if (this.m_oRs会計[num3].SHOP_ID == 0)
+            {
+                continue;
+            }
+
+            if (flag)
+            {
+                this.m_oRs会計[num3].SHOP_ID = 0;
+            }
+            else
+            {
+                this.m_oRs会計[num3].KAIKEI_URIAGE = num6;
+                // Credit, point-card and account payments never give change. If the tendered
+                // amount covers the rest, change stays zero and the sale counts as settled.
+                if (this.m_oRs会計[num3].KAIKEI_TYPE == 20 || this.m_oRs会計[num3].KAIKEI_TYPE == 21 || this.m_oRs会計[num3].KAIKEI_TYPE == 81 || this.m_oRs会計[num3].KAIKEI_TYPE == 80 || this.m_oRs会計[num3].KAIKEI_TYPE == 41)
+                {
+                    decimal num7;
+                    num7 = this.m_oRs会計[num3].KAIKEI_AZUKARI - this.m_oRs会計[num3].KAIKEI_URIAGE;
+                    if (num7 >= decimal.Zero)
+                    {
+                        this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
+                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
+                        flag = true;
+                    }
+                    else
+                    {
+                        // Shortfall case: this line only covers its tendered amount, and the rest
+                        // carries to the next line. For example, 4000 due against 1500 tendered
+                        // leaves 2500 for the next line.
+                        num6 = num7 * decimal.MinusOne;
+                        this.m_oRs会計[num3].KAIKEI_URIAGE = this.m_oRs会計[num3].KAIKEI_AZUKARI;
+                        this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
+                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
+                    }
+                }
+                else if (this.m_oRs会計[num3].KAIKEI_TYPE == 51)
+                {
+                    decimal num8;
+                    num8 = this.m_oRs会計[num3].KAIKEI_AZUKARI - this.m_oRs会計[num3].KAIKEI_URIAGE;
+                    if (num8 >= decimal.Zero)
+                    {
+                        this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
+                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
+                        flag = true;
+                    }
+                    else
+                    {
+                        num6 = num8 * decimal.MinusOne;
+                        this.m_oRs会計[num3].KAIKEI_URIAGE = this.m_oRs会計[num3].KAIKEI_AZUKARI;
+                        this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
+                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
+                    }
+                }
+                else if (this.m_oRs会計[num3].KAIKEI_TYPE == 1)
+                {
+                    decimal num9;
+                    num9 = this.m_oRs会計[num3].KAIKEI_AZUKARI - this.m_oRs会計[num3].KAIKEI_URIAGE;
+                    if (num9 >= decimal.Zero)
+                    {
+                        this.m_oRs会計[num3].GENKIN_TURI = num9;
+                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
+                        flag = true;
+                    }
+                    else
+                    {
+                        num6 = num9 * decimal.MinusOne;
+                        this.m_oRs会計[num3].KAIKEI_URIAGE = this.m_oRs会計[num3].KAIKEI_AZUKARI;
+                        this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
+                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
+                    }
+                }
+            }
+        }
+
+        this.m_oRs合計.AZUKARI_Gaku = decimal.Zero;
+        this.m_oRs合計.TURI = decimal.Zero;
+        this.m_oRs合計.SYOHINKEN_TURI = decimal.Zero;
+        // Totals stop at the first empty slot. This relies on the lines being packed from index 0,
+        // which Set_会計_現金最終行へ keeps true.
+        for (int num3 = 0; num3 < this.m_oRs会計.GetUpperBound(0); num3++)
+        {
+            if (this.m_oRs会計[num3].SHOP_ID == 0)
+            {
+                break;
+            }
+
+            this.m_oRs合計.AZUKARI_Gaku += this.m_oRs会計[num3].KAIKEI_AZUKARI;
+            this.m_oRs合計.TURI += this.m_oRs会計[num3].GENKIN_TURI;
+            this.m_oRs合計.SYOHINKEN_TURI += this.m_oRs会計[num3].SYOHINKEN_TURI;
+            // Tax is taken out of the tax-inclusive total, rounded down. At a rate of 10, a total
+            // of 11000 gives floor(11000 * 10 / 110) = 1000. The value depends only on the total,
+            // so every pass through this loop gives the same result. It is only set when at least
+            // one payment line exists.
+            this.m_oRs合計.Goukei_Kingaku_Zei = Math.Floor(this.m_oRs合計.Goukei_Kingaku_Komi * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
+        }
+
+        // The sale is settled once the total tendered reaches the tax-inclusive total. A settled
+        // sale keeps the change summed from the lines.
+        if (this.m_oRs合計.AZUKARI_Gaku >= this.m_oRs合計.Goukei_Kingaku_Komi)
+        {
+            this.m_b確定FLG = true;
+            return;
+        }
+
+        // When unsettled, TURI holds the shortfall as a negative number. For example, 3000
+        // tendered against 5000 due gives -2000.
+        this.m_b確定FLG = false;
+        this.m_oRs合計.TURI = this.m_oRs合計.AZUKARI_Gaku - this.m_oRs合計.Goukei_Kingaku_Komi;
+    }
+
+    public void Set_TRAM_POS_Item_Del(int m_iLine)
+    {
+    }
+
+    public void Set_TRAM_POS_値割引_UPDATE()
+    {
+        string sSQL;
+        clsStr objStr;
+        sSQL = "";
+        objStr = new clsStr();
+        // Inserts one row per discount record, including ones marked deleted.
+        for (int num3 = 0; num3 < this.m_i値割引_LineNo; num3++)
+        {
+            if (this.m_oRs値割引[num3].SHOP_ID == 0)
+            {
+                break;
+            }
+
+            sSQL = "";
+            sSQL += " INSERT INTO TRAN_POS_NEWARIBIKI  ";
+            sSQL += " ( ";
+            sSQL += "   SHOP_ID ";
+            sSQL += "  ,TERM_ID ";
+            sSQL += "  ,EOD_DATE ";
+            sSQL += "  ,EOD_NO ";
+            sSQL += "  ,DEN_NO ";
+            sSQL += "  ,LINE_NO ";
+            sSQL += "  ,KUBUN ";
+            sSQL += "  ,POS_DATETIME ";
+            sSQL += "  ,DELETE_FLG ";
+            sSQL += "  ,NEWARIBIKI_TYPE ";
+            sSQL += "  ,NEWARIBIKI_ID ";
+            sSQL += "  ,NEWARIBIKI_GAKU ";
+            sSQL += "  ,NEWARIBIKI_LINE_NO ";
+            sSQL += "  ,WARIBIKI_RITSU ";
+            sSQL += "  ,HIURIAGE_FLG ";
+            sSQL += " , CREATE_DATE ";
+            sSQL += " , CREATE_STAFF_ID ";
+            sSQL += " , UPDATE_DATE ";
+            sSQL += " , UPDATE_STAFF_ID ";
+            sSQL += " ) ";
+            sSQL += " VALUES ";
+            sSQL += " ( ";
+            sSQL = sSQL + "   " + this.m_oRs値割引[num3].SHOP_ID.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].TERM_NO.ToString();
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[num3].EOD_DATE);
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].EOD_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].DEN_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].LINE_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].KUBUN.ToString();
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[num3].POS_DATETIME);
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].DELETE_FLG.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].NEWARIBIKI_TYPE.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].NEWARIBIKI_ID.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].NEWARIBIKI_GAKU.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].NEWARIBIKI_LINE_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].WARIBIKI_RITSU.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].HIURIAGE_FLG.ToString();
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[num3].CREATE_DATE);
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].CREATE_STAFF;
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[num3].UPDATE_DATE);
+            sSQL = sSQL + " , " + this.m_oRs値割引[num3].UPDATE_STAFF;
+            sSQL += "  )";
+            sSQL += "  ";
+            this.GetDB().SQL_Execute(sSQL);
+        }
+    }
+
+    /// <summary>
+    /// Marks only the first record pointing at this item line as deleted, and zeroes its amount.
+    /// The record stays in the array and is still inserted, with DELETE_FLG 1.
+    /// </summary>
+    public void Set_TRAM_POS_値割引_Del(int m_i対象明細_LineNo)
+    {
+        for (int num3 = 0; num3 < this.m_oRs値割引.GetUpperBound(0); num3++)
+        {
+            if (this.m_oRs値割引[num3].NEWARIBIKI_LINE_NO == m_i対象明細_LineNo)
+            {
+                this.m_oRs値割引[num3].DELETE_FLG = 1;
+                this.m_oRs値割引[num3].NEWARIBIKI_TYPE = 0;
+                this.m_oRs値割引[num3].NEWARIBIKI_ID = 0;
+                this.m_oRs値割引[num3].NEWARIBIKI_GAKU = decimal.Zero;
+                break;
+            }
+        }
+    }
+
+    /// <summary>
+    /// Appends a price or percentage discount record at the next slot. NEWARIBIKI_LINE_NO keeps the
+    /// caller's item line number as given. The type and code strings must be numeric, because
+    /// Convert.ToInt32 throws on anything else.
+    /// </summary>
+    public void Set_TRAM_POS_値割引_Add(int m_i対象明細_LineNo, string m_s値割引CODE, string m_s値割引TYPE, int m_i率, decimal m_dc値割引額, string m_s値割引名)
+    {
+        this.m_oRs値割引[this.m_i値割引_LineNo].SHOP_ID = global.m_iShopCode;
+        this.m_oRs値割引[this.m_i値割引_LineNo].TERM_NO = global.m_iTermCode;
+        this.m_oRs値割引[this.m_i値割引_LineNo].EOD_DATE = global.m_sEOD_DATE;
+        this.m_oRs値割引[this.m_i値割引_LineNo].EOD_NO = global.m_iEOD_No;
+        this.m_oRs値割引[this.m_i値割引_LineNo].DEN_NO = this.m_iDEN_No;
+        this.m_oRs値割引[this.m_i値割引_LineNo].LINE_NO = this.m_i値割引_LineNo + 1;
+        this.m_oRs値割引[this.m_i値割引_LineNo].KUBUN = this.m_iKUBUN;
+        this.m_oRs値割引[this.m_i値割引_LineNo].POS_DATETIME = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs値割引[this.m_i値割引_LineNo].NEWARIBIKI_TYPE = Convert.ToInt32(m_s値割引TYPE);
+        this.m_oRs値割引[this.m_i値割引_LineNo].NEWARIBIKI_ID = Convert.ToInt32(m_s値割引CODE);
+        this.m_oRs値割引[this.m_i値割引_LineNo].NEWARIBIKI_GAKU = m_dc値割引額;
+        this.m_oRs値割引[this.m_i値割引_LineNo].NEWARIBIKI_NAME = m_s値割引名;
+        this.m_oRs値割引[this.m_i値割引_LineNo].NEWARIBIKI_LINE_NO = m_i対象明細_LineNo;
+        this.m_oRs値割引[this.m_i値割引_LineNo].WARIBIKI_RITSU = m_i率;
+        this.m_oRs値割引[this.m_i値割引_LineNo].CREATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs値割引[this.m_i値割引_LineNo].CREATE_STAFF = global.m_sSTAFF_ID;
+        this.m_oRs値割引[this.m_i値割引_LineNo].UPDATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs値割引[this.m_i値割引_LineNo].UPDATE_STAFF = global.m_sSTAFF_ID;
+        this.m_i値割引_LineNo++;
+    }
+
+    /// <summary>
+    /// Records the voucher in a separate list. Set_TRAN_DB_UpDate never writes this list.
+    /// </summary>
+    public void Set_TRAM_POS_サービス券値引_Add(int m_i対象明細_LineNo, decimal m_dcサ券値引額, string m_sサ券値引名, string m_sサ券値引CODE)
+    {
+        decimal num;
+        // Takes the voucher amount off the unit price and rebuilds the line as if the quantity
+        // were 1. For example, 1080 minus a 200 voucher gives 880. The tax-exclusive price is 880
+        // - floor(880 * 8 / 108) = 880 - 65 = 815, and the tax is 65. The index is the zero-based
+        // slot of the target item.
+        num = this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi - m_dcサ券値引額;
+        this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi = num;
+        this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi = decimal.One * num;
+        // The 8/108 ratio is fixed here and does not follow global.m_iTAX_RATE.
+        this.m_oRs明細[m_i対象明細_LineNo].Tanka_Nuki = num - Math.Floor(num * new decimal(8) / new decimal(108));
+        this.m_oRs明細[m_i対象明細_LineNo].Tanka_Zei = this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi - this.m_oRs明細[m_i対象明細_LineNo].Tanka_Nuki;
+        this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Nuki = this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi - Math.Floor(this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi * new decimal(8) / new decimal(108));
+        this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Zei = this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi - this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Nuki;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].SHOP_ID = global.m_iShopCode;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].TERM_NO = global.m_iTermCode;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].EOD_DATE = global.m_sEOD_DATE;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].EOD_NO = global.m_iEOD_No;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].DEN_NO = this.m_iDEN_No;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].LINE_NO = this.m_iサ券値引_LineNo + 1;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].KUBUN = this.m_iKUBUN;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].POS_DATETIME = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].NEBIKI_CODE = m_sサ券値引CODE;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].NEBIKI_GAKU = m_dcサ券値引額;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].NEBIKI_NAME = m_sサ券値引名;
+        // Stored one-based, to match the item's LINE_NO.
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].NEBIKI_LINE_NO = m_i対象明細_LineNo + 1;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].CREATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].CREATE_STAFF = global.m_sSTAFF_ID;
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].UPDATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRsサ券値引[this.m_iサ券値引_LineNo].UPDATE_STAFF = global.m_sSTAFF_ID;
+        this.m_iサ券値引_LineNo++;
+    }
+
+    /// <summary>
+    /// Stores the discount on the item itself. Calc_Kingaku subtracts NEWARIBIKI_GAKU from the line
+    /// amount on the next recalculation.
+    /// </summary>
+    public void Set_TRAM_POS_Item_値割引(int m_i対象明細_LineNo, decimal m_dc値割引額, string m_s値割引名, string m_s値割引CD)
+    {
+        this.m_oRs明細[m_i対象明細_LineNo].NEWARIBIKI_ID = global.getInt(m_s値割引CD);
+        this.m_oRs明細[m_i対象明細_LineNo].NEWARIBIKI_GAKU = m_dc値割引額;
+        this.m_oRs明細[m_i対象明細_LineNo].NEWARIBIKI_NAME = m_s値割引名;
+    }
+
+    /// <summary>
+    /// Appends an item at the next free slot with a one-based LINE_NO. Quantity and tax split are
+    /// fixed here, and Set_POS_Calc later rebuilds the amounts from the unit prices.
+    /// </summary>
+    public void Set_TRAM_POS_Item_Add(string m_sUSER_ID, string m_sPLU_ITEM_CD, string m_sPLU_ITEM_NAME, int m_i数量, decimal m_i単価税込, int m_i部門CD, int m_iWK_STAFF_ID, string m_sWK_STAFF_NAME, int m_iWK_POINT)
+    {
+        this.m_oRs明細[this.m_i明細_LineNo].SHOP_ID = global.m_iShopCode;
+        this.m_oRs明細[this.m_i明細_LineNo].TERM_NO = global.m_iTermCode;
+        this.m_oRs明細[this.m_i明細_LineNo].EOD_DATE = global.m_sEOD_DATE;
+        this.m_oRs明細[this.m_i明細_LineNo].EOD_NO = global.m_iEOD_No;
+        this.m_oRs明細[this.m_i明細_LineNo].DEN_NO = this.m_iDEN_No;
+        this.m_oRs明細[this.m_i明細_LineNo].LINE_NO = this.m_i明細_LineNo + 1;
+        this.m_oRs明細[this.m_i明細_LineNo].KUBUN = this.m_iKUBUN;
+        this.m_oRs明細[this.m_i明細_LineNo].POS_DATETIME = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs明細[this.m_i明細_LineNo].BUMON_ID = m_i部門CD;
+        this.m_oRs明細[this.m_i明細_LineNo].PLU_CODE = m_sPLU_ITEM_CD;
+        this.m_oRs明細[this.m_i明細_LineNo].PLU_NAME = m_sPLU_ITEM_NAME;
+        this.m_oRs明細[this.m_i明細_LineNo].Suryo = m_i数量;
+        this.m_oRs明細[this.m_i明細_LineNo].Tanka_Komi = m_i単価税込;
+        this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi = (decimal)m_i数量 * m_i単価税込;
+        // Splits the tax-inclusive price into net price and tax, rounding the tax down. For 1080
+        // the tax is floor(80) = 80 and the net is 1000. For 1000 the tax is floor(74.07) = 74 and
+        // the net is 926.
+        this.m_oRs明細[this.m_i明細_LineNo].Tanka_Nuki = m_i単価税込 - Math.Floor(m_i単価税込 * new decimal(8) / new decimal(108));
+        this.m_oRs明細[this.m_i明細_LineNo].Tanka_Zei = this.m_oRs明細[this.m_i明細_LineNo].Tanka_Komi - this.m_oRs明細[this.m_i明細_LineNo].Tanka_Nuki;
+        // The amount's tax is computed from the line total, not as quantity times unit tax. For 3
+        // x 1000, the tax is floor(3000 * 8 / 108) = 222, whereas 3 x 74 = 222 only by chance.
+        // Other totals can differ by 1.
+        this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Nuki = this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi - Math.Floor(this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi * new decimal(8) / new decimal(108));
+        this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Zei = this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi - this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Nuki;
+        // getInt is used because the user id arrives as text.
+        this.m_oRs明細[this.m_i明細_LineNo].USER_ID = global.getInt(m_sUSER_ID);
+        this.m_oRs明細[this.m_i明細_LineNo].work_STAFF_ID = m_iWK_STAFF_ID;
+        this.m_oRs明細[this.m_i明細_LineNo].work_STAFF_NAME = m_sWK_STAFF_NAME;
+        this.m_oRs明細[this.m_i明細_LineNo].work_STAFF_POINT = m_iWK_POINT;
+        this.m_oRs明細[this.m_i明細_LineNo].NEWARIBIKI_GAKU = decimal.Zero;
+        this.m_oRs明細[this.m_i明細_LineNo].NEWARIBIKI_NAME = "";
+        this.m_oRs明細[this.m_i明細_LineNo].LINE_DELETE_ID = "0";
+        this.m_oRs明細[this.m_i明細_LineNo].LINE_DELETE_RIYU = "";
+        this.m_oRs明細[this.m_i明細_LineNo].CREATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs明細[this.m_i明細_LineNo].CREATE_STAFF = global.m_sSTAFF_ID;
+        this.m_oRs明細[this.m_i明細_LineNo].UPDATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs明細[this.m_i明細_LineNo].UPDATE_STAFF = global.m_sSTAFF_ID;
+        this.m_i明細_LineNo++;
+    }
+
+    /// <summary>
+    /// Inserts one TRAN_POS_ITEM row per item, up to the counter or the first empty slot. The slip
+    /// number comes from the total, so Set_POS_Calc or Set_TRAM_POS_TTL_Add must run first.
+    /// </summary>
+    public void Set_TRAM_POS_Item_UPDATE()
+    {
+        string sSQL;
+        clsStr objStr;
+        sSQL = "";
+        objStr = new clsStr();
+        for (int num3 = 0; num3 < this.m_i明細_LineNo; num3++)
+        {
+            if (this.m_oRs明細[num3].SHOP_ID == 0)
+            {
+                break;
+            }
+
+            // Copies the total's slip number onto the line so the rows stay joined to their
+            // header.
+            this.m_oRs明細[num3].DEN_NO = this.m_oRs合計.DEN_NO;
+            sSQL = "";
+            sSQL += " INSERT INTO TRAN_POS_ITEM  ";
+            sSQL += " ( ";
+            sSQL += "   SHOP_ID ";
+            sSQL += " , TERM_ID ";
+            sSQL += " , EOD_DATE ";
+            sSQL += " , EOD_NO ";
+            sSQL += " , DEN_NO ";
+            sSQL += " , LINE_No ";
+            sSQL += " , KUBUN ";
+            sSQL += " , POS_DATETIME ";
+            sSQL += " , Line_Delete_Flg ";
+            sSQL += " , DELETE_FLG ";
+            sSQL += " , BUMON_ID ";
+            sSQL += " , PLU_CODE ";
+            sSQL += " , PLU_NAME ";
+            sSQL += " , Suryo ";
+            sSQL += " , Tanka_Komi ";
+            sSQL += " , Tanka_nuki ";
+            sSQL += " , Tanka_Zei ";
+            sSQL += " , Kingaku_Komi ";
+            sSQL += " , Kingaku_nuki ";
+            sSQL += " , Kingaku_Zei ";
+            sSQL += " , USER_ID ";
+            sSQL += " , work_STAFF_ID ";
+            sSQL += " , work_STAFF_NAME  ";
+            sSQL += " , work_POINT  ";
+            sSQL += " , LINE_DELETE_ID ";
+            sSQL += " , LINE_DELETE_RIYU ";
+            sSQL += " , NEWARIBIKI_ID ";
+            sSQL += " , NEWARIBIKI_GAKU ";
+            sSQL += " , NEWARIBIKI_NAME ";
+            sSQL += " , HIURIAGE_FLG ";
+            sSQL += " , BUMON_KUBUN ";
+            sSQL += " , RYOUKIN_MEMO ";
+            sSQL += " , CREATE_DATE ";
+            sSQL += " , CREATE_STAFF_ID ";
+            sSQL += " , UPDATE_DATE ";
+            sSQL += " , UPDATE_STAFF_ID ";
+            sSQL += " ) ";
+            sSQL += " VALUES ";
+            sSQL += " ( ";
+            sSQL = sSQL + "   " + this.m_oRs明細[num3].SHOP_ID.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].TERM_NO.ToString();
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[num3].EOD_DATE);
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].EOD_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].DEN_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].LINE_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].KUBUN.ToString();
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[num3].POS_DATETIME);
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].LINE_DELETE_FLG.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].DELETE_FLG.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].BUMON_ID.ToString();
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].PLU_CODE);
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].PLU_NAME);
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].Suryo.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].Tanka_Komi.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].Tanka_Nuki.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].Tanka_Zei.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].Kingaku_Komi.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].Kingaku_Nuki.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].Kingaku_Zei.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].USER_ID.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].work_STAFF_ID.ToString();
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].work_STAFF_NAME);
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].work_STAFF_POINT.ToString();
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].LINE_DELETE_ID);
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].LINE_DELETE_RIYU);
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].NEWARIBIKI_ID.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].NEWARIBIKI_GAKU.ToString();
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].NEWARIBIKI_NAME);
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].HIURIAGE_FLG.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].BUMON_KUBUN.ToString();
+            // RYOUKIN_MEMO is always written as an empty string.
+            sSQL = sSQL + " , " + objStr.StrChange(string.Empty);
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[num3].CREATE_DATE);
+            // Staff ids are inserted without quotes, so they must hold numeric text.
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].CREATE_STAFF;
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[num3].UPDATE_DATE);
+            sSQL = sSQL + " , " + this.m_oRs明細[num3].UPDATE_STAFF;
+            sSQL += "  )";
+            sSQL += "  ";
+            this.GetDB().SQL_Execute(sSQL);
+        }
+    }
+
+    public void Set_TRAM_POS_KAIKEI_Del(int m_iLineNo)
+    {
+    }
+
+    /// <summary>
+    /// Appends a payment line, then regroups the cash lines. Afterwards the new line may have
+    /// moved, and m_i会計_LineNo may have changed. The type and code strings must be numeric.
+    /// </summary>
+    public void Set_TRAM_POS_KAIKEI_Add(string m_i会計CD, string m_i会計Type, string m_s会計名, decimal m_dc預額, string m_PカードNo, string m_s得意先CD, string m_s得意先名, string m_s金券CD)
+    {
+        // A non-sales flag on the total is copied onto each new payment line. A line added before
+        // the flag was set is not updated.
+        if (this.m_oRs合計.HIURIAGE_FLG == 1)
+        {
+            this.m_oRs会計[this.m_i会計_LineNo].HIURIAGE_FLG = 1;
+        }
+
+        this.m_oRs会計[this.m_i会計_LineNo].SHOP_ID = global.m_iShopCode;
+        this.m_oRs会計[this.m_i会計_LineNo].TERM_NO = global.m_iTermCode;
+        this.m_oRs会計[this.m_i会計_LineNo].EOD_DATE = global.m_sEOD_DATE;
+        this.m_oRs会計[this.m_i会計_LineNo].EOD_NO = global.m_iEOD_No;
+        this.m_oRs会計[this.m_i会計_LineNo].DEN_NO = this.m_iDEN_No;
+        this.m_oRs会計[this.m_i会計_LineNo].LINE_NO = this.m_i会計_LineNo + 1;
+        this.m_oRs会計[this.m_i会計_LineNo].KUBUN = this.m_iKUBUN;
+        this.m_oRs会計[this.m_i会計_LineNo].POS_DATETIME = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs会計[this.m_i会計_LineNo].KAIKEI_TYPE = Convert.ToInt32(m_i会計Type);
+        this.m_oRs会計[this.m_i会計_LineNo].KAIKEI_ID = Convert.ToInt32(m_i会計CD);
+        // A payment always counts as quantity 1. Sold amount and change stay zero until
+        // Set_POS_Calc fills them.
+        this.m_oRs会計[this.m_i会計_LineNo].KAIKEI_QTY = 1;
+        this.m_oRs会計[this.m_i会計_LineNo].KAIKEI_AZUKARI = m_dc預額;
+        this.m_oRs会計[this.m_i会計_LineNo].KAIKEI_URIAGE = decimal.Zero;
+        this.m_oRs会計[this.m_i会計_LineNo].GENKIN_TURI = decimal.Zero;
+        this.m_oRs会計[this.m_i会計_LineNo].SYOHINKEN_TURI = decimal.Zero;
+        this.m_oRs会計[this.m_i会計_LineNo].KAIKEI_NAME = m_s会計名;
+        this.m_oRs会計[this.m_i会計_LineNo].TOKUISAKI_CODE = m_s得意先CD;
+        this.m_oRs会計[this.m_i会計_LineNo].TOKUISAKI_NAME = m_s得意先名;
+        this.m_oRs会計[this.m_i会計_LineNo].CARD_NUMBER = m_PカードNo;
+        this.m_oRs会計[this.m_i会計_LineNo].COUPON_CODE = m_s金券CD;
+        this.m_oRs会計[this.m_i会計_LineNo].CREATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs会計[this.m_i会計_LineNo].CREATE_STAFF = global.m_sSTAFF_ID;
+        this.m_oRs会計[this.m_i会計_LineNo].UPDATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs会計[this.m_i会計_LineNo].UPDATE_STAFF = global.m_sSTAFF_ID;
+        this.m_i会計_LineNo++;
+        this.Set_会計_現金最終行へ();
+    }
+
+    /// <summary>
+    /// Merges every cash payment line into one cash line at the end and then repacks the list. For
+    /// example, cash 1000, card 5000 and cash 2000 become card 5000 and cash 3000, numbered 1 and
+    /// 2.
+    /// </summary>
+    public void Set_会計_現金最終行へ()
+    {
+        m_obj会計[] array;
+        int num;
+        m_obj会計[] array2;
+        // array[0] starts as a default struct, so its KAIKEI_AZUKARI is 0 before the first cash
+        // line is added in.
+        array = new m_obj会計[1];
+        for (int num3 = 0; num3 < this.m_i会計_LineNo; num3++)
+        {
+            if (this.m_oRs会計[num3].KAIKEI_TYPE == 1)
+            {
+                // The running sum is saved before Array.Copy overwrites array[0] with the current
+                // cash line, and is added back afterwards. This means the merged line keeps the
+                // other fields of the last cash line found.
+                decimal num4 = array[0].KAIKEI_AZUKARI;
+                Array.Copy(this.m_oRs会計, num3, array, 0, 1);
+                array[0].KAIKEI_AZUKARI += num4;
+                this.m_oRs会計[num3].KAIKEI_TYPE = 0;
+                // DEN_NO -1 marks the slot as merged so the compaction below drops it. SHOP_ID is
+                // not cleared here, so SHOP_ID alone does not mark these slots.
+                this.m_oRs会計[num3].DEN_NO = -1;
+                this.m_oRs会計[num3].LINE_NO = 0;
+                this.m_oRs会計[num3].KUBUN = 0;
+                this.m_oRs会計[num3].POS_DATETIME = "";
+                this.m_oRs会計[num3].KAIKEI_TYPE = 0;
+                this.m_oRs会計[num3].KAIKEI_ID = 0;
+                this.m_oRs会計[num3].KAIKEI_QTY = 0;
+                this.m_oRs会計[num3].KAIKEI_AZUKARI = decimal.Zero;
+                this.m_oRs会計[num3].KAIKEI_URIAGE = decimal.Zero;
+                this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
+                this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
+                this.m_oRs会計[num3].KAIKEI_NAME = "";
+                this.m_oRs会計[num3].CARD_NUMBER = "";
+            }
+        }
+
+        // When no cash was tendered, the method returns early and no compaction is done.
+        if (array[0].KAIKEI_AZUKARI == decimal.Zero)
+        {
+            return;
+        }
+
+        Array.Copy(array, 0, this.m_oRs会計, this.m_i会計_LineNo, 1);
+        // This number is temporary. The compaction loop below renumbers every kept line from 1.
+        this.m_oRs会計[this.m_i会計_LineNo].LINE_NO = this.m_i会計_LineNo;
+        this.m_oRs会計[this.m_i会計_LineNo].CREATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs会計[this.m_i会計_LineNo].CREATE_STAFF = global.m_sSTAFF_ID;
+        this.m_oRs会計[this.m_i会計_LineNo].UPDATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs会計[this.m_i会計_LineNo].UPDATE_STAFF = global.m_sSTAFF_ID;
+        this.m_i会計_LineNo++;
+        num = 0;
+        // The compacted list holds at most 9 lines, and only the first 9 slots of the 10-slot
+        // array are rebuilt.
+        array2 = new m_obj会計[9];
+        for (int num3 = 0; num3 < this.m_i会計_LineNo; num3++)
+        {
+            if (this.m_oRs会計[num3].DEN_NO != -1)
+            {
+                Array.Copy(this.m_oRs会計, num3, array2, num, 1);
+                array2[num].LINE_NO = num + 1;
+                num++;
+            }
+        }
+
+        // The packed copy replaces the array so that the loops stopping at the first empty slot
+        // see every line.
+        Array.Clear(this.m_oRs会計, 0, 9);
+        Array.Copy(array2, 0, this.m_oRs会計, 0, 9);
+        this.m_i会計_LineNo = num;
+    }
+
+    /// <summary>
+    /// Inserts one payment row per line, up to the counter or the first empty slot.
+    /// </summary>
+    public void Set_TRAM_POS_KAIKEI_UPDATE()
+    {
+        string sSQL;
+        clsStr objStr;
+        sSQL = "";
+        objStr = new clsStr();
+        for (int num3 = 0; num3 < this.m_i会計_LineNo; num3++)
+        {
+            if (this.m_oRs会計[num3].SHOP_ID == 0)
+            {
+                break;
+            }
+
+            sSQL = "";
+            sSQL += " INSERT INTO TRAN_POS_KAIKEI ";
+            sSQL += " \t( ";
+            sSQL += " \t  SHOP_ID ";
+            sSQL += " \t, TERM_ID ";
+            sSQL += " \t, EOD_DATE ";
+            sSQL += " \t, EOD_NO ";
+            sSQL += " \t, DEN_NO ";
+            sSQL += " \t, LINE_No ";
+            sSQL += " \t, KUBUN ";
+            sSQL += " \t, POS_DATETIME ";
+            sSQL += " \t, DELETE_FLG ";
+            sSQL += " \t, KAIKEI_NAME ";
+            sSQL += " \t, KAIKEI_TYPE ";
+            sSQL += " \t, KAIKEI_ID ";
+            sSQL += " \t, KAIKEI_QTY ";
+            sSQL += " \t, KAIKEI_AZUKARI ";
+            sSQL += " \t, KAIKEI_URIAGE ";
+            sSQL += " \t, GENKIN_TURI ";
+            sSQL += " \t, SYOHINKEN_TURI ";
+            sSQL += " \t, CARD_NUMBER ";
+            sSQL += " \t, CARD_NAME ";
+            sSQL += " \t, MEMBER_ID ";
+            sSQL += " \t, TOKUISAKI_ID ";
+            sSQL += " \t, TOKUISAKI_NAME ";
+            sSQL += " \t, COUPON_ID ";
+            sSQL += " \t, CARD_GAISYA_ID ";
+            sSQL += " \t, HIURIAGE_FLG ";
+            sSQL += " \t, CREATE_DATE ";
+            sSQL += " \t, CREATE_STAFF_ID ";
+            sSQL += " \t, UPDATE_DATE ";
+            sSQL += " \t, UPDATE_STAFF_ID  ";
+            sSQL += " ) ";
+            sSQL += " Values ";
+            sSQL += " ( ";
+            sSQL = sSQL + "  " + this.m_oRs会計[num3].SHOP_ID;
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].TERM_NO;
+            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[num3].EOD_DATE);
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].EOD_NO;
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].DEN_NO;
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].LINE_NO;
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].KUBUN;
+            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[num3].POS_DATETIME);
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].DELETE_FLG;
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].KAIKEI_NAME);
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].KAIKEI_TYPE;
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].KAIKEI_ID;
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].KAIKEI_QTY;
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].KAIKEI_AZUKARI;
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].KAIKEI_URIAGE;
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].GENKIN_TURI;
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].SYOHINKEN_TURI;
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].CARD_NUMBER);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].CARD_NAME);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].MEMBER_ID);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].TOKUISAKI_CODE);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].TOKUISAKI_NAME);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].COUPON_CODE);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].CARD_GAISYA_CODE);
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].HIURIAGE_FLG;
+            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[num3].CREATE_DATE);
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].CREATE_STAFF;
+            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[num3].UPDATE_DATE);
+            sSQL = sSQL + " ," + this.m_oRs会計[num3].UPDATE_STAFF;
+            sSQL += " ) ";
+            this.GetDB().SQL_Execute(sSQL);
+        }
+    }
+
+    /// <summary>
+    /// Fills the total's header fields from the current sale. Amounts are left as Set_POS_Calc
+    /// computed them, except the discount total, which is reset to 0.
+    /// </summary>
+    public void Set_TRAM_POS_TTL_Add()
+    {
+        this.m_oRs合計.SHOP_ID = global.m_iShopCode;
+        this.m_oRs合計.TERM_NO = global.m_iTermCode;
+        this.m_oRs合計.EOD_DATE = global.m_sEOD_DATE;
+        this.m_oRs合計.EOD_NO = global.m_iEOD_No;
+        this.m_oRs合計.DEN_NO = this.m_iDEN_No;
+        this.m_oRs合計.KUBUN = this.m_iKUBUN;
+        this.m_oRs合計.POS_DATETIME = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs合計.DELETE_FLG = 0;
+        this.m_oRs合計.MOTO_DEN_NO = 0;
+        this.m_oRs合計.YOYAKU_ID = this.m_iYOYAKU_ID;
+        this.m_oRs合計.USER_ID = this.m_iUSER_ID;
+        this.m_oRs合計.USER_NAME = this.m_sUSER_NAME;
+        this.m_oRs合計.USER_SHOP_ID = this.m_iUSER_SHOP_ID;
+        this.m_oRs合計.MAIN_STAFF_ID = this.m_iMAIN_STAFF_ID;
+        this.m_oRs合計.MAIN_STAFF_NAME = this.m_sMAIN_STAFF_NAME;
+        this.m_oRs合計.STAFF_NOMINATION_FLG = this.m_i指名FLG;
+        this.m_oRs合計.NEW_FACE_FLG = this.m_i新顔FLG;
+        this.m_oRs合計.Newaribiki_Gaku = decimal.Zero;
+        this.m_oRs合計.P_CARD1 = this.m_sP_No1;
+        this.m_oRs合計.LINE_DELETE_ID = "0";
+        this.m_oRs合計.LINE_DELETE_RIYU = "";
+        this.m_oRs合計.CREATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs合計.CREATE_STAFF = global.m_sSTAFF_ID;
+        this.m_oRs合計.UPDATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
+        this.m_oRs合計.UPDATE_STAFF = global.m_sSTAFF_ID;
+    }
+
+    /// <summary>
+    /// Inserts the header row. REGMINUS_FLG and RYOSYUSYO_FLG always start at 0. The void and
+    /// receipt procedures set them to 1 on the original slip.
+    /// </summary>
+    public void Set_TRAM_POS_TTL_UPDATE()
+    {
+        string sSQL;
+        clsStr objStr;
+        objStr = new clsStr();
+        sSQL = "";
+        sSQL += " INSERT INTO TRAN_POS_TTL  ";
+        sSQL += " ( ";
+        sSQL += "   SHOP_ID ";
+        sSQL += " , TERM_ID ";
+        sSQL += " , EOD_DATE ";
+        sSQL += " , EOD_NO ";
+        sSQL += " , DEN_NO ";
+        sSQL += " , KUBUN ";
+        sSQL += " , DELETE_FLG ";
+        sSQL += " , MOTO_DEN_No ";
+        sSQL += " , POS_DATETIME ";
+        sSQL += " , YOYAKU_ID ";
+        sSQL += " , USER_ID ";
+        sSQL += " , USER_NAME ";
+        sSQL += " , USER_SHOP_ID ";
+        sSQL += " , MAIN_STAFF_ID ";
+        sSQL += " , MAIN_STAFF_NAME ";
+        sSQL += " , STAFF_NOMINATION_FLG ";
+        sSQL += " , ITEM_GYOUSU ";
+        sSQL += " , Goukei_Kingaku_Komi ";
+        sSQL += " , Goukei_Kingaku_Nuki ";
+        sSQL += " , Goukei_Kingaku_Zei ";
+        sSQL += " , Newaribiki_Gaku ";
+        sSQL += " , AZUKARI_Gaku ";
+        sSQL += " , TURI ";
+        sSQL += " , SYOHINKEN_TURI ";
+        sSQL += " , PREPAID_ID ";
+        sSQL += " , REGMINUS_FLG";
+        sSQL += " , RYOSYUSYO_FLG";
+        sSQL += " , HIURIAGE_FLG";
+        sSQL += " , LINE_DELETE_ID";
+        sSQL += " , LINE_DELETE_RIYU";
+        sSQL += " , CREATE_DATE ";
+        sSQL += " , CREATE_STAFF_ID ";
+        sSQL += " , UPDATE_DATE ";
+        sSQL += " , UPDATE_STAFF_ID ";
+        sSQL += " , NEW_FACE_FLG ";
+        sSQL += " ) ";
+        sSQL += " Values ";
+        sSQL += " ( ";
+        sSQL = sSQL + "   " + this.m_oRs合計.SHOP_ID.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.TERM_NO.ToString();
+        sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs合計.EOD_DATE);
+        sSQL = sSQL + " , " + this.m_oRs合計.EOD_NO.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.DEN_NO.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.KUBUN.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.DELETE_FLG.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.MOTO_DEN_NO.ToString();
+        sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs合計.POS_DATETIME);
+        sSQL = sSQL + " , " + this.m_oRs合計.YOYAKU_ID.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.USER_ID.ToString();
+        sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs合計.USER_NAME);
+        sSQL = sSQL + " , " + this.m_oRs合計.USER_SHOP_ID.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.MAIN_STAFF_ID.ToString();
+        sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs合計.MAIN_STAFF_NAME);
+        sSQL = sSQL + " , " + this.m_oRs合計.STAFF_NOMINATION_FLG.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.Item_GyouSu.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.Goukei_Kingaku_Komi.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.Goukei_Kingaku_Nuki.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.Goukei_Kingaku_Zei.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.Newaribiki_Gaku.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.AZUKARI_Gaku.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.TURI.ToString();
+        sSQL = sSQL + " , " + this.m_oRs合計.SYOHINKEN_TURI.ToString();
+        sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs合計.P_CARD1);
+        sSQL += " , 0";
+        sSQL += " , 0";
+        sSQL = sSQL + " , " + this.m_oRs合計.HIURIAGE_FLG.ToString();
+        // LINE_DELETE_ID goes in unquoted, so it must be numeric text. The Add method sets it to
+        // "0".
+        sSQL = sSQL + " , " + this.m_oRs合計.LINE_DELETE_ID;
+        sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs合計.LINE_DELETE_RIYU);
+        sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs合計.CREATE_DATE);
+        sSQL = sSQL + " , " + this.m_oRs合計.CREATE_STAFF;
+        sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs合計.UPDATE_DATE);
+        sSQL = sSQL + " , " + this.m_oRs合計.UPDATE_STAFF;
+        sSQL = sSQL + " , " + this.m_oRs合計.NEW_FACE_FLG.ToString();
+        sSQL += "  )";
+        sSQL += "  ";
+        this.GetDB().SQL_Execute(sSQL);
+    }
+
+    /// <summary>
+    /// Changes the transaction kind on the total and on every counted item, payment and discount
+    /// line together, so all rows of one slip share a KUBUN.
+    /// </summary>
+    public void Set_取引区分変更_prpc(int m_iSET_KUBUN)
+    {
+        this.m_oRs合計.KUBUN = m_iSET_KUBUN;
+        for (int num2 = 0; num2 < this.m_i明細_LineNo; num2++)
+        {
+            this.m_oRs明細[num2].KUBUN = m_iSET_KUBUN;
+        }
+
+        for (int num3 = 0; num3 < this.m_i会計_LineNo; num3++)
+        {
+            this.m_oRs会計[num3].KUBUN = m_iSET_KUBUN;
+        }
+
+        for (int num2 = 0; num2 < this.m_i値割引_LineNo; num2++)
+        {
+            this.m_oRs値割引[num2].KUBUN = m_iSET_KUBUN;
+        }
+    }
+
+    /// <summary>
+    /// Writes items, total, payments and discounts, then stores the slip number last. If a write
+    /// fails earlier, the number is not advanced by the inserts themselves. The result is always 0.
+    /// </summary>
+    public int Set_TRAN_DB_UpDate()
+    {
+        int num;
+        num = 0;
+        this.Set_TRAM_POS_Item_UPDATE();
+        this.Set_TRAM_POS_TTL_UPDATE();
+        this.Set_TRAM_POS_KAIKEI_UPDATE();
+        this.Set_TRAM_POS_値割引_UPDATE();
+        this.Set_New_DEN_No_UPDATE();
+        return num;
+    }
+
+    /// <summary>
+    /// Point-card variant. It writes only the total and payment rows, with no item or discount
+    /// rows.
+    /// </summary>
+    public int Set_TRAN_DB_UpDate_Pカード()
+    {
+        int num;
+        num = 0;
+        this.Set_TRAM_POS_TTL_UPDATE();
+        this.Set_TRAM_POS_KAIKEI_UPDATE();
+        this.Set_New_DEN_No_UPDATE();
+        return num;
+    }
+
+    /// <summary>
+    /// Looks only at the first payment line. Cash gives "1", credit types 20 and 21 give "2", and
+    /// anything else gives "3". This includes an empty slot with type 0.
+    /// </summary>
+    public string Get_入金区分()
+    {
+        string sKubun;
+        sKubun = "1";
+        if (this.m_oRs会計[0].KAIKEI_TYPE == 1)
+        {
+            sKubun = "1";
+        }
+        else if (this.m_oRs会計[0].KAIKEI_TYPE == 20 || this.m_oRs会計[0].KAIKEI_TYPE == 21)
+        {
+            sKubun = "2";
+        }
+        else
+        {
+            sKubun = "3";
+        }
+
+        return sKubun;
+    }
+
+    /// <summary>
+    /// Returns true while the sale is not yet settled. The message argument is never set.
+    /// </summary>
+    public bool Is_POS_Calc(ref string m_sErr)
+    {
+        bool bResult;
+        bResult = false;
+        if (!this.m_b確定FLG)
+        {
+            bResult = true;
+        }
+        else
+        {
+            bResult = false;
+        }
+
+        return bResult;
+    }
+
+    /// <summary>
+    /// Loads printer journal text into the journal table, then deletes the files. OK.DAT
+    /// contributes every line. ERROR.DAT skips its first line, and its numbering continues from
+    /// OK.DAT's count.
+    /// </summary>
+    public bool Update_E_Jnl()
+    {
+        string text;
+        string text2;
+        int num;
+        clsStr objStr;
+        StreamReader streamReader;
+        text = "";
+        text2 = "";
+        num = 0;
+        objStr = new clsStr();
+        text = global.GetAppPath() + "Device\\OK.DAT";
+        if (File.Exists(text))
+        {
+            streamReader = new StreamReader(text, Encoding.GetEncoding(global.m_sEncoding));
+            // Short pause after opening the file before reading.
+            Thread.Sleep(20);
+            while (true)
+            {
+                text2 = streamReader.ReadLine();
+                if (text2 == null)
+                {
+                    break;
+                }
+
+                num++;
+                // The time argument takes everything after the date in "yyyy/MM/dd HH:mm:ss" and
+                // drops the colons, so "12:34:56" becomes "123456". This call passes the full
+                // date-time as the date, where the other journal calls pass only the first 10
+                // characters.
+                if (!global.m_objDB.execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), global.m_sEOD_DATE, global.m_iEOD_No.ToString(), this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME, this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), num.ToString(), text2))
+                {
+                    MessageBox.Show("エラー：execDB_proc_TRAN_POS_E_JNL");
+                }
+            }
+
+            streamReader.Close();
+            File.Delete(text);
+        }
+
+        text = global.GetAppPath() + "Device\\ERROR.DAT";
+        if (File.Exists(text))
+        {
+            StreamReader streamReader2 = new StreamReader(text, Encoding.GetEncoding(global.m_sEncoding));
+            int num6 = 0;
+            while (true)
+            {
+                text2 = streamReader2.ReadLine();
+                // The first line read is counted but not stored.
+                num6++;
+                if (num6 != 1)
+                {
+                    if (text2 == null)
+                    {
+                        break;
+                    }
+
+                    num++;
+                    if (!this.GetDB().execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), global.m_sEOD_DATE, global.m_iEOD_No.ToString(), this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME.Substring(0, 10), this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), num.ToString(), text2))
+                    {
+                        MessageBox.Show("エラー：execDB_proc_TRAN_POS_E_JNL");
+                    }
+                }
+            }
+
+            streamReader2.Close();
+            File.Delete(text);
+        }
+
+        return true;
+    }
+
+    /// <summary>
+    /// Stores text lines for a given business date and day number. The lines are numbered from 1,
+    /// and the slip number and time come from the current total.
+    /// </summary>
+    public bool Update_E_Jnl_再登録(string srtData, string srtEOD_DATE, string m_sDEO_No)
+    {
+        StringReader stringReader;
+        string text;
+        int num;
+        clsStr objStr;
+        num = 0;
+        objStr = new clsStr();
+        stringReader = new StringReader(srtData);
+        while ((text = stringReader.ReadLine()) != null)
+        {
+            num++;
+            if (!this.GetDB().execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), srtEOD_DATE, m_sDEO_No, this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME.Substring(0, 10), this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), num.ToString(), text))
+            {
+                MessageBox.Show("エラー：execDB_proc_TRAN_POS_E_JNL");
+            }
+        }
+
+        return true;
+    }
+
+    /// <summary>
+    /// Same as above, but for the current business date and day number.
+    /// </summary>
+    public bool Update_E_Jnl(string srtData)
+    {
+        StringReader stringReader;
+        string text;
+        int num;
+        clsStr objStr;
+        num = 0;
+        objStr = new clsStr();
+        stringReader = new StringReader(srtData);
+        while ((text = stringReader.ReadLine()) != null)
+        {
+            num++;
+            if (!this.GetDB().execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), global.m_sEOD_DATE, global.m_iEOD_No.ToString(), this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME.Substring(0, 10), this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), num.ToString(), text))
+            {
+                MessageBox.Show("エラー：execDB_proc_TRAN_POS_E_JNL");
+            }
+        }
+
+        return true;
+    }
+
+    /// <summary>
+    /// Loads a slip's header, items and payments into memory. It returns false when the header was
+    /// found and true when it was not, and also sets a message in the not-found case. Arrays are
+    /// not cleared first, so lines from an earlier sale remain past the loaded ones. Discount
+    /// records are not loaded.
+    /// </summary>
+    public bool Set_Load_Data_proc(int m_iDEN, ref string m_sMSG)
+    {
+        bool bResult;
+        string text;
+        string[,] array;
+        string[,] array2;
+        string[,] array3;
+        clsStr objStr;
+        int num3;
+        int num4;
+        string text5;
+        bResult = true;
+        // The number comes from an int, so it is always numeric when placed in the SQL.
+        text = m_iDEN.ToString();
+        objStr = new clsStr();
+        text5 = "";
+        array = new string[99, 40];
+        array2 = new string[99, 40];
+        array3 = new string[99, 40];
+        num3 = 0;
+        num4 = 0;
+        text5 = "";
+        text5 += "SELECT  ";
+        text5 += "  SHOP_ID ";
+        text5 += " ,TERM_ID ";
+        text5 += " ,EOD_DATE ";
+        text5 += " ,EOD_NO ";
+        text5 += " ,DEN_NO ";
+        text5 += " ,KUBUN ";
+        text5 += " ,POS_DATETIME ";
+        text5 += " ,DELETE_FLG ";
+        text5 += " ,MOTO_DEN_NO ";
+        text5 += " ,YOYAKU_ID ";
+        text5 += " ,USER_ID ";
+        text5 += " ,USER_NAME ";
+        text5 += " ,USER_SHOP_ID ";
+        text5 += " ,MAIN_STAFF_ID ";
+        text5 += " ,MAIN_STAFF_NAME ";
+        text5 += " ,STAFF_NOMINATION_FLG ";
+        text5 += " ,ITEM_GYOUSU ";
+        text5 += " ,GOUKEI_KINGAKU_KOMI ";
+        text5 += " ,GOUKEI_KINGAKU_NUKI ";
+        text5 += " ,GOUKEI_KINGAKU_ZEI ";
+        text5 += " ,NEWARIBIKI_GAKU ";
+        text5 += " ,AZUKARI_GAKU ";
+        text5 += " ,TURI ";
+        text5 += " ,SYOHINKEN_TURI ";
+        text5 += " ,PREPAID_ID ";
+        text5 += " ,REGMINUS_FLG ";
+        text5 += " ,RYOSYUSYO_FLG ";
+        text5 += " ,HIURIAGE_FLG ";
+        text5 += " ,LINE_DELETE_ID ";
+        text5 += " ,LINE_DELETE_RIYU ";
+        text5 += " ,CREATE_DATE ";
+        text5 += " ,CREATE_STAFF_ID ";
+        text5 += " ,UPDATE_DATE ";
+        text5 += " ,UPDATE_STAFF_ID ";
+        text5 += " FROM TRAN_POS_TTL ";
+        text5 += " WHERE  ";
+        text5 = text5 + "    DEN_NO=" + text;
+        if (this.GetDB().SQL_Select(text5, array) <= 0)
+        {
+            m_sMSG = "対象データが見つかりません。";
+            bResult = true;
+        }
+        else
+        {
+            this.m_oRs合計.SHOP_ID = global.getInt(array[0, 0]);
+            this.m_oRs合計.TERM_NO = global.getInt(array[0, 1]);
+            this.m_oRs合計.EOD_DATE = array[0, 2];
+            this.m_oRs合計.EOD_NO = global.getInt(array[0, 3]);
+            this.m_oRs合計.DEN_NO = global.getInt(array[0, 4]);
+            this.m_oRs合計.KUBUN = global.getInt(array[0, 5]);
+            this.m_oRs合計.POS_DATETIME = array[0, 6];
+            this.m_oRs合計.DELETE_FLG = global.getInt(array[0, 7]);
+            this.m_oRs合計.MOTO_DEN_NO = global.getInt(array[0, 8]);
+            this.m_oRs合計.YOYAKU_ID = global.getInt(array[0, 9]);
+            this.m_oRs合計.USER_ID = global.getInt(array[0, 10]);
+            this.m_oRs合計.USER_NAME = array[0, 11];
+            this.m_oRs合計.USER_SHOP_ID = global.getInt(array[0, 12]);
+            this.m_oRs合計.MAIN_STAFF_ID = global.getInt(array[0, 13]);
+            this.m_oRs合計.MAIN_STAFF_NAME = array[0, 14];
+            this.m_oRs合計.STAFF_NOMINATION_FLG = global.getInt(array[0, 15]);
+            this.m_oRs合計.Item_GyouSu = global.getInt(array[0, 16]);
+            // Amounts go through getInt, so any fractional part is not kept.
+            this.m_oRs合計.Goukei_Kingaku_Komi = global.getInt(array[0, 17]);
+            this.m_oRs合計.Goukei_Kingaku_Nuki = global.getInt(array[0, 18]);
+            this.m_oRs合計.Goukei_Kingaku_Zei = global.getInt(array[0, 19]);
+            this.m_oRs合計.Newaribiki_Gaku = global.getInt(array[0, 20]);
+            this.m_oRs合計.AZUKARI_Gaku = global.getInt(array[0, 21]);
+            this.m_oRs合計.TURI = global.getInt(array[0, 22]);
+            this.m_oRs合計.SYOHINKEN_TURI = global.getInt(array[0, 23]);
+            this.m_oRs合計.P_CARD1 = array[0, 24];
+            // Indexes 25 and 26, the void and receipt flags, are not loaded.
+            this.m_oRs合計.HIURIAGE_FLG = global.getInt(array[0, 27]);
+            this.m_oRs合計.LINE_DELETE_ID = array[0, 28];
+            this.m_oRs合計.LINE_DELETE_RIYU = array[0, 29];
+            this.m_oRs合計.CREATE_DATE = array[0, 30];
+            this.m_oRs合計.CREATE_STAFF = array[0, 31];
+            this.m_oRs合計.UPDATE_DATE = array[0, 32];
+            this.m_oRs合計.UPDATE_STAFF = array[0, 33];
+            text5 = "";
+            text5 += "SELECT  ";
+            text5 += "  SHOP_ID ";
+            text5 += " ,TERM_ID ";
+            text5 += " ,EOD_DATE ";
+            text5 += " ,EOD_NO ";
+            text5 += " ,DEN_NO ";
+            text5 += " ,LINE_NO ";
+            text5 += " ,KUBUN ";
+            text5 += " ,POS_DATETIME ";
+            text5 += " ,LINE_DELETE_FLG ";
+            text5 += " ,DELETE_FLG ";
+            text5 += " ,BUMON_ID ";
+            text5 += " ,PLU_CODE ";
+            text5 += " ,PLU_NAME ";
+            text5 += " ,SURYO ";
+            text5 += " ,TANKA_KOMI ";
+            text5 += " ,TANKA_NUKI ";
+            text5 += " ,TANKA_ZEI ";
+            text5 += " ,KINGAKU_KOMI ";
+            text5 += " ,KINGAKU_NUKI ";
+            text5 += " ,KINGAKU_ZEI ";
+            text5 += " ,USER_ID ";
+            text5 += " ,LINE_DELETE_ID ";
+            text5 += " ,LINE_DELETE_RIYU ";
+            text5 += " ,NEWARIBIKI_ID ";
+            text5 += " ,NEWARIBIKI_GAKU ";
+            text5 += " ,NEWARIBIKI_NAME ";
+            text5 += " ,HIURIAGE_FLG ";
+            text5 += " ,BUMON_KUBUN ";
+            text5 += " ,RYOUKIN_MEMO ";
+            text5 += " ,CREATE_DATE ";
+            text5 += " ,CREATE_STAFF_ID ";
+            text5 += " ,UPDATE_DATE ";
+            text5 += " ,UPDATE_STAFF_ID ";
+            text5 += " FROM TRAN_POS_ITEM ";
+            text5 += " WHERE  ";
+            text5 = text5 + "   DEN_NO=" + text;
+            text5 = text5 ?? "";
+            num3 = this.GetDB().SQL_Select(text5, array2);
+            if (num3 > 0)
+            {
+                for (int num8 = 0; num8 < num3; num8++)
+                {
+                    this.m_oRs明細[num8].SHOP_ID = global.getInt(array2[num8, 0]);
+                    this.m_oRs明細[num8].TERM_NO = global.getInt(array2[num8, 1]);
+                    this.m_oRs明細[num8].EOD_DATE = array2[num8, 2];
+                    this.m_oRs明細[num8].EOD_NO = global.getInt(array2[num8, 3]);
+                    this.m_oRs明細[num8].DEN_NO = global.getInt(array2[num8, 4]);
+                    this.m_oRs明細[num8].LINE_NO = global.getInt(array2[num8, 5]);
+                    this.m_oRs明細[num8].KUBUN = global.getInt(array2[num8, 6]);
+                    this.m_oRs明細[num8].POS_DATETIME = array2[num8, 7];
+                    this.m_oRs明細[num8].LINE_DELETE_FLG = global.getInt(array2[num8, 8]);
+                    this.m_oRs明細[num8].DELETE_FLG = global.getInt(array2[num8, 9]);
+                    this.m_oRs明細[num8].BUMON_ID = global.getInt(array2[num8, 10]);
+                    this.m_oRs明細[num8].PLU_CODE = array2[num8, 11];
+                    this.m_oRs明細[num8].PLU_NAME = array2[num8, 12];
+                    this.m_oRs明細[num8].Suryo = global.getInt(array2[num8, 13]);
+                    this.m_oRs明細[num8].Tanka_Komi = global.getInt(array2[num8, 14]);
+                    this.m_oRs明細[num8].Tanka_Nuki = global.getInt(array2[num8, 15]);
+                    this.m_oRs明細[num8].Tanka_Zei = global.getInt(array2[num8, 16]);
+                    this.m_oRs明細[num8].Kingaku_Komi = global.getInt(array2[num8, 17]);
+                    this.m_oRs明細[num8].Kingaku_Nuki = global.getInt(array2[num8, 18]);
+                    this.m_oRs明細[num8].Kingaku_Zei = global.getInt(array2[num8, 19]);
+                    this.m_oRs明細[num8].USER_ID = global.getInt(array2[num8, 20]);
+                    this.m_oRs明細[num8].LINE_DELETE_ID = array2[num8, 21];
+                    this.m_oRs明細[num8].LINE_DELETE_RIYU = array2[num8, 22];
+                    this.m_oRs明細[num8].NEWARIBIKI_ID = global.getInt(array2[num8, 23]);
+                    this.m_oRs明細[num8].NEWARIBIKI_GAKU = global.getInt(array2[num8, 24]);
+                    this.m_oRs明細[num8].NEWARIBIKI_NAME = array2[num8, 25];
+                    this.m_oRs明細[num8].HIURIAGE_FLG = global.getInt(array2[num8, 26]);
+                    this.m_oRs明細[num8].BUMON_KUBUN = global.getInt(array2[num8, 27]);
+                    // Index 28 (RYOUKIN_MEMO) is skipped, so the date and staff fields start at
+                    // 29.
+                    this.m_oRs明細[num8].CREATE_DATE = array2[num8, 29];
+                    this.m_oRs明細[num8].CREATE_STAFF = array2[num8, 30];
+                    this.m_oRs明細[num8].UPDATE_DATE = array2[num8, 31];
+                    this.m_oRs明細[num8].UPDATE_STAFF = array2[num8, 32];
+                }
+            }
+
+            text5 = "";
+            text5 += " SELECT  ";
+            text5 += "  SHOP_ID ";
+            text5 += " ,TERM_ID ";
+            text5 += " ,EOD_DATE ";
+            text5 += " ,EOD_NO ";
+            text5 += " ,DEN_NO ";
+            text5 += " ,LINE_NO ";
+            text5 += " ,KUBUN ";
+            text5 += " ,POS_DATETIME ";
+            text5 += " ,DELETE_FLG ";
+            text5 += " ,KAIKEI_NAME ";
+            text5 += " ,KAIKEI_TYPE ";
+            text5 += " ,KAIKEI_ID ";
+            text5 += " ,KAIKEI_QTY ";
+            text5 += " ,KAIKEI_AZUKARI ";
+            text5 += " ,KAIKEI_URIAGE ";
+            text5 += " ,GENKIN_TURI ";
+            text5 += " ,SYOHINKEN_TURI ";
+            text5 += " ,CARD_NUMBER ";
+            text5 += " ,CARD_NAME ";
+            text5 += " ,MEMBER_ID ";
+            text5 += " ,TOKUISAKI_ID ";
+            text5 += " ,TOKUISAKI_NAME ";
+            text5 += " ,COUPON_ID ";
+            text5 += " ,CARD_GAISYA_ID ";
+            text5 += " ,HIURIAGE_FLG ";
+            text5 += " ,CREATE_DATE ";
+            text5 += " ,CREATE_STAFF_ID ";
+            text5 += " ,UPDATE_DATE ";
+            text5 += " ,UPDATE_STAFF_ID ";
+            text5 += " FROM TRAN_POS_KAIKEI ";
+            text5 += " WHERE ";
+            text5 = text5 + "  DEN_NO=" + text;
+            num4 = this.GetDB().SQL_Select(text5, array3);
+            if (num4 > 0)
+            {
+                for (int num10 = 0; num10 < num4; num10++)
+                {
+                    this.m_oRs会計[num10].SHOP_ID = global.getInt(array3[num10, 0]);
+                    this.m_oRs会計[num10].TERM_NO = global.getInt(array3[num10, 1]);
+                    this.m_oRs会計[num10].EOD_DATE = array3[num10, 2];
+                    this.m_oRs会計[num10].EOD_NO = global.getInt(array3[num10, 3]);
+                    this.m_oRs会計[num10].DEN_NO = global.getInt(array3[num10, 4]);
+                    this.m_oRs会計[num10].LINE_NO = global.getInt(array3[num10, 5]);
+                    this.m_oRs会計[num10].KUBUN = global.getInt(array3[num10, 6]);
+                    this.m_oRs会計[num10].POS_DATETIME = array3[num10, 7];
+                    this.m_oRs会計[num10].DELETE_FLG = global.getInt(array3[num10, 8]);
+                    this.m_oRs会計[num10].KAIKEI_NAME = array3[num10, 9];
+                    this.m_oRs会計[num10].KAIKEI_TYPE = global.getInt(array3[num10, 10]);
+                    this.m_oRs会計[num10].KAIKEI_ID = global.getInt(array3[num10, 11]);
+                    this.m_oRs会計[num10].KAIKEI_QTY = global.getInt(array3[num10, 12]);
+                    this.m_oRs会計[num10].KAIKEI_AZUKARI = global.getInt(array3[num10, 13]);
+                    this.m_oRs会計[num10].KAIKEI_URIAGE = global.getInt(array3[num10, 14]);
+                    this.m_oRs会計[num10].GENKIN_TURI = global.getInt(array3[num10, 15]);
+                    this.m_oRs会計[num10].SYOHINKEN_TURI = global.getInt(array3[num10, 16]);
+                    this.m_oRs会計[num10].CARD_NUMBER = array3[num10, 17];
+                    this.m_oRs会計[num10].CARD_NAME = array3[num10, 18];
+                    this.m_oRs会計[num10].MEMBER_ID = array3[num10, 19];
+                    this.m_oRs会計[num10].TOKUISAKI_CODE = array3[num10, 20];
+                    this.m_oRs会計[num10].TOKUISAKI_NAME = array3[num10, 21];
+                    this.m_oRs会計[num10].COUPON_CODE = array3[num10, 22];
+                    this.m_oRs会計[num10].CARD_GAISYA_CODE = array3[num10, 23];
+                    this.m_oRs会計[num10].HIURIAGE_FLG = global.getInt(array3[num10, 24]);
+                    this.m_oRs会計[num10].CREATE_DATE = array3[num10, 25];
+                    this.m_oRs会計[num10].CREATE_STAFF = array3[num10, 26];
+                    this.m_oRs会計[num10].UPDATE_DATE = array3[num10, 27];
+                    this.m_oRs会計[num10].UPDATE_STAFF = array3[num10, 28];
+                }
+            }
+
+            bResult = false;
+        }
+
+        return bResult;
+    }
+
+    /// <summary>
+    /// Voids a slip. It copies its header, items, payments and discounts under a new slip number
+    /// with KUBUN 3 and MOTO_DEN_NO set to the original. Then it stores the new number and marks
+    /// the original rows with the reason. Amounts are copied as stored. It returns the new slip
+    /// number, or -1 when the original is missing or its header update fails.
+    /// </summary>
+    public int Set_レジマイナス処理_proc(string m_sDEN_No, string m_s理由CD, string m_s理由名, ref string m_sMSG)
+    {
+        int num;
+        string text;
+        string[,] array;
+        string[,] array2;
+        string[,] array3;
+        string[,] array4;
+        clsStr objStr;
+        int num4;
+        int num5;
+        int num6;
+        string sDEN;
+        // The number is reserved before the lookup, but it is only saved if the original exists.
+        num = this.Set_New_DEN_No();
+        objStr = new clsStr();
+        text = "";
+        array = new string[99, 40];
+        array2 = new string[99, 40];
+        array3 = new string[99, 40];
+        array4 = new string[99, 40];
+        num4 = 0;
+        num5 = 0;
+        num6 = 0;
+        // Non-numeric input turns into NULL, which finds no header and ends with -1.
+        sDEN = ToSqlNumber(m_sDEN_No);
+        text = "";
+        text += "SELECT  ";
+        text += "  SHOP_ID ";
+        text += " ,TERM_ID ";
+        text += " ,EOD_DATE ";
+        text += " ,EOD_NO ";
+        text += " ,DEN_NO ";
+        text += " ,KUBUN ";
+        text += " ,POS_DATETIME ";
+        text += " ,DELETE_FLG ";
+        text += " ,MOTO_DEN_NO ";
+        text += " ,YOYAKU_ID ";
+        text += " ,USER_ID ";
+        text += " ,USER_NAME ";
+        text += " ,USER_SHOP_ID ";
+        text += " ,MAIN_STAFF_ID ";
+        text += " ,MAIN_STAFF_NAME ";
+        text += " ,STAFF_NOMINATION_FLG ";
+        text += " ,ITEM_GYOUSU ";
+        text += " ,GOUKEI_KINGAKU_KOMI ";
+        text += " ,GOUKEI_KINGAKU_NUKI ";
+        text += " ,GOUKEI_KINGAKU_ZEI ";
+        text += " ,NEWARIBIKI_GAKU ";
+        text += " ,AZUKARI_GAKU ";
+        text += " ,TURI ";
+        text += " ,SYOHINKEN_TURI ";
+        text += " ,PREPAID_ID ";
+        text += " ,REGMINUS_FLG ";
+        text += " ,RYOSYUSYO_FLG ";
+        text += " ,HIURIAGE_FLG ";
+        text += " ,LINE_DELETE_ID ";
+        text += " ,LINE_DELETE_RIYU ";
+        text += " ,CREATE_DATE ";
+        text += " ,CREATE_STAFF_ID ";
+        text += " ,UPDATE_DATE ";
+        text += " ,UPDATE_STAFF_ID ";
+        text += "  FROM TRAN_POS_TTL ";
+        text += "  WHERE  ";
+        text = text + "    DEN_NO=" + sDEN;
+        if (this.GetDB().SQL_Select(text, array) <= 0)
+        {
+            m_sMSG = "対象データが見つかりません。";
+            num = -1;
+        }
+        else
+        {
+            // Indexes follow the SELECT column order: 4 DEN_NO, 5 KUBUN, 6 POS_DATETIME, 7
+            // DELETE_FLG, 8 MOTO_DEN_NO, 27 HIURIAGE_FLG, and 30 to 33 the create and update
+            // fields.
+            array[0, 4] = num.ToString();
+            array[0, 5] = 3.ToString();
+            array[0, 6] = DateTime.Now.ToString();
+            array[0, 7] = "0";
+            array[0, 8] = sDEN;
+            // An empty or missing flag becomes a number, so the unquoted insert still has a value.
+            array[0, 27] = global.getInt(array[0, 27]).ToString();
+            array[0, 30] = DateTime.Now.ToString();
+            array[0, 31] = global.m_sSTAFF_ID;
+            array[0, 32] = DateTime.Now.ToString();
+            array[0, 33] = global.m_sSTAFF_ID;
+            text = "";
+            text += " INSERT INTO TRAN_POS_TTL  ";
+            text += " ( ";
+            text += "  SHOP_ID ";
+            text += " ,TERM_ID ";
+            text += " ,EOD_DATE ";
+            text += " ,EOD_NO ";
+            text += " ,DEN_NO ";
+            text += " ,KUBUN ";
+            text += " ,POS_DATETIME ";
+            text += " ,DELETE_FLG ";
+            text += " ,MOTO_DEN_NO ";
+            text += " ,YOYAKU_ID ";
+            text += " ,USER_ID ";
+            text += " ,USER_NAME ";
+            text += " ,USER_SHOP_ID ";
+            text += " ,MAIN_STAFF_ID ";
+            text += " ,MAIN_STAFF_NAME ";
+            text += " ,STAFF_NOMINATION_FLG ";
+            text += " ,ITEM_GYOUSU ";
+            text += " ,GOUKEI_KINGAKU_KOMI ";
+            text += " ,GOUKEI_KINGAKU_NUKI ";
+            text += " ,GOUKEI_KINGAKU_ZEI ";
+            text += " ,NEWARIBIKI_GAKU ";
+            text += " ,AZUKARI_GAKU ";
+            text += " ,TURI ";
+            text += " ,SYOHINKEN_TURI ";
+            text += " ,PREPAID_ID ";
+            text += " ,REGMINUS_FLG ";
+            text += " ,RYOSYUSYO_FLG ";
+            text += " ,HIURIAGE_FLG ";
+            text += " ,LINE_DELETE_ID ";
+            text += " ,LINE_DELETE_RIYU ";
+            text += " ,CREATE_DATE ";
+            text += " ,CREATE_STAFF_ID ";
+            text += " ,UPDATE_DATE ";
+            text += " ,UPDATE_STAFF_ID ";
+            text += " ) ";
+            text += " Values ";
+            text += " ( ";
+            text = text + "   " + array[0, 0];
+            text = text + " , " + array[0, 1];
+            text = text + " , " + objStr.StrDateTime(array[0, 2]);
+            text = text + " , " + array[0, 3];
+            text = text + " , " + array[0, 4];
+            text = text + " , " + array[0, 5];
+            text = text + " , " + objStr.StrDateTime(array[0, 6]);
+            text = text + " , " + array[0, 7];
+            text = text + " , " + array[0, 8];
+            text = text + " , " + array[0, 9];
+            text = text + " , " + array[0, 10];
+            text = text + " , " + objStr.StrChange(array[0, 11]);
+            text = text + " , " + array[0, 12];
+            text = text + " , " + array[0, 13];
+            text = text + " , " + objStr.StrChange(array[0, 14]);
+            text = text + " , " + array[0, 15];
+            text = text + " , " + array[0, 16];
+            text = text + " , " + array[0, 17];
+            text = text + " , " + array[0, 18];
+            text = text + " , " + array[0, 19];
+            text = text + " , " + array[0, 20];
+            text = text + " , " + array[0, 21];
+            text = text + " , " + array[0, 22];
+            text = text + " , " + array[0, 23];
+            text = text + " , " + objStr.StrChange(array[0, 24]);
+            text = text + " , " + array[0, 25];
+            text = text + " , " + array[0, 26];
+            text = text + " , " + array[0, 27];
+            text = text + " , " + array[0, 28];
+            text = text + " , " + objStr.StrChange(array[0, 29]);
+            text = text + " , " + objStr.StrDateTime(array[0, 30]);
+            text = text + " , " + array[0, 31];
+            text = text + " , " + objStr.StrDateTime(array[0, 32]);
+            text = text + " , " + array[0, 33];
+            text += "  )";
+            text += "  ";
+            this.GetDB().SQL_Execute(text);
+            text = "";
+            text += "SELECT  ";
+            text += "  SHOP_ID ";
+            text += " ,TERM_ID ";
+            text += " ,EOD_DATE ";
+            text += " ,EOD_NO ";
+            text += " ,DEN_NO ";
+            text += " ,LINE_NO ";
+            text += " ,KUBUN ";
+            text += " ,POS_DATETIME ";
+            text += " ,LINE_DELETE_FLG ";
+            text += " ,DELETE_FLG ";
+            text += " ,BUMON_ID ";
+            text += " ,ITEM_CODE ";
+            text += " ,PLU_CODE ";
+            text += " ,PLU_NAME ";
+            text += " ,SURYO ";
+            text += " ,TANKA_KOMI ";
+            text += " ,TANKA_NUKI ";
+            text += " ,TANKA_ZEI ";
+            text += " ,KINGAKU_KOMI ";
+            text += " ,KINGAKU_NUKI ";
+            text += " ,KINGAKU_ZEI ";
+            text += " ,USER_ID ";
+            text += " ,LINE_DELETE_ID ";
+            text += " ,LINE_DELETE_RIYU ";
+            text += " ,NEWARIBIKI_ID ";
+            text += " ,NEWARIBIKI_GAKU ";
+            text += " ,NEWARIBIKI_NAME ";
+            text += " ,HIURIAGE_FLG ";
+            text += " ,BUMON_KUBUN ";
+            text += " ,RYOUKIN_MEMO ";
+            text += " ,CREATE_DATE ";
+            text += " ,CREATE_STAFF_ID ";
+            text += " ,UPDATE_DATE ";
+            text += " ,UPDATE_STAFF_ID ";
+            text += " ,work_STAFF_ID ";
+            text += " ,work_STAFF_NAME ";
+            text += " ,work_POINT ";
+            text += " FROM TRAN_POS_ITEM ";
+            text += " WHERE  ";
+            text = text + "  DEN_NO=" + sDEN;
+            text = text ?? "";
+            num4 = this.GetDB().SQL_Select(text, array2);
+            if (num4 > 0)
+            {
+                for (int num9 = 0; num9 < num4; num9++)
+                {
+                    // Item indexes: 4 DEN_NO, 6 KUBUN, 7 POS_DATETIME, 9 DELETE_FLG, 25
+                    // NEWARIBIKI_GAKU, 27 HIURIAGE_FLG, and 30 to 33 the create and update fields.
+                    // LINE_NO at 5 keeps the original numbering.
+                    array2[num9, 4] = num.ToString();
+                    array2[num9, 6] = 3.ToString();
+                    array2[num9, 7] = DateTime.Now.ToString();
+                    array2[num9, 9] = "0";
+                    // Numbers inserted without quotes get a numeric default this way.
+                    array2[num9, 25] = global.getInt(array2[num9, 25]).ToString();
+                    array2[num9, 27] = global.getInt(array2[num9, 27]).ToString();
+                    array2[num9, 30] = DateTime.Now.ToString();
+                    array2[num9, 31] = global.m_sSTAFF_ID;
+                    array2[num9, 32] = DateTime.Now.ToString();
+                    array2[num9, 33] = global.m_sSTAFF_ID;
+                    text = "";
+                    text += " INSERT INTO TRAN_POS_ITEM  ";
+                    text += " ( ";
+                    text += "  SHOP_ID ";
+                    text += " ,TERM_ID ";
+                    text += " ,EOD_DATE ";
+                    text += " ,EOD_NO ";
+                    text += " ,DEN_NO ";
+                    text += " ,LINE_NO ";
+                    text += " ,KUBUN ";
+                    text += " ,POS_DATETIME ";
+                    text += " ,LINE_DELETE_FLG ";
+                    text += " ,DELETE_FLG ";
+                    text += " ,BUMON_ID ";
+                    text += " ,ITEM_CODE ";
+                    text += " ,PLU_CODE ";
+                    text += " ,PLU_NAME ";
+                    text += " ,SURYO ";
+                    text += " ,TANKA_KOMI ";
+                    text += " ,TANKA_NUKI ";
+                    text += " ,TANKA_ZEI ";
+                    text += " ,KINGAKU_KOMI ";
+                    text += " ,KINGAKU_NUKI ";
+                    text += " ,KINGAKU_ZEI ";
+                    text += " ,USER_ID ";
+                    text += " ,LINE_DELETE_ID ";
+                    text += " ,LINE_DELETE_RIYU ";
+                    text += " ,NEWARIBIKI_ID ";
+                    text += " ,NEWARIBIKI_GAKU ";
+                    text += " ,NEWARIBIKI_NAME ";
+                    text += " ,HIURIAGE_FLG ";
+                    text += " ,BUMON_KUBUN ";
+                    text += " ,RYOUKIN_MEMO ";
+                    text += " ,CREATE_DATE ";
+                    text += " ,CREATE_STAFF_ID ";
+                    text += " ,UPDATE_DATE ";
+                    text += " ,UPDATE_STAFF_ID ";
+                    text += " ,work_STAFF_ID ";
+                    text += " ,work_STAFF_NAME ";
+                    text += " ,work_POINT ";
+                    text += " ) ";
+                    text += " VALUES ";
+                    text += " ( ";
+                    text = text + "   " + array2[num9, 0];
+                    text = text + " , " + array2[num9, 1];
+                    text = text + " , " + objStr.StrDateTime(array2[num9, 2]);
+                    text = text + " , " + array2[num9, 3];
+                    text = text + " , " + array2[num9, 4];
+                    text = text + " , " + array2[num9, 5];
+                    text = text + " , " + array2[num9, 6];
+                    text = text + " , " + objStr.StrDateTime(array2[num9, 7]);
+                    text = text + " , " + array2[num9, 8];
+                    text = text + " , " + array2[num9, 9];
+                    text = text + " , " + array2[num9, 10];
+                    text = text + " , " + objStr.StrChange(array2[num9, 11]);
+                    text = text + " , " + objStr.StrChange(array2[num9, 12]);
+                    text = text + " , " + objStr.StrChange(array2[num9, 13]);
+                    text = text + " , " + array2[num9, 14];
+                    text = text + " , " + array2[num9, 15];
+                    text = text + " , " + array2[num9, 16];
+                    text = text + " , " + array2[num9, 17];
+                    text = text + " , " + array2[num9, 18];
+                    text = text + " , " + array2[num9, 19];
+                    text = text + " , " + array2[num9, 20];
+                    text = text + " , " + array2[num9, 21];
+                    text = text + " , " + array2[num9, 22];
+                    text = text + " , " + objStr.StrChange(array2[num9, 23]);
+                    text = text + " , " + array2[num9, 24];
+                    text = text + " , " + array2[num9, 25];
+                    text = text + " , " + objStr.StrChange(array2[num9, 26]);
+                    text = text + " , " + array2[num9, 27];
+                    text = text + " , " + array2[num9, 28];
+                    text = text + " , " + objStr.StrChange(array2[num9, 29]);
+                    text = text + " , " + objStr.StrDateTime(array2[num9, 30]);
+                    text = text + " , " + array2[num9, 31];
+                    text = text + " , " + objStr.StrDateTime(array2[num9, 32]);
+                    text = text + " , " + array2[num9, 33];
+                    text = text + " , " + array2[num9, 34];
+                    text = text + " , " + objStr.StrChange(array2[num9, 35]);
+                    text = text + " , " + array2[num9, 36];
+                    text += "  )";
+                    text = text ?? "";
+                    this.GetDB().SQL_Execute(text);
+                }
+            }
+
+            text = "";
+            text += " SELECT  ";
+            text += "  SHOP_ID ";
+            text += " ,TERM_ID ";
+            text += " ,EOD_DATE ";
+            text += " ,EOD_NO ";
+            text += " ,DEN_NO ";
+            text += " ,LINE_NO ";
+            text += " ,KUBUN ";
+            text += " ,POS_DATETIME ";
+            text += " ,DELETE_FLG ";
+            text += " ,KAIKEI_NAME ";
+            text += " ,KAIKEI_TYPE ";
+            text += " ,KAIKEI_ID ";
+            text += " ,KAIKEI_QTY ";
+            text += " ,KAIKEI_AZUKARI ";
+            text += " ,KAIKEI_URIAGE ";
+            text += " ,GENKIN_TURI ";
+            text += " ,SYOHINKEN_TURI ";
+            text += " ,CARD_NUMBER ";
+            text += " ,CARD_NAME ";
+            text += " ,MEMBER_ID ";
+            text += " ,TOKUISAKI_ID ";
+            text += " ,TOKUISAKI_NAME ";
+            text += " ,COUPON_ID ";
+            text += " ,CARD_GAISYA_ID ";
+            text += " ,HIURIAGE_FLG ";
+            text += " ,CREATE_DATE ";
+            text += " ,CREATE_STAFF_ID ";
+            text += " ,UPDATE_DATE ";
+            text += " ,UPDATE_STAFF_ID ";
+            text += " FROM TRAN_POS_KAIKEI ";
+            text += " WHERE ";
+            text = text + "  DEN_NO=" + sDEN;
+            num5 = this.GetDB().SQL_Select(text, array3);
+            if (num5 > 0)
+            {
+                for (int num11 = 0; num11 < num5; num11++)
+                {
+                    // Payment indexes: 24 is HIURIAGE_FLG, and 25 to 28 are the create and update
+                    // fields.
+                    array3[num11, 4] = num.ToString();
+                    array3[num11, 6] = 3.ToString();
+                    array3[num11, 7] = DateTime.Now.ToString();
+                    array3[num11, 8] = "0";
+                    array3[num11, 24] = global.getInt(array3[num11, 24]).ToString();
+                    array3[num11, 25] = DateTime.Now.ToString();
+                    array3[num11, 26] = global.m_sSTAFF_ID;
+                    array3[num11, 27] = DateTime.Now.ToString();
+                    array3[num11, 28] = global.m_sSTAFF_ID;
+                    text = "";
+                    text += " INSERT INTO TRAN_POS_KAIKEI ";
+                    text += " ( ";
+                    text += "  SHOP_ID ";
+                    text += " ,TERM_ID ";
+                    text += " ,EOD_DATE ";
+                    text += " ,EOD_NO ";
+                    text += " ,DEN_NO ";
+                    text += " ,LINE_NO ";
+                    text += " ,KUBUN ";
+                    text += " ,POS_DATETIME ";
+                    text += " ,DELETE_FLG ";
+                    text += " ,KAIKEI_NAME ";
+                    text += " ,KAIKEI_TYPE ";
+                    text += " ,KAIKEI_ID ";
+                    text += " ,KAIKEI_QTY ";
+                    text += " ,KAIKEI_AZUKARI ";
+                    text += " ,KAIKEI_URIAGE ";
+                    text += " ,GENKIN_TURI ";
+                    text += " ,SYOHINKEN_TURI ";
+                    text += " ,CARD_NUMBER ";
+                    text += " ,CARD_NAME ";
+                    text += " ,MEMBER_ID ";
+                    text += " ,TOKUISAKI_ID ";
+                    text += " ,TOKUISAKI_NAME ";
+                    text += " ,COUPON_ID ";
+                    text += " ,CARD_GAISYA_ID ";
+                    text += " ,HIURIAGE_FLG ";
+                    text += " ,CREATE_DATE ";
+                    text += " ,CREATE_STAFF_ID ";
+                    text += " ,UPDATE_DATE ";
+                    text += " ,UPDATE_STAFF_ID ";
+                    text += " ) ";
+                    text += " values ";
+                    text += " ( ";
+                    text = text + "  " + array3[num11, 0];
+                    text = text + " ," + array3[num11, 1];
+                    text = text + " ," + objStr.StrDateTime(array3[num11, 2]);
+                    text = text + " ," + array3[num11, 3];
+                    text = text + " ," + array3[num11, 4];
+                    text = text + " ," + array3[num11, 5];
+                    text = text + " ," + array3[num11, 6];
+                    text = text + " ," + objStr.StrDateTime(array3[num11, 7]);
+                    text = text + " ," + array3[num11, 8];
+                    text = text + " ," + objStr.StrChange(array3[num11, 9]);
+                    text = text + " ," + array3[num11, 10];
+                    text = text + " ," + array3[num11, 11];
+                    text = text + " ," + array3[num11, 12];
+                    text = text + " ," + array3[num11, 13];
+                    text = text + " ," + array3[num11, 14];
+                    text = text + " ," + array3[num11, 15];
+                    text = text + " ," + array3[num11, 16];
+                    text = text + " ," + objStr.StrChange(array3[num11, 17]);
+                    text = text + " ," + objStr.StrChange(array3[num11, 18]);
+                    text = text + " ," + objStr.StrChange(array3[num11, 19]);
+                    text = text + " ," + objStr.StrChange(array3[num11, 20]);
+                    text = text + " ," + objStr.StrChange(array3[num11, 21]);
+                    text = text + " ," + objStr.StrChange(array3[num11, 22]);
+                    text = text + " ," + objStr.StrChange(array3[num11, 23]);
+                    text = text + " ," + array3[num11, 24];
+                    text = text + " ," + objStr.StrDateTime(array3[num11, 25]);
+                    text = text + " ," + array3[num11, 26];
+                    text = text + " ," + objStr.StrDateTime(array3[num11, 27]);
+                    text = text + " ," + array3[num11, 28];
+                    text += " ) ";
+                    this.GetDB().SQL_Execute(text);
+                }
+            }
+
+            text = "";
+            text += " SELECT ";
+            text += "   SHOP_ID ";
+            text += "  ,TERM_ID ";
+            text += "  ,EOD_DATE ";
+            text += "  ,EOD_NO ";
+            text += "  ,DEN_NO ";
+            text += "  ,LINE_NO ";
+            text += "  ,KUBUN ";
+            text += "  ,POS_DATETIME ";
+            text += "  ,DELETE_FLG ";
+            text += "  ,NEWARIBIKI_TYPE ";
+            text += "  ,NEWARIBIKI_ID ";
+            text += "  ,NEWARIBIKI_GAKU ";
+            text += "  ,NEWARIBIKI_LINE_NO ";
+            text += "  ,WARIBIKI_RITSU ";
+            text += "  ,HIURIAGE_FLG ";
+            text += "  ,CREATE_DATE ";
+            text += "  ,CREATE_STAFF_ID ";
+            text += "  ,UPDATE_DATE ";
+            text += "  ,UPDATE_STAFF_ID ";
+            text += " From TRAN_POS_NEWARIBIKI ";
+            text += " WHERE ";
+            text = text + "  DEN_NO=" + sDEN;
+            num6 = this.GetDB().SQL_Select(text, array4);
+            if (num6 > 0)
+            {
+                for (int num13 = 0; num13 < num6; num13++)
+                {
+                    // Rows are read until the first one without a shop id.
+                    if (array4[num13, 0] == null || array4[num13, 0] == "")
+                    {
+                        break;
+                    }
+
+                    array4[num13, 4] = num.ToString();
+                    array4[num13, 6] = 3.ToString();
+                    array4[num13, 7] = DateTime.Now.ToString();
+                    array4[num13, 8] = "0";
+                    array4[num13, 15] = DateTime.Now.ToString();
+                    array4[num13, 16] = global.m_sSTAFF_ID;
+                    array4[num13, 17] = DateTime.Now.ToString();
+                    array4[num13, 18] = global.m_sSTAFF_ID;
+                    text = "";
+                    text += " INSERT INTO TRAN_POS_NEWARIBIKI ";
+                    text += " ( ";
+                    text += "   SHOP_ID ";
+                    text += "  ,TERM_ID ";
+                    text += "  ,EOD_DATE ";
+                    text += "  ,EOD_NO ";
+                    text += "  ,DEN_NO ";
+                    text += "  ,LINE_NO ";
+                    text += "  ,KUBUN ";
+                    text += "  ,POS_DATETIME ";
+                    text += "  ,DELETE_FLG ";
+                    text += "  ,NEWARIBIKI_TYPE ";
+                    text += "  ,NEWARIBIKI_ID ";
+                    text += "  ,NEWARIBIKI_GAKU ";
+                    text += "  ,NEWARIBIKI_LINE_NO ";
+                    text += "  ,WARIBIKI_RITSU ";
+                    text += "  ,HIURIAGE_FLG ";
+                    text += " , CREATE_DATE ";
+                    text += " , CREATE_STAFF_ID ";
+                    text += " , UPDATE_DATE ";
+                    text += " , UPDATE_STAFF_ID ";
+                    text += " ) ";
+                    text += " VALUES ";
+                    text += " ( ";
+                    text = text + "   " + array4[num13, 0];
+                    text = text + " , " + array4[num13, 1];
+                    text = text + " , " + objStr.StrDateTime(array4[num13, 2]);
+                    text = text + " , " + array4[num13, 3];
+                    text = text + " , " + array4[num13, 4];
+                    text = text + " , " + array4[num13, 5];
+                    text = text + " , " + array4[num13, 6];
+                    text = text + " , " + objStr.StrDateTime(array4[num13, 7]);
+                    text = text + " , " + array4[num13, 8];
+                    text = text + " , " + array4[num13, 9];
+                    text = text + " , " + array4[num13, 10];
+                    text = text + " , " + array4[num13, 11];
+                    text = text + " , " + array4[num13, 12];
+                    text = text + " , " + array4[num13, 13];
+                    text = text + " , " + array4[num13, 14];
+                    text = text + " , " + objStr.StrDateTime(array4[num13, 15]);
+                    text = text + " , " + array4[num13, 16];
+                    text = text + " , " + objStr.StrDateTime(array4[num13, 17]);
+                    text = text + " , " + array4[num13, 18];
+                    text += "  )";
+                    text += "  ";
+                    this.GetDB().SQL_Execute(text);
+                }
+            }
+
+            // The new slip number is stored before the original is marked. If marking fails, the
+            // number is still used.
+            this.Set_New_DEN_No_UPDATE();
+            text = "";
+            text += " Update TRAN_POS_ITEM ";
+            text += "  Set ";
+            // Reason codes that are not numeric are written as NULL.
+            text = text + "      LINE_DELETE_ID=" + ToSqlNumber(m_s理由CD);
+            text = text + "     ,LINE_DELETE_RIYU=" + objStr.StrChange(m_s理由名);
+            text += " Where ";
+            // The original is only marked when it belongs to the current business date. A slip
+            // from another date gets its reversing rows but no mark.
+            text = text + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            text = text + "  and DEN_NO  =" + sDEN;
+            text = text ?? "";
+            this.GetDB().SQL_Execute(text);
+            text = "";
+            text += " Update TRAN_POS_TTL ";
+            text += "  Set ";
+            text += "      REGMINUS_FLG=1";
+            text = text + "     ,LINE_DELETE_ID=" + ToSqlNumber(m_s理由CD);
+            text = text + "     ,LINE_DELETE_RIYU=" + objStr.StrChange(m_s理由名);
+            text += " Where ";
+            text = text + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            text = text + "  and DEN_NO  =" + sDEN;
+            text = text ?? "";
+            // Only the header update is checked. A failure returns -1 even though the reversing
+            // rows were already inserted.
+            if (!this.GetDB().SQL_Execute(text))
+            {
+                m_sMSG = "元伝票の更新に失敗しました。元伝票No=" + m_sDEN_No + "\tレジマイナス伝票No=" + num;
+                num = -1;
+                global.Set_Log("clsRegi", MethodBase.GetCurrentMethod().Name, " -->> Show_ErrorMessage:" + m_sMSG);
+            }
+        }
+
+        return num;
+    }
+
+    /// <summary>
+    /// Issues a receipt copy. It copies the header, items and payments under a new slip number with
+    /// KUBUN 20 and MOTO_DEN_No set to the original, then sets RYOSYUSYO_FLG on the original. It
+    /// returns the new number or -1. Discount rows are not copied.
+    /// </summary>
+    public int Set_領収書発行処理_proc(string m_sDEN_No, ref string m_sMSG)
+    {
+        int num;
+        string text;
+        string[,] array;
+        string[,] array2;
+        string[,] array3;
+        clsStr objStr;
+        int num4;
+        int num5;
+        string sDEN;
+        num = this.Set_New_DEN_No();
+        objStr = new clsStr();
+        text = "";
+        array = new string[99, 40];
+        array2 = new string[99, 40];
+        array3 = new string[99, 40];
+        num4 = 0;
+        num5 = 0;
+        sDEN = ToSqlNumber(m_sDEN_No);
+        text = "";
+        text += "  SELECT  ";
+        text += "    SHOP_ID ";
+        text += "   ,TERM_ID ";
+        text += "   ,EOD_DATE ";
+        text += "   ,EOD_NO ";
+        text += "   ,DEN_NO ";
+        text += "   ,KUBUN ";
+        text += "   ,POS_DATETIME ";
+        text += "   ,DELETE_FLG ";
+        text += "   ,MOTO_DEN_No ";
+        text += "   ,PARK_TICKET_NO ";
+        text += "   ,PARK_TOKUISAKI_CODE ";
+        text += "   ,PARK_TOKUISAKI_NAME ";
+        text += "   ,PARK_KUBUN ";
+        text += "   ,MAIN_STAFF_ID ";
+        text += "   ,PARK_MAIN_STAFF_NAME ";
+        text += "   ,Item_GyouSu ";
+        text += "   ,Goukei_Kingaku_Komi ";
+        text += "   ,Goukei_Kingaku_Nuki ";
+        text += "   ,Goukei_Kingaku_Zei ";
+        text += "   ,Newaribiki_Gaku ";
+        text += "   ,AZUKARI_Gaku ";
+        text += "   ,TURI ";
+        text += "   ,SYOHINKEN_TURI ";
+        text += "   ,PREPAID_ID ";
+        // 'DUMMY' keeps a placeholder at index 24, so the create and update fields sit at 25 to
+        // 28. The placeholder is not inserted.
+        text += "   ,'DUMMY' ";
+        text += "   ,CREATE_DATE ";
+        text += "   ,CREATE_STAFF_ID ";
+        text += "   ,UPDATE_DATE ";
+        text += "   ,UPDATE_STAFF_ID ";
+        text += "  FROM TRAN_POS_TTL ";
+        text += "  WHERE  ";
+        text = text + "    DEN_NO=" + sDEN;
+        if (this.GetDB().SQL_Select(text, array) <= 0)
+        {
+            m_sMSG = "対象データが見つかりません。";
+            num = -1;
+        }
+        else
+        {
+            // This SELECT puts DELETE_FLG, MOTO_DEN_No and POS_DATETIME at 6, 7 and 8, matching
+            // the insert column order below.
+            array[0, 4] = num.ToString();
+            array[0, 5] = 20.ToString();
+            array[0, 6] = "0";
+            array[0, 7] = sDEN;
+            array[0, 8] = DateTime.Now.ToString();
+            array[0, 25] = DateTime.Now.ToString();
+            array[0, 26] = global.m_sSTAFF_ID;
+            array[0, 27] = DateTime.Now.ToString();
+            array[0, 28] = global.m_sSTAFF_ID;
+            text = "";
+            text += " INSERT INTO TRAN_POS_TTL  ";
+            text += " ( ";
+            text += "   SHOP_ID ";
+            text += " , TERM_ID ";
+            text += " , EOD_DATE ";
+            text += " , EOD_NO ";
+            text += " , DEN_NO ";
+            text += " , KUBUN ";
+            text += " , DELETE_FLG ";
+            text += " , MOTO_DEN_No ";
+            text += " , POS_DATETIME ";
+            text += " , PARK_TICKET_NO ";
+            text += " , PARK_TOKUISAKI_CODE ";
+            text += " , PARK_TOKUISAKI_NAME ";
+            text += " , PARK_KUBUN ";
+            text += " , MAIN_STAFF_ID ";
+            text += " , PARK_MAIN_STAFF_NAME ";
+            text += " , Item_GyouSu ";
+            text += " , Goukei_Kingaku_Komi ";
+            text += " , Goukei_Kingaku_Nuki ";
+            text += " , Goukei_Kingaku_Zei ";
+            text += " , Newaribiki_Gaku ";
+            text += " , AZUKARI_Gaku ";
+            text += " , TURI ";
+            text += " , SYOHINKEN_TURI ";
+            text += " , PREPAID_ID ";
+            text += " , CREATE_DATE ";
+            text += " , CREATE_STAFF_ID ";
+            text += " , UPDATE_DATE ";
+            text += " , UPDATE_STAFF_ID ";
+            text += " ) ";
+            text += " Values ";
+            text += " ( ";
+            text = text + "   " + array[0, 0];
+            text = text + " , " + array[0, 1];
+            text = text + " , " + objStr.StrDateTime(array[0, 2]);
+            text = text + " , " + array[0, 3];
+            text = text + " , " + array[0, 4];
+            text = text + " , " + array[0, 5];
+            text = text + " , " + array[0, 6];
+            text = text + " , " + array[0, 7];
+            text = text + " , " + objStr.StrDateTime(array[0, 8]);
+            text = text + " , " + array[0, 9];
+            text = text + " , " + array[0, 10];
+            text = text + " , " + objStr.StrChange(array[0, 11]);
+            text = text + " , " + array[0, 12];
+            text = text + " , " + objStr.StrChange(array[0, 13]);
+            text = text + " , " + objStr.StrChange(array[0, 14]);
+            text = text + " , " + array[0, 15];
+            text = text + " , " + array[0, 16];
+            text = text + " , " + array[0, 17];
+            text = text + " , " + array[0, 18];
+            text = text + " , " + array[0, 19];
+            text = text + " , " + array[0, 20];
+            text = text + " , " + array[0, 21];
+            text = text + " , " + array[0, 22];
+            text = text + " , " + objStr.StrChange(array[0, 23]);
+            text = text + " , " + objStr.StrDateTime(array[0, 25]);
+            text = text + " , " + objStr.StrChange(array[0, 26]);
+            text = text + " , " + objStr.StrDateTime(array[0, 27]);
+            text = text + " , " + objStr.StrChange(array[0, 28]);
+            text += "  )";
+            text += "  ";
+            this.GetDB().SQL_Execute(text);
+            text = "";
+            text += "  SELECT  ";
+            text += "    SHOP_ID ";
+            text += "   ,TERM_ID ";
+            text += "   ,EOD_DATE ";
+            text += "   ,EOD_NO ";
+            text += "   ,DEN_NO ";
+            text += "   ,LINE_No ";
+            text += "   ,KUBUN ";
+            text += "   ,POS_DATETIME ";
+            text += "   ,Line_Delete_Flg ";
+            text += "   ,DELETE_FLG ";
+            text += "   ,PLU_CODE ";
+            text += "   ,PLU_NAME ";
+            text += "   ,Suryo ";
+            text += "   ,Tanka_Komi ";
+            text += "   ,Tanka_nuki ";
+            text += "   ,Tanka_Zei ";
+            text += "   ,Kingaku_Komi ";
+            text += "   ,Kingaku_nuki ";
+            text += "   ,Kingaku_Zei ";
+            text += "   ,PARK_TICKET_NO ";
+            text += "   ,RYOUKIN_CODE ";
+            text += "   ,RYOUKIN_NAME ";
+            text += "   ,LINE_DELETE_ID ";
+            text += "   ,LINE_DELETE_RIYU ";
+            text += "   ,NEWARIBIKI_GAKU ";
+            text += "   ,CREATE_DATE ";
+            text += "   ,CREATE_STAFF_ID ";
+            text += "   ,UPDATE_DATE ";
+            text += "   ,UPDATE_STAFF_ID ";
+            text += " FROM TRAN_POS_ITEM ";
+            text += " WHERE  ";
+            text = text + "  DEN_NO=" + sDEN;
+            text = text ?? "";
+            num4 = this.GetDB().SQL_Select(text, array2);
+            if (num4 > 0)
+            {
+                for (int num8 = 0; num8 < num4; num8++)
+                {
+                    // Item indexes here: 4 DEN_NO, 6 KUBUN, 7 POS_DATETIME, 9 DELETE_FLG, 24
+                    // NEWARIBIKI_GAKU, and 25 to 28 the create and update fields.
+                    array2[num8, 4] = num.ToString();
+                    array2[num8, 6] = 20.ToString();
+                    array2[num8, 7] = DateTime.Now.ToString();
+                    array2[num8, 9] = "0";
+                    array2[num8, 24] = global.getInt(array2[num8, 24]).ToString();
+                    array2[num8, 25] = DateTime.Now.ToString();
+                    array2[num8, 26] = global.m_sSTAFF_ID;
+                    array2[num8, 27] = DateTime.Now.ToString();
+                    array2[num8, 28] = global.m_sSTAFF_ID;
+                    text = "";
+                    text += " INSERT INTO TRAN_POS_ITEM  ";
+                    text += " ( ";
+                    text += "   SHOP_ID ";
+                    text += " , TERM_ID ";
+                    text += " , EOD_DATE ";
+                    text += " , EOD_NO ";
+                    text += " , DEN_NO ";
+                    text += " , LINE_No ";
+                    text += " , KUBUN ";
+                    text += " , POS_DATETIME ";
+                    text += " , Line_Delete_Flg ";
+                    text += " , DELETE_FLG ";
+                    text += " , PLU_CODE ";
+                    text += " , PLU_NAME ";
+                    text += " , Suryo ";
+                    text += " , Tanka_Komi ";
+                    text += " , Tanka_nuki ";
+                    text += " , Tanka_Zei ";
+                    text += " , Kingaku_Komi ";
+                    text += " , Kingaku_nuki ";
+                    text += " , Kingaku_Zei ";
+                    text += " , PARK_TICKET_NO ";
+                    text += " , RYOUKIN_CODE ";
+                    text += " , RYOUKIN_NAME  ";
+                    text += " , LINE_DELETE_ID ";
+                    text += " , LINE_DELETE_RIYU ";
+                    text += " , NEWARIBIKI_GAKU ";
+                    text += " , CREATE_DATE ";
+                    text += " , CREATE_STAFF_ID ";
+                    text += " , UPDATE_DATE ";
+                    text += " , UPDATE_STAFF_ID ";
+                    text += " ) ";
+                    text += " VALUES ";
+                    text += " ( ";
+                    text = text + "   " + array2[num8, 0];
+                    text = text + " , " + array2[num8, 1];
+                    text = text + " , " + objStr.StrDateTime(array2[num8, 2]);
+                    text = text + " , " + array2[num8, 3];
+                    text = text + " , " + array2[num8, 4];
+                    text = text + " , " + array2[num8, 5];
+                    text = text + " , " + array2[num8, 6];
+                    text = text + " , " + objStr.StrDateTime(array2[num8, 7]);
+                    text = text + " , " + array2[num8, 8];
+                    text = text + " , " + array2[num8, 9];
+                    text = text + " , " + objStr.StrChange(array2[num8, 10]);
+                    text = text + " , " + objStr.StrChange(array2[num8, 11]);
+                    text = text + " , " + array2[num8, 12];
+                    text = text + " , " + array2[num8, 13];
+                    text = text + " , " + array2[num8, 14];
+                    text = text + " , " + array2[num8, 15];
+                    text = text + " , " + array2[num8, 16];
+                    text = text + " , " + array2[num8, 17];
+                    text = text + " , " + array2[num8, 18];
+                    text = text + " , " + array2[num8, 19];
+                    text = text + " , " + array2[num8, 20];
+                    text = text + " , " + objStr.StrChange(array2[num8, 21]);
+                    text = text + " , " + objStr.StrChange(array2[num8, 22]);
+                    text = text + " , " + objStr.StrChange(array2[num8, 23]);
+                    text = text + " , " + array2[num8, 24];
+                    text = text + " , " + objStr.StrDateTime(array2[num8, 25]);
+                    text = text + " , " + objStr.StrChange(array2[num8, 26]);
+                    text = text + " , " + objStr.StrDateTime(array2[num8, 27]);
+                    text = text + " , " + objStr.StrChange(array2[num8, 28]);
+                    text += "  )";
+                    text = text ?? "";
+                    this.GetDB().SQL_Execute(text);
+                }
+            }
+
+            text = "";
+            text += " SELECT  ";
+            text += "   SHOP_ID ";
+            text += "  ,TERM_ID ";
+            text += "  ,EOD_DATE ";
+            text += "  ,EOD_NO ";
+            text += "  ,DEN_NO ";
+            text += "  ,LINE_No ";
+            text += "  ,KUBUN ";
+            text += "  ,POS_DATETIME ";
+            text += "  ,DELETE_FLG ";
+            text += "  ,KAIKEI_NAME ";
+            text += "  ,KAIKEI_TYPE ";
+            text += "  ,KAIKEI_ID ";
+            text += "  ,KAIKEI_QTY ";
+            text += "  ,KAIKEI_AZUKARI ";
+            text += "  ,KAIKEI_URIAGE ";
+            text += "  ,GENKIN_TURI ";
+            text += "  ,SYOHINKEN_TURI ";
+            text += "  ,CARD_NUMBER ";
+            text += "  ,CARD_NAME ";
+            text += "  ,TOKUISAKI_CODE ";
+            text += "  ,TOKUISAKI_NAME ";
+            text += "  ,COUPON_CODE ";
+            text += "  ,CARD_GAISYA_CODE ";
+            text += "  ,CREATE_DATE ";
+            text += "  ,CREATE_STAFF_ID ";
+            text += "  ,UPDATE_DATE ";
+            text += "  ,UPDATE_STAFF_ID ";
+            text += " FROM TRAN_POS_KAIKEI ";
+            text += " WHERE ";
+            text = text + "  DEN_NO=" + sDEN;
+            num5 = this.GetDB().SQL_Select(text, array3);
+            if (num5 > 0)
+            {
+                for (int num10 = 0; num10 < num5; num10++)
+                {
+                    // Payment indexes here end at 22 (CARD_GAISYA_CODE), so the create and update
+                    // fields are 23 to 26.
+                    array3[num10, 4] = num.ToString();
+                    array3[num10, 6] = 20.ToString();
+                    array3[num10, 7] = DateTime.Now.ToString();
+                    array3[num10, 8] = "0";
+                    array3[num10, 23] = DateTime.Now.ToString();
+                    array3[num10, 24] = global.m_sSTAFF_ID;
+                    array3[num10, 25] = DateTime.Now.ToString();
+                    array3[num10, 26] = global.m_sSTAFF_ID;
+                    text = "";
+                    text += " INSERT INTO TRAN_POS_KAIKEI ";
+                    text += " \t( ";
+                    text += " \t  SHOP_ID ";
+                    text += " \t, TERM_ID ";
+                    text += " \t, EOD_DATE ";
+                    text += " \t, EOD_NO ";
+                    text += " \t, DEN_NO ";
+                    text += " \t, LINE_No ";
+                    text += " \t, KUBUN ";
+                    text += " \t, POS_DATETIME ";
+                    text += " \t, DELETE_FLG ";
+                    text += " \t, KAIKEI_NAME ";
+                    text += " \t, KAIKEI_TYPE ";
+                    text += " \t, KAIKEI_ID ";
+                    text += " \t, KAIKEI_QTY ";
+                    text += " \t, KAIKEI_AZUKARI ";
+                    text += " \t, KAIKEI_URIAGE ";
+                    text += " \t, GENKIN_TURI ";
+                    text += " \t, SYOHINKEN_TURI ";
+                    text += " \t, CARD_NUMBER ";
+                    text += " \t, CARD_NAME ";
+                    text += " \t, TOKUISAKI_CODE ";
+                    text += " \t, TOKUISAKI_NAME ";
+                    text += " \t, COUPON_CODE ";
+                    text += " \t, CARD_GAISYA_CODE ";
+                    text += " \t, CREATE_DATE ";
+                    text += " \t, CREATE_STAFF_ID ";
+                    text += " \t, UPDATE_DATE ";
+                    text += " \t, UPDATE_STAFF_ID  ";
+                    text += " ) ";
+                    text += " values ";
+                    text += " ( ";
+                    text = text + "  " + array3[num10, 0];
+                    text = text + " ," + array3[num10, 1];
+                    text = text + " ," + objStr.StrDateTime(array3[num10, 2]);
+                    text = text + " ," + array3[num10, 3];
+                    text = text + " ," + array3[num10, 4];
+                    text = text + " ," + array3[num10, 5];
+                    text = text + " ," + array3[num10, 6];
+                    text = text + " ," + objStr.StrDateTime(array3[num10, 7]);
+                    text = text + " ," + array3[num10, 8];
+                    text = text + " ," + objStr.StrChange(array3[num10, 9]);
+                    text = text + " ," + array3[num10, 10];
+                    text = text + " ," + array3[num10, 11];
+                    text = text + " ," + array3[num10, 12];
+                    text = text + " ," + array3[num10, 13];
+                    text = text + " ," + array3[num10, 14];
+                    text = text + " ," + array3[num10, 15];
+                    text = text + " ," + array3[num10, 16];
+                    text = text + " ," + objStr.StrChange(array3[num10, 17]);
+                    text = text + " ," + objStr.StrChange(array3[num10, 18]);
+                    text = text + " ," + objStr.StrChange(array3[num10, 19]);
+                    text = text + " ," + objStr.StrChange(array3[num10, 20]);
+                    text = text + " ," + objStr.StrChange(array3[num10, 21]);
+                    text = text + " ," + objStr.StrChange(array3[num10, 22]);
+                    text = text + " ," + objStr.StrDateTime(array3[num10, 23]);
+                    text = text + " ," + objStr.StrChange(array3[num10, 24]);
+                    text = text + " ," + objStr.StrDateTime(array3[num10, 25]);
+                    text = text + " ," + objStr.StrChange(array3[num10, 26]);
+                    text += " \t) ";
+                    this.GetDB().SQL_Execute(text);
+                }
+            }
+
+            this.Set_New_DEN_No_UPDATE();
+            text = "";
+            text += " Update TRAN_POS_TTL ";
+            text += "  Set RYOSYUSYO_FLG=1";
+            text += " Where ";
+            // Unlike the void, this update is not limited to the current business date.
+            text = text + "  DEN_NO=" + sDEN;
+            text = text ?? "";
+            if (!this.GetDB().SQL_Execute(text))
+            {
+                m_sMSG = "元伝票の更新に失敗しました。元伝票No=" + m_sDEN_No + "\t領収書伝票No=" + num.ToString();
+                num = -1;
+                global.Set_Log("clsRegi", MethodBase.GetCurrentMethod().Name, " -->> Show_ErrorMessage:" + m_sMSG);
+            }
+        }
+
+        return num;
+    }
+
+    /// <summary>
+    /// Writes the current slip as a tab-separated file when real-time export is on ("1"). Lines are
+    /// H0 for the version, H1 for the header, H2 for payments, H3 for discounts, H4 for items and
+    /// H5 for journal lines. Any error is logged and not rethrown.
+    /// </summary>
+    public void Put_Tran()
+    {
+        try
+        {
+            if (global.m_sRealTRAN_FLG != "1")
+            {
+                return;
+            }
+
+            if (!Directory.Exists(global.m_sRealTRAN_DIR))
+            {
+                Directory.CreateDirectory(global.m_sRealTRAN_DIR);
+            }
+
+            string text;
+            int num;
+            string text2;
+            string[,] array;
+            clsStr objStr;
+            string text3;
+            string text4;
+            string text5;
+            text = "";
+            text = text + "H0\t" + global.m_sAppFileVer + Environment.NewLine;
+            num = 0;
+            text2 = "";
+            // One buffer is reused for every query. Rows past the current result may still hold
+            // data from the previous query, but only rows below the returned count are written.
+            array = new string[99, 99];
+            objStr = new clsStr();
+            text3 = "";
+            text2 = "";
+            text2 += " SELECT ";
+            text2 += "  SHOP_ID ";
+            text2 += " ,HIURIAGE_FLG ";
+            text2 += " ,TERM_ID ";
+            text2 += " ,EOD_DATE ";
+            text2 += " ,EOD_NO ";
+            text2 += " ,DEN_NO ";
+            text2 += " ,KUBUN ";
+            text2 += " ,POS_DATETIME ";
+            text2 += " ,DELETE_FLG ";
+            text2 += " ,MOTO_DEN_NO ";
+            text2 += " ,PARK_TICKET_NO ";
+            text2 += " ,PARK_TOKUISAKI_CODE ";
+            text2 += " ,PARK_TOKUISAKI_NAME ";
+            text2 += " ,PARK_KUBUN ";
+            text2 += " ,MAIN_STAFF_ID ";
+            text2 += " ,PARK_MAIN_STAFF_NAME ";
+            text2 += " ,ITEM_GYOUSU ";
+            text2 += " ,GOUKEI_KINGAKU_KOMI ";
+            text2 += " ,GOUKEI_KINGAKU_NUKI ";
+            text2 += " ,GOUKEI_KINGAKU_ZEI ";
+            text2 += " ,NEWARIBIKI_GAKU ";
+            text2 += " ,AZUKARI_GAKU ";
+            text2 += " ,TURI ";
+            text2 += " ,SYOHINKEN_TURI ";
+            text2 += " ,PREPAID_ID ";
+            // 'DUMMY' holds a fixed column position so the header keeps 34 fields.
+            text2 += " ,'DUMMY' ";
+            text2 += " ,REGMINUS_FLG ";
+            text2 += " ,RYOSYUSYO_FLG ";
+            text2 += " ,LINE_DELETE_ID ";
+            text2 += " ,LINE_DELETE_RIYU ";
+            text2 += " ,CREATE_DATE ";
+            text2 += " ,CREATE_STAFF_ID ";
+            text2 += " ,UPDATE_DATE ";
+            text2 += " ,UPDATE_STAFF_ID";
+            text2 += " From  TRAN_POS_TTL  ";
+            text2 += " Where ";
+            text2 = text2 + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            text2 = text2 + " and  DEN_No  =" + this.m_iDEN_No.ToString();
+            num = this.GetDB().SQL_Select(text2, array);
+            // If no header row is found, this line carries only empty fields.
+            for (int i = 0; i < 34; i++)
+            {
+                text3 = text3 + array[0, i] + "\t";
+            }
+
+            // Trim drops the trailing tab, along with any trailing whitespace in the last value.
+            text = text + "H1\t" + text3.Trim();
+            text += Environment.NewLine;
+            text2 = "";
+            text2 += " SELECT ";
+            text2 += "  SHOP_ID ";
+            text2 += " ,TERM_ID ";
+            text2 += " ,EOD_DATE ";
+            text2 += " ,EOD_NO ";
+            text2 += " ,DEN_NO ";
+            text2 += " ,LINE_NO ";
+            text2 += " ,KUBUN ";
+            text2 += " ,POS_DATETIME ";
+            text2 += " ,DELETE_FLG ";
+            text2 += " ,KAIKEI_NAME ";
+            text2 += " ,KAIKEI_TYPE ";
+            text2 += " ,KAIKEI_ID ";
+            text2 += " ,KAIKEI_QTY ";
+            text2 += " ,KAIKEI_AZUKARI ";
+            text2 += " ,KAIKEI_URIAGE ";
+            text2 += " ,GENKIN_TURI ";
+            text2 += " ,SYOHINKEN_TURI ";
+            text2 += " ,CARD_NUMBER ";
+            text2 += " ,CARD_NAME ";
+            text2 += " ,MEMBER_ID ";
+            text2 += " ,TOKUISAKI_CODE ";
+            text2 += " ,TOKUISAKI_NAME ";
+            text2 += " ,COUPON_CODE ";
+            text2 += " ,CARD_GAISYA_CODE ";
+            text2 += " ,HIURIAGE_FLG ";
+            text2 += " ,CREATE_DATE ";
+            text2 += " ,CREATE_STAFF_ID ";
+            text2 += " ,UPDATE_DATE ";
+            text2 += " ,UPDATE_STAFF_ID ";
+            text2 += " From TRAN_POS_KAIKEI ";
+            text2 += " Where ";
+            text2 = text2 + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            text2 = text2 + " and  DEN_No  =" + this.m_iDEN_No.ToString();
+            num = this.GetDB().SQL_Select(text2, array);
+            text3 = "";
+            for (int j = 0; j < num; j++)
+            {
+                string text6 = "";
+                text6 += "H2\t";
+                for (int k = 0; k < 29; k++)
+                {
+                    text6 = text6 + array[j, k] + "\t";
+                }
+
+                text3 = text3 + text6.Trim() + Environment.NewLine;
+            }
+
+            text += text3.Trim();
+            text += Environment.NewLine;
+            text2 = "";
+            text2 += " SELECT ";
+            text2 += "  SHOP_ID ";
+            text2 += " ,TERM_ID ";
+            text2 += " ,EOD_DATE ";
+            text2 += " ,EOD_NO ";
+            text2 += " ,DEN_NO ";
+            text2 += " ,LINE_NO ";
+            text2 += " ,KUBUN ";
+            text2 += " ,POS_DATETIME ";
+            text2 += " ,DELETE_FLG ";
+            text2 += " ,NEWARIBIKI_TYPE ";
+            text2 += " ,NEWARIBIKI_ID ";
+            text2 += " ,NEWARIBIKI_GAKU ";
+            text2 += " ,NEWARIBIKI_LINE_NO ";
+            text2 += " ,NEWARIBIKI_NAME ";
+            text2 += " ,WARIBIKI_RITSU ";
+            text2 += " ,HIURIAGE_FLG ";
+            text2 += " ,CREATE_DATE ";
+            text2 += " ,CREATE_STAFF_ID ";
+            text2 += " ,UPDATE_DATE ";
+            text2 += " ,UPDATE_STAFF_ID ";
+            text2 += " From TRAN_POS_NEWARIBIKI ";
+            text2 += " Where ";
+            text2 = text2 + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            text2 = text2 + " and  DEN_No  =" + this.m_iDEN_No.ToString();
+            num = this.GetDB().SQL_Select(text2, array);
+            text3 = "";
+            for (int l = 0; l < num; l++)
+            {
+                string text7 = "";
+                text7 += "H3\t";
+                for (int m = 0; m < 20; m++)
+                {
+                    text7 = text7 + array[l, m] + "\t";
+                }
+
+                text3 = text3 + text7.Trim() + Environment.NewLine;
+            }
+
+            text += text3.Trim();
+            text += Environment.NewLine;
+            text2 = "";
+            text2 += " SELECT ";
+            text2 += "  SHOP_ID ";
+            text2 += " ,TERM_ID ";
+            text2 += " ,EOD_DATE ";
+            text2 += " ,EOD_NO ";
+            text2 += " ,DEN_NO ";
+            text2 += " ,LINE_NO ";
+            text2 += " ,KUBUN ";
+            text2 += " ,POS_DATETIME ";
+            text2 += " ,LINE_DELETE_FLG ";
+            text2 += " ,DELETE_FLG ";
+            text2 += " ,BUMON_ID ";
+            text2 += " ,PLU_CODE ";
+            text2 += " ,PLU_NAME ";
+            text2 += " ,SURYO ";
+            text2 += " ,TANKA_KOMI ";
+            text2 += " ,TANKA_NUKI ";
+            text2 += " ,TANKA_ZEI ";
+            text2 += " ,KINGAKU_KOMI ";
+            text2 += " ,KINGAKU_NUKI ";
+            text2 += " ,KINGAKU_ZEI ";
+            text2 += " ,PARK_TICKET_NO ";
+            text2 += " ,RYOUKIN_CODE ";
+            text2 += " ,RYOUKIN_NAME ";
+            text2 += " ,PARTS_NO ";
+            text2 += " ,LINE_DELETE_ID ";
+            text2 += " ,LINE_DELETE_RIYU ";
+            text2 += " ,NEWARIBIKI_ID ";
+            text2 += " ,NEWARIBIKI_GAKU ";
+            text2 += " ,NEWARIBIKI_NAME ";
+            text2 += " ,HIURIAGE_FLG ";
+            text2 += " ,BUMON_KUBUN ";
+            text2 += " ,RYOUKIN_MEMO ";
+            text2 += " ,CREATE_DATE ";
+            text2 += " ,CREATE_STAFF_ID ";
+            text2 += " ,UPDATE_DATE ";
+            text2 += " ,UPDATE_STAFF_ID ";
+            text2 += " From TRAN_POS_ITEM  ";
+            text2 += " Where ";
+            text2 = text2 + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            text2 = text2 + " and  DEN_No  =" + this.m_iDEN_No.ToString();
+            num = this.GetDB().SQL_Select(text2, array);
+            text3 = "";
+            for (int n = 0; n < num; n++)
+            {
+                string text8 = "";
+                text8 += "H4\t";
+                for (int num14 = 0; num14 < 36; num14++)
+                {
+                    text8 = text8 + array[n, num14] + "\t";
+                }
+
+                text3 = text3 + text8.Trim() + Environment.NewLine;
+            }
+
+            text += text3.Trim();
+            text += Environment.NewLine;
+            text2 = "";
+            text2 += " SELECT ";
+            text2 += "   SHOP_ID ";
+            text2 += "  ,TERM_ID ";
+            text2 += "  ,EOD_DATE ";
+            text2 += "  ,EOD_NO ";
+            text2 += "  ,DEN_NO ";
+            text2 += "  ,LINE_NO ";
+            text2 += "  ,POS_DATETIME ";
+            text2 += "  ,POS_TIME ";
+            text2 += "  ,KUBUN ";
+            text2 += "  ,LINE_STRING ";
+            text2 += "  ,CREATE_DATE ";
+            text2 += " From TRAN_POS_E_JNL ";
+            text2 += " Where ";
+            text2 = text2 + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            text2 = text2 + "  and DEN_No  =" + this.m_iDEN_No.ToString();
+            text2 += " Order by ";
+            text2 += "     DEN_NO ";
+            text2 += "    ,LINE_NO ";
+            num = this.GetDB().SQL_Select(text2, array);
+            text3 = "";
+            for (int num17 = 0; num17 < num; num17++)
+            {
+                string text9 = "";
+                text9 += "H5\t";
+                for (int num19 = 0; num19 < 11; num19++)
+                {
+                    text9 = text9 + array[num17, num19] + "\t";
+                }
+
+                text3 = text3 + text9.Trim() + Environment.NewLine;
+            }
+
+            text += text3.Trim();
+            text += Environment.NewLine;
+            // The file is written under a temporary name and then copied to its final name, so the
+            // final file appears only once it is complete. The temporary file is removed before
+            // and after.
+            text4 = global.m_sRealTRAN_DIR + "~#temp#~TRAN_DATA.dat";
+            // The name pattern is TRAN_<shop 4 digits>_<terminal 2 digits>_<yyyyMMdd>_<slip 6
+            // digits>.dat. Shop 12, terminal 3 and slip 45 give
+            // TRAN_0012_03_<yyyyMMdd>_000045.dat. The business date must parse as a date.
+            text5 = string.Concat(new string[]
+            {
+                global.m_sRealTRAN_DIR,
+                "TRAN_",
+                global.m_iShopCode.ToString("0000"),
+                "_",
+                global.m_iTermCode.ToString("00"),
+                "_",
+                Convert.ToDateTime(global.m_sEOD_DATE).ToString("yyyyMMdd"),
+                "_",
+                this.m_iDEN_No.ToString("000000"),
+                ".dat"
+            });
+            if (File.Exists(text4))
+            {
+                File.Delete(text4);
+            }
+
+            StreamWriter streamWriter = new StreamWriter(text4, false);
+            streamWriter.Write(text);
+            streamWriter.Close();
+            File.Copy(text4, text5, true);
+            File.Delete(text4);
+        }
+        catch (Exception ex)
+        {
+            global.Set_Log("clsRegi", MethodBase.GetCurrentMethod().Name, ex.Message);
+        }
+    }
+
+    /// <summary>
+    /// Slip header. The ZEI_ fields, P_CARD2 and the temp_ names are not set by this class.
+    /// </summary>
+    public struct m_obj合計
+    {
+        public int SHOP_ID { get; set; }
+        public int TERM_NO { get; set; }
+        public string EOD_DATE { get; set; }
+        public int EOD_NO { get; set; }
+        public int DEN_NO { get; set; }
+        public int KUBUN { get; set; }
+        public string POS_DATETIME { get; set; }
+        public int DELETE_FLG { get; set; }
+        public int MOTO_DEN_NO { get; set; }
+        public int YOYAKU_ID { get; set; }
+        public int USER_ID { get; set; }
+        public string USER_NAME { get; set; }
+        public int USER_SHOP_ID { get; set; }
+        public int MAIN_STAFF_ID { get; set; }
+        public string MAIN_STAFF_NAME { get; set; }
+        public int STAFF_NOMINATION_FLG { get; set; }
+        public int Item_GyouSu { get; set; }
+        public decimal Goukei_Kingaku_Komi { get; set; }
+        public decimal Goukei_Kingaku_Nuki { get; set; }
+        public decimal Goukei_Kingaku_Zei { get; set; }
+        public decimal Newaribiki_Gaku { get; set; }
+        public decimal AZUKARI_Gaku { get; set; }
+        public decimal TURI { get; set; }
+        public decimal SYOHINKEN_TURI { get; set; }
+        public string P_CARD1 { get; set; }
+        public string P_CARD2 { get; set; }
+        public int HIURIAGE_FLG { get; set; }
+        public string LINE_DELETE_ID { get; set; }
+        public string LINE_DELETE_RIYU { get; set; }
+        public string CREATE_DATE { get; set; }
+        public string CREATE_STAFF { get; set; }
+        public string UPDATE_DATE { get; set; }
+        public string UPDATE_STAFF { get; set; }
+        public int NEW_FACE_FLG { get; set; }
+        public string temp_CREATE_STAFF_NAME { get; set; }
+        public string temp_UPDATE_STAFF_NAME { get; set; }
+        public decimal ZEI_TAISYO_GAKU1 { get; set; }
+        public decimal ZEI_TAISYO_GAKU2 { get; set; }
+        public decimal ZEI_TAISYO_GAKU3 { get; set; }
+        public decimal ZEI_TAISYO_GAKU4 { get; set; }
+        public decimal ZEI_TAISYO_GAKU5 { get; set; }
+        public decimal ZEI_GAKU1 { get; set; }
+        public decimal ZEI_GAKU2 { get; set; }
+        public decimal ZEI_GAKU3 { get; set; }
+        public decimal ZEI_GAKU4 { get; set; }
+        public decimal ZEI_GAKU5 { get; set; }
+    }
+
+    /// <summary>
+    /// One item line. Amounts are in currency units, with Komi for tax-inclusive, Nuki for
+    /// tax-exclusive and Zei for tax.
+    /// </summary>
+    public struct m_obj明細
+    {
+        public int SHOP_ID { get; set; }
+        public int TERM_NO { get; set; }
+        public string EOD_DATE { get; set; }
+        public int EOD_NO { get; set; }
+        public int DEN_NO { get; set; }
+        public int LINE_NO { get; set; }
+        public int KUBUN { get; set; }
+        public string POS_DATETIME { get; set; }
+        public int LINE_DELETE_FLG { get; set; }
+        public int DELETE_FLG { get; set; }
+        public int BUMON_ID { get; set; }
+        public string PLU_CODE { get; set; }
+        public string PLU_NAME { get; set; }
+        public int Suryo { get; set; }
+        public decimal Tanka_Komi { get; set; }
+        public decimal Tanka_Nuki { get; set; }
+        public decimal Tanka_Zei { get; set; }
+        public decimal Kingaku_Komi { get; set; }
+        public decimal Kingaku_Nuki { get; set; }
+        public decimal Kingaku_Zei { get; set; }
+        public int USER_ID { get; set; }
+        public int work_STAFF_ID { get; set; }
+        public string work_STAFF_NAME { get; set; }
+        public int work_STAFF_POINT { get; set; }
+        public int HIURIAGE_FLG { get; set; }
+        public int BUMON_KUBUN { get; set; }
+        public int NEWARIBIKI_ID { get; set; }
+        public decimal NEWARIBIKI_GAKU { get; set; }
+        public string NEWARIBIKI_NAME { get; set; }
+        public string LINE_DELETE_ID { get; set; }
+        public string LINE_DELETE_RIYU { get; set; }
+        public string CREATE_DATE { get; set; }
+        public string CREATE_STAFF { get; set; }
+        public string UPDATE_DATE { get; set; }
+        public string UPDATE_STAFF { get; set; }
+
+        /// <summary>
+        /// Rebuilds the line amounts from quantity and unit prices, then subtracts the discount
+        /// from both the tax-inclusive and tax-exclusive amounts. Tax is left as quantity x unit
+        /// tax. For 2 x 1080 with a 100 discount, Komi = 2060, Nuki = 1900 and Zei = 160.
+        /// </summary>
+        public void Calc_Kingaku()
+        {
+            this.Kingaku_Komi = (decimal)this.Suryo * this.Tanka_Komi;
+            this.Kingaku_Nuki = (decimal)this.Suryo * this.Tanka_Nuki;
+            this.Kingaku_Zei = (decimal)this.Suryo * this.Tanka_Zei;
+            this.Kingaku_Komi -= this.NEWARIBIKI_GAKU;
+            this.Kingaku_Nuki -= this.NEWARIBIKI_GAKU;
+        }
+    }
+
+    /// <summary>
+    /// One payment line. AZUKARI is the amount tendered, URIAGE is the part applied to the sale,
+    /// and GENKIN_TURI is the cash change.
+    /// </summary>
+    public struct m_obj会計
+    {
+        public int SHOP_ID { get; set; }
+        public int TERM_NO { get; set; }
+        public string EOD_DATE { get; set; }
+        public int EOD_NO { get; set; }
+        public int DEN_NO { get; set; }
+        public int LINE_NO { get; set; }
+        public int KUBUN { get; set; }
+        public string POS_DATETIME { get; set; }
+        public int DELETE_FLG { get; set; }
+        public int KAIKEI_TYPE { get; set; }
+        public int KAIKEI_ID { get; set; }
+        public int KAIKEI_QTY { get; set; }
+        public decimal KAIKEI_AZUKARI { get; set; }
+        public decimal KAIKEI_URIAGE { get; set; }
+        public decimal GENKIN_TURI { get; set; }
+        public decimal SYOHINKEN_TURI { get; set; }
+        public string CARD_NUMBER { get; set; }
+        public string CARD_NAME { get; set; }
+        public string MEMBER_ID { get; set; }
+        public string TOKUISAKI_CODE { get; set; }
+        public string TOKUISAKI_NAME { get; set; }
+        public string COUPON_CODE { get; set; }
+        public string CARD_GAISYA_CODE { get; set; }
+        public string KAIKEI_NAME { get; set; }
+        public int HIURIAGE_FLG { get; set; }
+        public string CREATE_DATE { get; set; }
+        public string CREATE_STAFF { get; set; }
+        public string UPDATE_DATE { get; set; }
+        public string UPDATE_STAFF { get; set; }
+    }
+
+    /// <summary>
+    /// One discount record. NEBIKI_GAKU is not written by the insert in this class.
+    /// </summary>
+    public struct m_obj値割引
+    {
+        public int SHOP_ID { get; set; }
+        public int TERM_NO { get; set; }
+        public string EOD_DATE { get; set; }
+        public int EOD_NO { get; set; }
+        public int DEN_NO { get; set; }
+        public int LINE_NO { get; set; }
+        public int KUBUN { get; set; }
+        public string POS_DATETIME { get; set; }
+        public int DELETE_FLG { get; set; }
+        public int NEWARIBIKI_TYPE { get; set; }
+        public int NEWARIBIKI_ID { get; set; }
+        public decimal NEWARIBIKI_GAKU { get; set; }
+        public string NEWARIBIKI_NAME { get; set; }
+        public int NEWARIBIKI_LINE_NO { get; set; }
+        public decimal NEBIKI_GAKU { get; set; }
+        public int WARIBIKI_RITSU { get; set; }
+        public int HIURIAGE_FLG { get; set; }
+        public string CREATE_DATE { get; set; }
+        public string CREATE_STAFF { get; set; }
+        public string UPDATE_DATE { get; set; }
+        public string UPDATE_STAFF { get; set; }
+    }
+
+    /// <summary>
+    /// One service-voucher record. It stays in memory only within this class.
+    /// </summary>
+    public struct m_objサ券値引
+    {
+        public int SHOP_ID { get; set; }
+        public int TERM_NO { get; set; }
+        public string EOD_DATE { get; set; }
+        public int EOD_NO { get; set; }
+        public int DEN_NO { get; set; }
+        public int LINE_NO { get; set; }
+        public int KUBUN { get; set; }
+        public string POS_DATETIME { get; set; }
+        public int DELETE_FLG { get; set; }
+        public string NEBIKI_CODE { get; set; }
+        public decimal NEBIKI_GAKU { get; set; }
+        public string NEBIKI_NAME { get; set; }
+        public int NEBIKI_LINE_NO { get; set; }
+        public int HIURIAGE_FLG { get; set; }
+        public string CREATE_DATE { get; set; }
+        public string CREATE_STAFF { get; set; }
+        public string UPDATE_DATE { get; set; }
+        public string UPDATE_STAFF { get; set; }
+    }
+}

@@ -296,7 +296,7 @@ class clsPosPrint
     /// Prints a register transaction such as a sale, return, receipt, training slip, disposal or
     /// report. Amounts are signed through iZPlus, so returns print as negative values.
     /// </summary>
-    public static bool DoPrint(ref clsRegi cRegi, ref string msg)
+    public static bool DoPrint(ref clsRegi cRegi, ref string msg, string strOutFile = null)
     {
         ////////////////////////
         // 印字用の記号を設定 //
@@ -305,7 +305,7 @@ class clsPosPrint
         //-------------------
         // プリンタアプリ未設定の場合どの処理にもいかない
         //-------------------
-        if (System.String.Equals(global.m_sPrinterApp, "") == true)
+        if (System.String.Equals(global.m_sPrinterApp, "") == true && strOutFile == null)
         {
             return true;
         }
@@ -340,8 +340,8 @@ class clsPosPrint
         System.Text.Encoding enc = System.Text.Encoding.GetEncoding(global.m_sEncoding);
         string strPath = "";
         string buf_file = "";
-        strPath = m_strPath + "###_PRINT.$$$";
-        buf_file = m_strPath + "###_PRINT.DAT";
+        strPath = strOutFile == null ? m_strPath + "###_PRINT.$$$" : strOutFile + ".$$$";
+        buf_file = strOutFile ?? m_strPath + "###_PRINT.DAT";
         string strSep = System.Environment.NewLine; // 改行
 
 
@@ -833,7 +833,7 @@ class clsPosPrint
         //--------------------
         // 印刷終了待ち
         //--------------------
-        if (m_bNoWait == false)
+        if (m_bNoWait == false && strOutFile == null)
         {
             WaitPrinting(ref msg);
             return CheckResult();

@@ -346,6 +346,7 @@ internal class clsRegi
 
     public void Set_TRAM_POS_Item_Del(int m_iLine)
     {
+        this.m_oRs明細[m_iLine].LINE_DELETE_FLG = 1;
     }
 
     public void Set_TRAM_POS_値割引_UPDATE()
@@ -2171,10 +2172,10 @@ internal class clsRegi
             text = text + " , " + array[0, 6];
             text = text + " , " + array[0, 7];
             text = text + " , " + objStr.StrDateTime(array[0, 8]);
-            text = text + " , " + array[0, 9];
-            text = text + " , " + array[0, 10];
+            text = text + " , " + ToSqlNumber(array[0, 9]);
+            text = text + " , " + ToSqlNumber(array[0, 10]);
             text = text + " , " + objStr.StrChange(array[0, 11]);
-            text = text + " , " + array[0, 12];
+            text = text + " , " + ToSqlNumber(array[0, 12]);
             text = text + " , " + objStr.StrChange(array[0, 13]);
             text = text + " , " + objStr.StrChange(array[0, 14]);
             text = text + " , " + array[0, 15];
@@ -2298,8 +2299,8 @@ internal class clsRegi
                     text = text + " , " + array2[num8, 16];
                     text = text + " , " + array2[num8, 17];
                     text = text + " , " + array2[num8, 18];
-                    text = text + " , " + array2[num8, 19];
-                    text = text + " , " + array2[num8, 20];
+                    text = text + " , " + ToSqlNumber(array2[num8, 19]);
+                    text = text + " , " + ToSqlNumber(array2[num8, 20]);
                     text = text + " , " + objStr.StrChange(array2[num8, 21]);
                     text = text + " , " + objStr.StrChange(array2[num8, 22]);
                     text = text + " , " + objStr.StrChange(array2[num8, 23]);

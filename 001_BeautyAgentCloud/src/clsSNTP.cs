@@ -1,6 +1,5 @@
 using System;
 using System.Windows.Forms;
-using CommonLib;
 
 /// <summary>
 /// Asks an SNTP server for the time, sets the Windows clock from the reply and returns the time as

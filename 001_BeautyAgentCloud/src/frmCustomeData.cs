@@ -12,7 +12,7 @@ using Quadavik.Windows.Forms;
 using Microsoft.VisualBasic;
 
 using CButtonLib;
-using clsControlWinForm;
+namespace Beauty_Agent_Private_Cloud {
 
 public partial class frm顧客基本データ : Form
 {
@@ -507,7 +507,6 @@ public partial class frm顧客基本データ : Form
                 listView_写真.Items.Add(sName, i).Tag = sFiles[i];
 
                 orig.Dispose();
-                thumb.Dispose();
             }
         }
         catch (Exception ex)
@@ -797,4 +796,5 @@ public partial class frm顧客基本データ : Form
         base.Dispose(disposing);
     }
 
+}
 }

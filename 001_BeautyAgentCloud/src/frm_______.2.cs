@@ -2,7 +2,7 @@ using System;
 using System.Drawing;
 using System.IO;
 using System.Windows.Forms;
-
+namespace Beauty_Agent_Private_Cloud {
 public partial class frm顧客基本データ : Form
 {
 
@@ -30,6 +30,7 @@ public partial class frm顧客基本データ : Form
 			}
 			txt_USER_ID.Text = m_sCALL_USER_ID;
 		}
+		m_sUSER_ID = m_sCALL_USER_ID;
 
 		//========================================================================================
 		// データチェック
@@ -350,7 +351,7 @@ public partial class frm顧客基本データ : Form
 		this.txt_USER_BCD.Text = cData[0, 3];
 
 		//イメージ画像
-		this.Pic_メイン画像.Tag = cData[0, 43];
+		this.Pic_メイン画像.Tag = cData[0, 43] ?? "";
 		this.Pic_メイン画像.Image = null;
 		Set_User_MainImage();
 		this.chk_仮登録FLG.Checked = global.getBool(cData[0, 42]);
@@ -946,4 +947,5 @@ public partial class frm顧客基本データ : Form
 
 
 	#endregion
+}
 }

@@ -168,6 +168,7 @@ Public Class MenuButton
         grPath.AddArc(rect.Left, rect.Bottom - arc.Height, arc.Width, arc.Height, 90, 90)
         grPath.AddLine(rect.Left, rect.Bottom - CInt(arc.Height / 2), rect.Left, rect.Top + CInt(arc.Height / 2))
         grPath.AddArc(rect.Left, rect.Top, arc.Width, arc.Height, 180, 90)
+        grPath.CloseFigure()
 
         Return grPath
     End Function

@@ -488,7 +488,7 @@ namespace Beauty_Agent_Private_Cloud
             }
             if (this.txt_郵便.Text.Length > 0)
             {
-                m_sSQL = m_sSQL + "  AND USER_NAME_KANA Like" + objclsStr.StrChange("%" + this.txt_郵便.Text + "%");
+                m_sSQL = m_sSQL + "  AND ZIP_CODE Like" + objclsStr.StrChange("%" + this.txt_郵便.Text + "%");
             }
             if (this.txt_住所.Text.Length > 0)
             {
@@ -539,7 +539,7 @@ namespace Beauty_Agent_Private_Cloud
             }
             else
             {
-                this.Close();
+                this.listView_User_DoubleClick(null, null);
             }
         }
 

@@ -2,12 +2,10 @@ using System;
 using System.Globalization;
 using System.Windows.Forms;
 using System.Data.SqlClient;
-using Ini;
 using Microsoft.VisualBasic;
 using Beauty_Agent_Private_Cloud;
-using Beauty_Agent_Private_Cloud.Properties;
 
-namespace Beauty_Agent_Private_Cloud.顧客検索
+namespace Beauty_Agent_Private_Cloud
 {
     public partial class frm顧客検索 : Form
     {

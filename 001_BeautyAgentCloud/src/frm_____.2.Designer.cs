@@ -1,0 +1,201 @@
+using System.Drawing;
+using System.Windows.Forms;
+
+public partial class frm現金_出金
+{
+    private void InitializeComponent()
+    {
+        this.components = new System.ComponentModel.Container();
+        this.timer_now = new System.Windows.Forms.Timer(this.components);
+        this.timer_now.Interval = 1000;
+        this.timer_now.Enabled = true;
+        this.timer_now.Tick += new System.EventHandler(this.timer_now_Tick);
+
+        // ヘッダ
+        this.Panel_Header = new Panel { Name = "Panel_Header", Location = new Point(0, 0), Size = new Size(1024, 50), BackColor = Color.RosyBrown };
+        this.Label_Title = new Label { Name = "Label_Title", Location = new Point(10, 10), Size = new Size(400, 30), Text = "出金", ForeColor = Color.White, Font = new Font("Meiryo UI", 14F) };
+        this.Btn_ヘルプ = new CButtonLib.CButton { Name = "Btn_ヘルプ", Location = new Point(904, 1), Size = new Size(60, 48), Text = "？" };
+        this.Btn_閉じる = new CButtonLib.CButton { Name = "Btn_閉じる", Location = new Point(966, 1), Size = new Size(56, 48), Text = "✕" };
+        this.Panel_Header.Controls.AddRange(new Control[] { this.Label_Title, this.Btn_ヘルプ, this.Btn_閉じる });
+        this.Panel_Header.MouseDown += new MouseEventHandler(this.Panel_Header_MouseDown);
+        this.Panel_Header.MouseMove += new MouseEventHandler(this.Panel_Header_MouseMove);
+        this.Btn_ヘルプ.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.Btn_ヘルプ_ClickButtonArea);
+        this.Btn_閉じる.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.Btn_閉じる_ClickButtonArea);
+
+        // 区分ボタン（名前で引くのでフォーム直下に置く）
+        this.Label_Title2 = new Label { Name = "Label_Title2", Location = new Point(10, 60), Size = new Size(310, 24), Text = "出金区分", Font = new Font("Meiryo UI", 11F) };
+        this.button_Kubun1 = new CButtonLib.CButton { Name = "button_Kubun1", Location = new Point(10, 90), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun2 = new CButtonLib.CButton { Name = "button_Kubun2", Location = new Point(170, 90), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun3 = new CButtonLib.CButton { Name = "button_Kubun3", Location = new Point(10, 148), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun4 = new CButtonLib.CButton { Name = "button_Kubun4", Location = new Point(170, 148), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun5 = new CButtonLib.CButton { Name = "button_Kubun5", Location = new Point(10, 206), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun6 = new CButtonLib.CButton { Name = "button_Kubun6", Location = new Point(170, 206), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun7 = new CButtonLib.CButton { Name = "button_Kubun7", Location = new Point(10, 264), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun8 = new CButtonLib.CButton { Name = "button_Kubun8", Location = new Point(170, 264), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun9 = new CButtonLib.CButton { Name = "button_Kubun9", Location = new Point(10, 322), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun10 = new CButtonLib.CButton { Name = "button_Kubun10", Location = new Point(170, 322), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun11 = new CButtonLib.CButton { Name = "button_Kubun11", Location = new Point(10, 380), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun12 = new CButtonLib.CButton { Name = "button_Kubun12", Location = new Point(170, 380), Size = new Size(150, 50), BorderColor = Color.DarkGray };
+        this.button_Kubun1.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+        this.button_Kubun2.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+        this.button_Kubun3.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+        this.button_Kubun4.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+        this.button_Kubun5.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+        this.button_Kubun6.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+        this.button_Kubun7.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+        this.button_Kubun8.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+        this.button_Kubun9.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+        this.button_Kubun10.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+        this.button_Kubun11.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+        this.button_Kubun12.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Kubun_共通_ClickButtonArea);
+
+        // 金種別枚数
+        this.panel1 = new Panel { Name = "panel1", Location = new Point(330, 60), Size = new Size(684, 590), BorderStyle = BorderStyle.FixedSingle };
+        this.label15 = new Label { Name = "label15", Location = new Point(10, 10), Size = new Size(100, 44), Text = "10,000円", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.lbl10000 = new Label { Name = "lbl10000", Location = new Point(115, 10), Size = new Size(150, 44), Text = "0", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.button_Plus1_10000 = new CButtonLib.CButton { Name = "button_Plus1_10000", Location = new Point(280, 10), Size = new Size(90, 44), Text = "+1" };
+        this.button_Plus1_10000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus1_10000_ClickButtonArea);
+        this.button_Plus5_10000 = new CButtonLib.CButton { Name = "button_Plus5_10000", Location = new Point(376, 10), Size = new Size(90, 44), Text = "+5" };
+        this.button_Plus5_10000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus5_10000_ClickButtonArea);
+        this.button_Plus10_10000 = new CButtonLib.CButton { Name = "button_Plus10_10000", Location = new Point(472, 10), Size = new Size(90, 44), Text = "+10" };
+        this.button_Plus10_10000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus10_10000_ClickButtonArea);
+        this.button_Clear_10000 = new CButtonLib.CButton { Name = "button_Clear_10000", Location = new Point(568, 10), Size = new Size(90, 44), Text = "C" };
+        this.button_Clear_10000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Clear_10000_ClickButtonArea);
+        this.panel1.Controls.AddRange(new Control[] { this.label15, this.lbl10000, this.button_Plus1_10000, this.button_Plus5_10000, this.button_Plus10_10000, this.button_Clear_10000 });
+        this.label14 = new Label { Name = "label14", Location = new Point(10, 62), Size = new Size(100, 44), Text = "5,000円", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.lbl5000 = new Label { Name = "lbl5000", Location = new Point(115, 62), Size = new Size(150, 44), Text = "0", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.button_Plus1_5000 = new CButtonLib.CButton { Name = "button_Plus1_5000", Location = new Point(280, 62), Size = new Size(90, 44), Text = "+1" };
+        this.button_Plus1_5000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus1_5000_ClickButtonArea);
+        this.button_Plus5_5000 = new CButtonLib.CButton { Name = "button_Plus5_5000", Location = new Point(376, 62), Size = new Size(90, 44), Text = "+5" };
+        this.button_Plus5_5000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus5_5000_ClickButtonArea);
+        this.button_Plus10_5000 = new CButtonLib.CButton { Name = "button_Plus10_5000", Location = new Point(472, 62), Size = new Size(90, 44), Text = "+10" };
+        this.button_Plus10_5000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus10_5000_ClickButtonArea);
+        this.button_Clear_5000 = new CButtonLib.CButton { Name = "button_Clear_5000", Location = new Point(568, 62), Size = new Size(90, 44), Text = "C" };
+        this.button_Clear_5000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Clear_5000_ClickButtonArea);
+        this.panel1.Controls.AddRange(new Control[] { this.label14, this.lbl5000, this.button_Plus1_5000, this.button_Plus5_5000, this.button_Plus10_5000, this.button_Clear_5000 });
+        this.label13 = new Label { Name = "label13", Location = new Point(10, 114), Size = new Size(100, 44), Text = "2,000円", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.lbl2000 = new Label { Name = "lbl2000", Location = new Point(115, 114), Size = new Size(150, 44), Text = "0", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.button_Plus1_2000 = new CButtonLib.CButton { Name = "button_Plus1_2000", Location = new Point(280, 114), Size = new Size(90, 44), Text = "+1" };
+        this.button_Plus1_2000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus1_2000_ClickButtonArea);
+        this.button_Plus5_2000 = new CButtonLib.CButton { Name = "button_Plus5_2000", Location = new Point(376, 114), Size = new Size(90, 44), Text = "+5" };
+        this.button_Plus5_2000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus5_2000_ClickButtonArea);
+        this.button_Plus10_2000 = new CButtonLib.CButton { Name = "button_Plus10_2000", Location = new Point(472, 114), Size = new Size(90, 44), Text = "+10" };
+        this.button_Plus10_2000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus10_2000_ClickButtonArea);
+        this.button_Clear_2000 = new CButtonLib.CButton { Name = "button_Clear_2000", Location = new Point(568, 114), Size = new Size(90, 44), Text = "C" };
+        this.button_Clear_2000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Clear_2000_ClickButtonArea);
+        this.panel1.Controls.AddRange(new Control[] { this.label13, this.lbl2000, this.button_Plus1_2000, this.button_Plus5_2000, this.button_Plus10_2000, this.button_Clear_2000 });
+        this.label12 = new Label { Name = "label12", Location = new Point(10, 166), Size = new Size(100, 44), Text = "1,000円", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.lbl1000 = new Label { Name = "lbl1000", Location = new Point(115, 166), Size = new Size(150, 44), Text = "0", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.button_Plus1_1000 = new CButtonLib.CButton { Name = "button_Plus1_1000", Location = new Point(280, 166), Size = new Size(90, 44), Text = "+1" };
+        this.button_Plus1_1000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus1_1000_ClickButtonArea);
+        this.button_Plus5_1000 = new CButtonLib.CButton { Name = "button_Plus5_1000", Location = new Point(376, 166), Size = new Size(90, 44), Text = "+5" };
+        this.button_Plus5_1000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus5_1000_ClickButtonArea);
+        this.button_Plus10_1000 = new CButtonLib.CButton { Name = "button_Plus10_1000", Location = new Point(472, 166), Size = new Size(90, 44), Text = "+10" };
+        this.button_Plus10_1000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus10_1000_ClickButtonArea);
+        this.button_Clear_1000 = new CButtonLib.CButton { Name = "button_Clear_1000", Location = new Point(568, 166), Size = new Size(90, 44), Text = "C" };
+        this.button_Clear_1000.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Clear_1000_ClickButtonArea);
+        this.panel1.Controls.AddRange(new Control[] { this.label12, this.lbl1000, this.button_Plus1_1000, this.button_Plus5_1000, this.button_Plus10_1000, this.button_Clear_1000 });
+        this.label11 = new Label { Name = "label11", Location = new Point(10, 218), Size = new Size(100, 44), Text = "500円", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.lbl500 = new Label { Name = "lbl500", Location = new Point(115, 218), Size = new Size(150, 44), Text = "0", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.button_Plus1_500 = new CButtonLib.CButton { Name = "button_Plus1_500", Location = new Point(280, 218), Size = new Size(90, 44), Text = "+1" };
+        this.button_Plus1_500.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus1_500_ClickButtonArea);
+        this.button_Plus5_500 = new CButtonLib.CButton { Name = "button_Plus5_500", Location = new Point(376, 218), Size = new Size(90, 44), Text = "+5" };
+        this.button_Plus5_500.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus5_500_ClickButtonArea);
+        this.button_Plus10_500 = new CButtonLib.CButton { Name = "button_Plus10_500", Location = new Point(472, 218), Size = new Size(90, 44), Text = "+10" };
+        this.button_Plus10_500.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus10_500_ClickButtonArea);
+        this.button_Clear_500 = new CButtonLib.CButton { Name = "button_Clear_500", Location = new Point(568, 218), Size = new Size(90, 44), Text = "C" };
+        this.button_Clear_500.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Clear_500_ClickButtonArea);
+        this.panel1.Controls.AddRange(new Control[] { this.label11, this.lbl500, this.button_Plus1_500, this.button_Plus5_500, this.button_Plus10_500, this.button_Clear_500 });
+        this.label10 = new Label { Name = "label10", Location = new Point(10, 270), Size = new Size(100, 44), Text = "100円", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.lbl100 = new Label { Name = "lbl100", Location = new Point(115, 270), Size = new Size(150, 44), Text = "0", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.button_Plus1_100 = new CButtonLib.CButton { Name = "button_Plus1_100", Location = new Point(280, 270), Size = new Size(90, 44), Text = "+1" };
+        this.button_Plus1_100.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus1_100_ClickButtonArea);
+        this.button_Plus5_100 = new CButtonLib.CButton { Name = "button_Plus5_100", Location = new Point(376, 270), Size = new Size(90, 44), Text = "+5" };
+        this.button_Plus5_100.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus5_100_ClickButtonArea);
+        this.button_Plus10_100 = new CButtonLib.CButton { Name = "button_Plus10_100", Location = new Point(472, 270), Size = new Size(90, 44), Text = "+10" };
+        this.button_Plus10_100.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus10_100_ClickButtonArea);
+        this.button_Clear_100 = new CButtonLib.CButton { Name = "button_Clear_100", Location = new Point(568, 270), Size = new Size(90, 44), Text = "C" };
+        this.button_Clear_100.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Clear_100_ClickButtonArea);
+        this.panel1.Controls.AddRange(new Control[] { this.label10, this.lbl100, this.button_Plus1_100, this.button_Plus5_100, this.button_Plus10_100, this.button_Clear_100 });
+        this.label9 = new Label { Name = "label9", Location = new Point(10, 322), Size = new Size(100, 44), Text = "50円", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.lbl50 = new Label { Name = "lbl50", Location = new Point(115, 322), Size = new Size(150, 44), Text = "0", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.button_Plus1_50 = new CButtonLib.CButton { Name = "button_Plus1_50", Location = new Point(280, 322), Size = new Size(90, 44), Text = "+1" };
+        this.button_Plus1_50.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus1_50_ClickButtonArea);
+        this.button_Plus5_50 = new CButtonLib.CButton { Name = "button_Plus5_50", Location = new Point(376, 322), Size = new Size(90, 44), Text = "+5" };
+        this.button_Plus5_50.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus5_50_ClickButtonArea);
+        this.button_Plus10_50 = new CButtonLib.CButton { Name = "button_Plus10_50", Location = new Point(472, 322), Size = new Size(90, 44), Text = "+10" };
+        this.button_Plus10_50.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus10_50_ClickButtonArea);
+        this.button_Clear_50 = new CButtonLib.CButton { Name = "button_Clear_50", Location = new Point(568, 322), Size = new Size(90, 44), Text = "C" };
+        this.button_Clear_50.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Clear_50_ClickButtonArea);
+        this.panel1.Controls.AddRange(new Control[] { this.label9, this.lbl50, this.button_Plus1_50, this.button_Plus5_50, this.button_Plus10_50, this.button_Clear_50 });
+        this.label8 = new Label { Name = "label8", Location = new Point(10, 374), Size = new Size(100, 44), Text = "10円", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.lbl10 = new Label { Name = "lbl10", Location = new Point(115, 374), Size = new Size(150, 44), Text = "0", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.button_Plus1_10 = new CButtonLib.CButton { Name = "button_Plus1_10", Location = new Point(280, 374), Size = new Size(90, 44), Text = "+1" };
+        this.button_Plus1_10.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus1_10_ClickButtonArea);
+        this.button_Plus5_10 = new CButtonLib.CButton { Name = "button_Plus5_10", Location = new Point(376, 374), Size = new Size(90, 44), Text = "+5" };
+        this.button_Plus5_10.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus5_10_ClickButtonArea);
+        this.button_Plus10_10 = new CButtonLib.CButton { Name = "button_Plus10_10", Location = new Point(472, 374), Size = new Size(90, 44), Text = "+10" };
+        this.button_Plus10_10.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus10_10_ClickButtonArea);
+        this.button_Clear_10 = new CButtonLib.CButton { Name = "button_Clear_10", Location = new Point(568, 374), Size = new Size(90, 44), Text = "C" };
+        this.button_Clear_10.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Clear_10_ClickButtonArea);
+        this.panel1.Controls.AddRange(new Control[] { this.label8, this.lbl10, this.button_Plus1_10, this.button_Plus5_10, this.button_Plus10_10, this.button_Clear_10 });
+        this.label16 = new Label { Name = "label16", Location = new Point(10, 426), Size = new Size(100, 44), Text = "5円", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.lbl5 = new Label { Name = "lbl5", Location = new Point(115, 426), Size = new Size(150, 44), Text = "0", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.button_Plus1_5 = new CButtonLib.CButton { Name = "button_Plus1_5", Location = new Point(280, 426), Size = new Size(90, 44), Text = "+1" };
+        this.button_Plus1_5.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus1_5_ClickButtonArea);
+        this.button_Plus5_5 = new CButtonLib.CButton { Name = "button_Plus5_5", Location = new Point(376, 426), Size = new Size(90, 44), Text = "+5" };
+        this.button_Plus5_5.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus5_5_ClickButtonArea);
+        this.button_Plus10_5 = new CButtonLib.CButton { Name = "button_Plus10_5", Location = new Point(472, 426), Size = new Size(90, 44), Text = "+10" };
+        this.button_Plus10_5.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus10_5_ClickButtonArea);
+        this.button_Clear_5 = new CButtonLib.CButton { Name = "button_Clear_5", Location = new Point(568, 426), Size = new Size(90, 44), Text = "C" };
+        this.button_Clear_5.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Clear_5_ClickButtonArea);
+        this.panel1.Controls.AddRange(new Control[] { this.label16, this.lbl5, this.button_Plus1_5, this.button_Plus5_5, this.button_Plus10_5, this.button_Clear_5 });
+        this.label18 = new Label { Name = "label18", Location = new Point(10, 478), Size = new Size(100, 44), Text = "1円", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.lbl1 = new Label { Name = "lbl1", Location = new Point(115, 478), Size = new Size(150, 44), Text = "0", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 12F) };
+        this.button_Plus1_1 = new CButtonLib.CButton { Name = "button_Plus1_1", Location = new Point(280, 478), Size = new Size(90, 44), Text = "+1" };
+        this.button_Plus1_1.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus1_1_ClickButtonArea);
+        this.button_Plus5_1 = new CButtonLib.CButton { Name = "button_Plus5_1", Location = new Point(376, 478), Size = new Size(90, 44), Text = "+5" };
+        this.button_Plus5_1.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus5_1_ClickButtonArea);
+        this.button_Plus10_1 = new CButtonLib.CButton { Name = "button_Plus10_1", Location = new Point(472, 478), Size = new Size(90, 44), Text = "+10" };
+        this.button_Plus10_1.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Plus10_1_ClickButtonArea);
+        this.button_Clear_1 = new CButtonLib.CButton { Name = "button_Clear_1", Location = new Point(568, 478), Size = new Size(90, 44), Text = "C" };
+        this.button_Clear_1.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.button_Clear_1_ClickButtonArea);
+        this.panel1.Controls.AddRange(new Control[] { this.label18, this.lbl1, this.button_Plus1_1, this.button_Plus5_1, this.button_Plus10_1, this.button_Clear_1 });
+        this.lblSum = new Label { Name = "lblSum", Location = new Point(115, 535), Size = new Size(150, 44), Text = "0", TextAlign = ContentAlignment.MiddleRight, Font = new Font("Meiryo UI", 14F, FontStyle.Bold) };
+        this.panel1.Controls.Add(this.lblSum);
+
+        // 金額入力（テンキー：このフォームのコードは使わないので非表示）
+        this.panel2 = new Panel { Name = "panel2", Location = new Point(10, 440), Size = new Size(310, 210), Visible = false };
+        this.lblInputInfo = new Label { Name = "lblInputInfo", Location = new Point(5, 5), Size = new Size(300, 20) };
+        this.txtInput = new TextBox { Name = "txtInput", Location = new Point(5, 28), Size = new Size(300, 24) };
+        this.button_num7 = new CButtonLib.CButton { Name = "button_num7", Location = new Point(5, 58), Size = new Size(96, 34), Text = "7" };
+        this.button_num8 = new CButtonLib.CButton { Name = "button_num8", Location = new Point(107, 58), Size = new Size(96, 34), Text = "8" };
+        this.button_num9 = new CButtonLib.CButton { Name = "button_num9", Location = new Point(209, 58), Size = new Size(96, 34), Text = "9" };
+        this.button_num4 = new CButtonLib.CButton { Name = "button_num4", Location = new Point(5, 96), Size = new Size(96, 34), Text = "4" };
+        this.button_num5 = new CButtonLib.CButton { Name = "button_num5", Location = new Point(107, 96), Size = new Size(96, 34), Text = "5" };
+        this.button_num6 = new CButtonLib.CButton { Name = "button_num6", Location = new Point(209, 96), Size = new Size(96, 34), Text = "6" };
+        this.button_num1 = new CButtonLib.CButton { Name = "button_num1", Location = new Point(5, 134), Size = new Size(96, 34), Text = "1" };
+        this.button_num2 = new CButtonLib.CButton { Name = "button_num2", Location = new Point(107, 134), Size = new Size(96, 34), Text = "2" };
+        this.button_num3 = new CButtonLib.CButton { Name = "button_num3", Location = new Point(209, 134), Size = new Size(96, 34), Text = "3" };
+        this.button_num0 = new CButtonLib.CButton { Name = "button_num0", Location = new Point(5, 172), Size = new Size(198, 34), Text = "0" };
+        this.button_CLR = new CButtonLib.CButton { Name = "button_CLR", Location = new Point(209, 172), Size = new Size(96, 34), Text = "CLR" };
+        this.panel2.Controls.AddRange(new Control[] { this.lblInputInfo, this.txtInput, this.button_num7, this.button_num8, this.button_num9, this.button_num4, this.button_num5, this.button_num6, this.button_num1, this.button_num2, this.button_num3, this.button_num0, this.button_CLR });
+
+        // フッタ
+        this.Panel_Footer = new Panel { Name = "Panel_Footer", Location = new Point(0, 660), Size = new Size(1024, 60) };
+        this.Btn_キャンセル = new CButtonLib.CButton { Name = "Btn_キャンセル", Location = new Point(600, 5), Size = new Size(200, 50), Text = "キャンセル" };
+        this.Btn_登録 = new CButtonLib.CButton { Name = "Btn_登録", Location = new Point(812, 5), Size = new Size(200, 50), Text = "確定" };
+        this.Panel_Footer.Controls.AddRange(new Control[] { this.Btn_キャンセル, this.Btn_登録 });
+        this.Btn_キャンセル.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.Btn_キャンセル_ClickButtonArea);
+        this.Btn_登録.ClickButtonArea += new CButtonLib.CButton.ClickButtonAreaEventHandler(this.Btn_登録_ClickButtonArea);
+
+        // フォーム
+        this.ClientSize = new Size(1024, 720);
+        this.FormBorderStyle = FormBorderStyle.None;
+        this.StartPosition = FormStartPosition.CenterScreen;
+        this.Name = "frm現金_出金";
+        this.Text = "出金";
+        this.Controls.AddRange(new Control[] { this.Panel_Header, this.Label_Title2, this.button_Kubun1, this.button_Kubun2, this.button_Kubun3, this.button_Kubun4, this.button_Kubun5, this.button_Kubun6, this.button_Kubun7, this.button_Kubun8, this.button_Kubun9, this.button_Kubun10, this.button_Kubun11, this.button_Kubun12, this.panel1, this.panel2, this.Panel_Footer });
+        this.Load += new System.EventHandler(this.frmKanri_Genkin_Syukkin_Load);
+    }
+}

@@ -1,0 +1,134 @@
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Text;
+using System.Windows.Forms;
+using Xunit;
+
+// Beauty_Agent_Reporter's data converter (frmMain): an old backup (.lzh) into the program's database.
+public class ConverterTests
+{
+    static T Ctl<T>(Form f, string name)
+    {
+        return (T)f.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(f);
+    }
+
+    // Answers はい / OK to every message box the converter pops.
+    static Timer AnswerYes()
+    {
+        Timer t = new Timer { Interval = 100 };
+        t.Tick += delegate
+        {
+            foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
+                if (f.Modal) f.DialogResult = DialogResult.Yes;
+        };
+        t.Start();
+        return t;
+    }
+
+    static string One(string sql)
+    {
+        string[,] g = new string[1, 1];
+        global.m_objDB.SQL_Select(sql, g);
+        return g[0, 0];
+    }
+
+    // A one-file LZH archive with a level-0 header and the stored (-lh0-) method (as in StubsTests).
+    static byte[] Lzh(string name, byte[] data)
+    {
+        int crc = 0;
+        foreach (byte d in data)
+        {
+            crc ^= d;
+            for (int i = 0; i < 8; i++) crc = (crc & 1) != 0 ? (crc >> 1) ^ 0xA001 : crc >> 1;
+        }
+        MemoryStream body = new MemoryStream();
+        BinaryWriter w = new BinaryWriter(body);
+        w.Write(Encoding.ASCII.GetBytes("-lh0-"));
+        w.Write(data.Length); w.Write(data.Length); w.Write(0); w.Write((byte)0x20); w.Write((byte)0);
+        w.Write((byte)name.Length); w.Write(Encoding.ASCII.GetBytes(name)); w.Write((ushort)crc);
+        byte[] h = body.ToArray();
+        int sum = 0;
+        foreach (byte b in h) sum += b;
+        MemoryStream all = new MemoryStream();
+        all.WriteByte((byte)h.Length); all.WriteByte((byte)sum);
+        all.Write(h, 0, h.Length); all.Write(data, 0, data.Length); all.WriteByte(0);
+        return all.ToArray();
+    }
+
+    static void Table(clsDB db, string name, string cols)
+    {
+        db.SQL_Execute("create table " + name + " ([" + string.Join("],[", cols.Split(' ')) + "])");
+    }
+
+    // The old backup: BeautyDB_S.mdb (SQLite) with one row in each table the test checks, packed as an .lzh.
+    static string OldBackup(string dir)
+    {
+        string work = dir + "old/";
+        Directory.CreateDirectory(work);
+        clsDB old = new clsDB();
+        old.Init_MDB(work + "BeautyDB_S.mdb", "", "");
+        old.Open_MDB();
+        Table(old, "Mスタッフ", "StaffID パスワード 氏名 シメイ");
+        old.SQL_Execute("insert into Mスタッフ values (5, 'pw', '田中', 'タナカ')");
+        string custom = string.Join(" ", Enumerable.Range(1, 18).Select(i => "カスタム" + i.ToString("00")));
+        Table(old, "D顧客情報", "UserID 氏名 シメイ 性別 年齢 生年月日 〒 住所１ 住所２ TEL1 TEL2 FAX メール1 メール1DM_FLG 主担当スタッフID 主担当スタッフ名 アレルギー 職業 血液型 趣味 家族構成 紹介者UserID 紹介者名 来店理由 出身地 口数 雰囲気 好話題 好有名人 子供 備考 初期登録日 最終訪問日 失客FLG 削除FLG 仮登録FLG 画像 ランク1 ランク2 前回ＤＭ発送種類 前回ＤＭ発送方法 誕生月 誕生日 年号 ポップアップFLG ポップアップ文字 ポップアイコン " + custom);
+        old.SQL_Execute("insert into D顧客情報 (UserID, 氏名, シメイ, 生年月日, 主担当スタッフID) values (12, '山田花子', 'ヤマダハナコ', '1980/03/04', 5)");
+        old.SQL_Execute("insert into D顧客情報 (UserID, 氏名) values (0, '見本')");
+        Table(old, "D顧客技術カット", "UserID 日付 ReceiptID 氏名 シメイ 主担当スタッフID 主担当スタッフ名 カット施術01 カット施術02 カット施術03 カット施術04 カット施術05 カットコメント01 カットコメント02 カットコメント03 カットコメント04 カットコメント05 カット備考 カット施術スタッフID カット施術スタッフ名 更新日");
+        old.SQL_Execute("insert into D顧客技術カット (UserID, 日付, 氏名, カット施術01) values (12, '2015/04/01 10:00:00', '山田花子', 'ボブ')");
+        Table(old, "D顧客履歴", "日付 UserID 氏名 シメイ 性別 ReceiptID 大分類00 大分類01 大分類02 大分類03 大分類04 大分類05 大分類06 大分類07 大分類08 大分類09 大分類10");
+        old.SQL_Execute("insert into D顧客履歴 (日付, UserID, 氏名, ReceiptID, 大分類01) values ('2015/04/01 10:00:00', 12, '山田花子', 77, 'True')");
+        Table(old, "M大分類", "大分類ID 大分類名 種類ID 種類名");
+        old.SQL_Execute("insert into M大分類 values ('1', 'カット', '1', '技術'), ('SB', '小計', '', '')");
+        Table(old, "M商品価格", "ViewNo 大分類ID 商品名 価格税込 評価P menuType");
+        old.SQL_Execute("insert into M商品価格 values (3, 1, 'カット', 4320, 10, 'A'), (4, 1, '小計', 0, 0, 'SB')");
+        old.CloseDB();
+        File.WriteAllBytes(dir + "old.lzh", Lzh("BeautyDB_S.mdb", File.ReadAllBytes(work + "BeautyDB_S.mdb")));
+        return dir + "old.lzh";
+    }
+
+    static frmMain Converter(string archive)
+    {
+        frmMain f = new frmMain();
+        f.Show();
+        Ctl<ComboBox>(f, "comboBox_変換元形式").SelectedIndex = 2;
+        Ctl<TextBox>(f, "txt_旧DBパス").Text = archive;
+        using (AnswerYes())
+            typeof(frmMain).GetMethod("Btn_変換実行_Click", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(f, new object[] { null, null });
+        return f;
+    }
+
+    [Fact]
+    public void Convert_OldBackup_FillsTheTables_KeepsTheOldDatabase_AndSetsTheFlag()
+    {
+        string dir = TestEnv.NewDatabase();
+        frmMain f = Converter(OldBackup(dir));
+
+        Assert.Equal("田中", One("select STAFF_NAME from MST_STAFF where STAFF_ID=5"));
+        Assert.Equal("1", One("select count(*) from MST_USER"));
+        Assert.Equal("山田花子|ヤマダハナコ|3|5", One("select USER_NAME||'|'||USER_NAME_KANA||'|'||BIRTHDAY_MM||'|'||MAIN_STAFF_ID from MST_USER where USER_ID=12"));
+        Assert.Equal("ボブ", One("select CUT_INFO_01 from TRAN_USER_HAIR_CUT where USER_ID=12"));
+        Assert.Equal("77|1", One("select DEN_NO||'|'||BUMON_01 from TRAN_USER_HISTORY where USER_ID=12"));
+        Assert.Equal("1|カット", One("select count(*)||'|'||max(BUMON_NAME) from MST_POS_BUMON"));
+        Assert.Equal("1|4320", One("select count(*)||'|'||max(BAIKA_KOMI) from MST_POS_ITEM"));
+        Assert.Equal("1", global.Get_DB_INI("SYSTEM", "DATA_CONVERT_FLG"));
+        string kept = global.Get_DB_INI("SYSTEM", "DATA_CONVERT_OLD_FILE_PATH").Replace('\\', '/');
+        Assert.Equal(dir + "DB/OLD_DB_ビューティーエージェント2010.mdb", kept);
+        Assert.Equal(File.ReadAllBytes(dir + "old/BeautyDB_S.mdb"), File.ReadAllBytes(kept));
+        f.Close();
+    }
+
+    [Fact]
+    public void Convert_MissingArchive_StopsBeforeAnyTableIsEmptied()
+    {
+        string dir = TestEnv.NewDatabase();
+        global.m_objDB.SQL_Execute("insert into MST_STAFF (STAFF_ID, STAFF_NAME) values (8, '残る')");
+
+        frmMain f = Converter(dir + "none.lzh");
+
+        Assert.Equal("残る", One("select STAFF_NAME from MST_STAFF where STAFF_ID=8"));
+        Assert.Equal("", global.Get_DB_INI("SYSTEM", "DATA_CONVERT_FLG"));
+        f.Close();
+    }
+}

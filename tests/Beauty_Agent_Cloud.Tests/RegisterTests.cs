@@ -1,0 +1,212 @@
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Text;
+using System.Threading;
+using System.Threading.Tasks;
+using System.Windows.Forms;
+using Xunit;
+
+// Sales registration (frm売上登録 with clsRegi, clsPosPrint, clsPosDrawer) through the screen's own buttons.
+public class RegisterTests
+{
+    string m_sDir;
+
+    frm売上登録 Open(string sUSER_ID = "")
+    {
+        m_sDir = TestEnv.NewDatabase();
+        Directory.CreateDirectory(m_sDir + "Device");
+        clsPosPrint.m_strPath = "";
+        typeof(clsPosDrawer).GetField("m_strPath", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, "");
+        global.m_sPrinterApp = "printer";
+        global.m_sRealTRAN_FLG = "";
+        foreach (string sql in new[] {
+            "insert into MST_POS_BUMON (SHOP_ID, BUMON_ID, BUMON_NAME, DISPLAY_NO) values (1, 10, 'Hair', 1)",
+            "insert into MST_POS_ITEM (SHOP_ID, ITEM_CODE, PLU_CODE, PLU_NAME, PLU_NAME_PRIN, BUMON_ID, BAIKA_KOMI, DISPLAY_NO, SAGYOU_POINT) values (1, 101, '101', 'Cut', 'Cut', 10, 3300, 1, 2)",
+            "insert into MST_POS_ITEM (SHOP_ID, ITEM_CODE, PLU_CODE, PLU_NAME, PLU_NAME_PRIN, BUMON_ID, BAIKA_KOMI, DISPLAY_NO, SAGYOU_POINT) values (1, 102, '102', 'Color', 'Color', 10, 5500, 2, 3)",
+            "insert into MST_POS_KAIKEI (SHOP_ID, KAIKEI_TYPE, KAIKEI_ID, KAIKEI_NAME, DISPLAY_NO) values (1, 1, 1, 'Cash', 1)",
+            "insert into MST_STAFF (STAFF_ID, STAFF_NAME, DELETE_FLG) values (5, 'Hanako', 0)",
+            "insert into MST_RIYU (SHOP_ID, RIYU_TYPE, RIYU_CODE, RIYU_NAME, DISPLAY_NO) values (1, 1, 3, 'Mistake', 1)",
+            "insert into MST_USER (USER_ID, USER_NAME, RANK1) values (7, 'Suzuki', 2)" })
+        {
+            Assert.True(global.m_objDB.SQL_Execute(sql), sql);
+        }
+        global.Set_DB_INI("SYSTEM", "EOD_DATE", "2026/12/15");
+        global.Set_DB_INI("SYSTEM", "EOD_NO", "5");
+        global.cMST = new clsMST();
+        global.cMST.Load_MST_ALL();
+
+        frm売上登録 f = new frm売上登録();
+        f.m_sUSER_ID = sUSER_ID;   // as global.Show_売上登録 opens it for a customer
+        f.Show();
+        ((ComboBox)Ctl(f, "combo_担当者")).SelectedIndex = 0;
+        Click(f, "Btn_部門01");
+        return f;
+    }
+
+    // Stands in for the printer program: takes the print file and answers OK.DAT with one journal line.
+    Task<string> AnswerPrinter()
+    {
+        string dir = m_sDir;
+        return Task.Run(() =>
+        {
+            string dat = dir + "Device/###_PRINT.DAT";
+            for (int i = 0; i < 150 && !File.Exists(dat); i++) Thread.Sleep(100);
+            if (!File.Exists(dat)) return "";
+            Thread.Sleep(100);
+            string text = File.ReadAllText(dat, Encoding.GetEncoding(global.m_sEncoding));
+            File.Delete(dat);
+            File.WriteAllText(dir + "Device/OK.DAT", "JOURNAL\r\n");
+            return text;
+        });
+    }
+
+    static Control Ctl(Form f, string name)
+    {
+        return (Control)typeof(frm売上登録).GetField(name, BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance).GetValue(f);
+    }
+
+    static void Click(Form f, params string[] names)
+    {
+        foreach (string name in names)
+        {
+            typeof(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(Ctl(f, name), new object[] { new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0) });
+        }
+    }
+
+    static string[,] Rows(string sql, int count)
+    {
+        string[,] g = new string[10, 10];
+        Assert.Equal(count, global.m_objDB.SQL_Select(sql, g));
+        return g;
+    }
+
+    // Cut 3300 + Color 5500 = 8800, paid in cash with the tender keys
+    string Sale(frm売上登録 f, params string[] tender)
+    {
+        Task<string> printer = AnswerPrinter();
+        Click(f, "Btn_商品01", "Btn_商品02");
+        Click(f, tender);
+        Click(f, "CBtn_T_現計");
+        return printer.Result;
+    }
+
+    // The slip number on the tenkey, then the その他 menu
+    string Other(frm売上登録 f, string item)
+    {
+        Task<string> printer = AnswerPrinter();
+        Click(f, "CBtn_Ten_1", "CBtn_その他");
+        ToolStripItem mnu = Ctl(f, "CBtn_その他").ContextMenuStrip.Items.Cast<ToolStripItem>().First(m => m.Text == item);
+        if (mnu is ToolStripMenuItem && ((ToolStripMenuItem)mnu).DropDownItems.Count > 0) mnu = ((ToolStripMenuItem)mnu).DropDownItems[0];
+        mnu.PerformClick();
+        return printer.Result;
+    }
+
+    [Fact]
+    public void CashSale_WithChange_SavesPrintsJournalsAndShowsDisplay()
+    {
+        frm売上登録 f = Open("7");
+        Assert.Equal("Suzuki", Ctl(f, "txt_USER_NAME").Text);
+        string print = Sale(f, "CBtn_T_10000");
+
+        string[,] ttl = Rows("select KUBUN, ITEM_GYOUSU, GOUKEI_KINGAKU_KOMI, AZUKARI_GAKU, TURI, MAIN_STAFF_ID, USER_ID, USER_NAME from TRAN_POS_TTL where DEN_NO=1", 1);
+        Assert.Equal(new[] { "1", "2", "8800", "10000", "1200", "5", "7", "Suzuki" }, Enumerable.Range(0, 8).Select(i => ttl[0, i]));
+        string[,] item = Rows("select PLU_NAME, KINGAKU_KOMI, WORK_STAFF_ID from TRAN_POS_ITEM where DEN_NO=1 order by LINE_NO", 2);
+        Assert.Equal("Cut", item[0, 0]);
+        Assert.Equal("5500", item[1, 1]);
+        Assert.Equal("5", item[1, 2]);
+        string[,] kaikei = Rows("select KAIKEI_NAME, KAIKEI_AZUKARI, KAIKEI_URIAGE, GENKIN_TURI from TRAN_POS_KAIKEI where DEN_NO=1", 1);
+        Assert.Equal(new[] { "Cash", "10000", "8800", "1200" }, Enumerable.Range(0, 4).Select(i => kaikei[0, i]));
+        Assert.Equal("JOURNAL", Rows("select LINE_STRING from TRAN_POS_E_JNL where DEN_NO=1", 1)[0, 0]);
+
+        Assert.Contains("<TYPE_URIAGE>", print);
+        Assert.Contains("<TURI>                 1200", print);
+        // the customer display got the same format, ended with the payment
+        string disp = File.ReadAllText(m_sDir + "###_CDISPLAY.DAT", Encoding.GetEncoding(global.m_sEncoding));
+        Assert.Contains("<<KAIKEI>>", disp);
+        Assert.Contains("<PLU_NAME>         Color", disp);
+        Assert.False(File.Exists(m_sDir + "WRITING.txt"));
+        // a new slip, without the customer
+        Assert.Equal("0", Ctl(f, "Label_合計").Text);
+        Assert.Equal("", Ctl(f, "txt_USER_ID").Text);
+        Assert.Equal(1, global.Get_DB_INI_Int("SYSTEM", "DEN_No"));
+        f.Close();
+    }
+
+    [Fact]
+    public void CancelledLine_IsLeftOutOfTheTotal()
+    {
+        frm売上登録 f = Open();
+        Task<string> printer = AnswerPrinter();
+        Click(f, "Btn_商品01", "Btn_商品02");
+        ((ListView)Ctl(f, "ListView_明細")).Items[0].Selected = true;
+        Click(f, "Btn_明細_行取消");
+        Assert.Equal("5,500", Ctl(f, "Label_合計").Text);
+        Click(f, "CBtn_T_現計");
+        Assert.Contains("<DELETE_FLG>       ON", printer.Result);
+
+        string[,] ttl = Rows("select ITEM_GYOUSU, GOUKEI_KINGAKU_KOMI from TRAN_POS_TTL where DEN_NO=1", 1);
+        Assert.Equal("1", ttl[0, 0]);
+        Assert.Equal("5500", ttl[0, 1]);
+        Assert.Equal("1", Rows("select LINE_DELETE_FLG from TRAN_POS_ITEM where DEN_NO=1 and PLU_NAME='Cut'", 1)[0, 0]);
+        f.Close();
+    }
+
+    [Fact]
+    public void ShortPayment_IsNotSaved()
+    {
+        frm売上登録 f = Open();
+        Click(f, "Btn_商品01", "Btn_商品02", "CBtn_T_5000", "CBtn_T_現計");
+        Assert.Equal("-3,800", Ctl(f, "Label_釣り").Text);
+        Rows("select DEN_NO from TRAN_POS_TTL", 0);
+        Assert.False(File.Exists(m_sDir + "Device/###_PRINT.DAT"));
+        f.Close();
+    }
+
+    [Fact]
+    public void Void_OfASavedSlip_WithReason()
+    {
+        frm売上登録 f = Open();
+        Sale(f);
+        string print = Other(f, "レジマイナス");
+
+        string[,] ttl = Rows("select KUBUN, MOTO_DEN_NO, GOUKEI_KINGAKU_KOMI from TRAN_POS_TTL where DEN_NO=2", 1);
+        Assert.Equal(new[] { "3", "1", "8800" }, Enumerable.Range(0, 3).Select(i => ttl[0, i]));
+        string[,] moto = Rows("select REGMINUS_FLG, LINE_DELETE_ID, LINE_DELETE_RIYU from TRAN_POS_TTL where DEN_NO=1", 1);
+        Assert.Equal(new[] { "1", "3", "Mistake" }, Enumerable.Range(0, 3).Select(i => moto[0, i]));
+        Assert.Contains("<TYPE_REGMINUS>", print);
+        Rows("select LINE_STRING from TRAN_POS_E_JNL where DEN_NO=2", 1);
+        f.Close();
+    }
+
+    [Fact]
+    public void Receipt_ForASavedSlip()
+    {
+        frm売上登録 f = Open();
+        Sale(f);
+        string print = Other(f, "領収書");
+
+        string[,] ttl = Rows("select KUBUN, MOTO_DEN_NO, GOUKEI_KINGAKU_KOMI from TRAN_POS_TTL where DEN_NO=2", 1);
+        Assert.Equal(new[] { "20", "1", "8800" }, Enumerable.Range(0, 3).Select(i => ttl[0, i]));
+        Assert.Equal("1", Rows("select RYOSYUSYO_FLG from TRAN_POS_TTL where DEN_NO=1", 1)[0, 0]);
+        Assert.Contains("<TYPE_RYOSYUSYO>", print);
+        Assert.Contains("<PLU_NAME>         Cut", print);
+        f.Close();
+    }
+
+    [Fact]
+    public void RealTimeExport_WritesTheSavedSlip()
+    {
+        frm売上登録 f = Open();
+        global.m_sRealTRAN_FLG = "1";
+        global.m_sRealTRAN_DIR = m_sDir + "TRAN" + Path.DirectorySeparatorChar;
+        Sale(f);
+
+        string[] lines = File.ReadAllLines(global.m_sRealTRAN_DIR + "TRAN_0001_01_20261215_000001.dat").Where(l => l != "").ToArray();
+        Assert.Equal(new[] { "H0", "H1", "H2", "H4", "H4", "H5" }, lines.Select(l => l.Split('\t')[0]));
+        Assert.Contains("\t8800\t", lines[1]);
+        global.m_sRealTRAN_FLG = "";
+        f.Close();
+    }
+}

@@ -32,6 +32,7 @@ public class ClsDbTests
     {
         string sDir;
         clsDB oDB = NewDB(out sDir);
+        Assert.True(oDB.SQL_Execute("DELETE FROM MST_POS_KAIKEI"));
         Assert.True(oDB.SQL_Execute("INSERT INTO MST_POS_KAIKEI (SHOP_ID,KAIKEI_ID,KAIKEI_NAME,KAIKEI_KINGAKU,CREATE_DATE) VALUES (1,1,'現金',1000.0,'2024/3/5')"));
         Assert.True(oDB.SQL_Execute("INSERT INTO MST_POS_KAIKEI (SHOP_ID,KAIKEI_ID,KAIKEI_NAME,KAIKEI_KINGAKU) VALUES (1,2,NULL,12.5)"));
         Assert.True(oDB.SQL_Execute("INSERT INTO MST_POS_KAIKEI (SHOP_ID,KAIKEI_ID) VALUES (1,3)"));

@@ -24,7 +24,6 @@ public class RegisterTests
             "insert into MST_POS_BUMON (SHOP_ID, BUMON_ID, BUMON_NAME, DISPLAY_NO) values (1, 10, 'Hair', 1)",
             "insert into MST_POS_ITEM (SHOP_ID, ITEM_CODE, PLU_CODE, PLU_NAME, PLU_NAME_PRIN, BUMON_ID, BAIKA_KOMI, DISPLAY_NO, SAGYOU_POINT) values (1, 101, '101', 'Cut', 'Cut', 10, 3300, 1, 2)",
             "insert into MST_POS_ITEM (SHOP_ID, ITEM_CODE, PLU_CODE, PLU_NAME, PLU_NAME_PRIN, BUMON_ID, BAIKA_KOMI, DISPLAY_NO, SAGYOU_POINT) values (1, 102, '102', 'Color', 'Color', 10, 5500, 2, 3)",
-            "insert into MST_POS_KAIKEI (SHOP_ID, KAIKEI_TYPE, KAIKEI_ID, KAIKEI_NAME, DISPLAY_NO) values (1, 1, 1, 'Cash', 1)",
             "insert into MST_STAFF (STAFF_ID, STAFF_NAME, DELETE_FLG) values (5, 'Hanako', 0)",
             "insert into MST_RIYU (SHOP_ID, RIYU_TYPE, RIYU_CODE, RIYU_NAME, DISPLAY_NO) values (1, 1, 3, 'Mistake', 1)",
             "insert into MST_USER (USER_ID, USER_NAME, RANK1) values (7, 'Suzuki', 2)" })
@@ -117,7 +116,7 @@ public class RegisterTests
         Assert.Equal("5500", item[1, 1]);
         Assert.Equal("5", item[1, 2]);
         string[,] kaikei = Rows("select KAIKEI_NAME, KAIKEI_AZUKARI, KAIKEI_URIAGE, GENKIN_TURI from TRAN_POS_KAIKEI where DEN_NO=1", 1);
-        Assert.Equal(new[] { "Cash", "10000", "8800", "1200" }, Enumerable.Range(0, 4).Select(i => kaikei[0, i]));
+        Assert.Equal(new[] { "現金", "10000", "8800", "1200" }, Enumerable.Range(0, 4).Select(i => kaikei[0, i]));
         Assert.Equal("JOURNAL", Rows("select LINE_STRING from TRAN_POS_E_JNL where DEN_NO=1", 1)[0, 0]);
 
         Assert.Contains("<TYPE_URIAGE>", print);

@@ -5,6 +5,7 @@ using System.Threading;
 using System.Threading.Tasks;
 using System.Windows.Forms;
 using Xunit;
+using static TestEnv;
 
 // Cash in / cash out (frm現金_入金, frm現金_出金, cls現金管理) through the forms' own buttons.
 public class CashTests
@@ -40,17 +41,6 @@ public class CashTests
             File.WriteAllText(dir + "Device/OK.DAT", "JOURNAL\r\n");
             return text;
         });
-    }
-
-    static Control Ctl(Form f, string name)
-    {
-        return (Control)f.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(f);
-    }
-
-    static void Click(Form f, string name)
-    {
-        typeof(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic | BindingFlags.Instance)
-            .Invoke(Ctl(f, name), new object[] { new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0) });
     }
 
     static string[,] Row(string sql)

@@ -4,57 +4,11 @@ using System.Reflection;
 using System.Text;
 using System.Windows.Forms;
 using Xunit;
+using static TestEnv;
 
 // Beauty_Agent_Reporter's data converter (frmMain): an old backup (.lzh) into the program's database.
 public class ConverterTests
 {
-    static T Ctl<T>(Form f, string name)
-    {
-        return (T)f.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(f);
-    }
-
-    // Answers はい / OK to every message box the converter pops.
-    static Timer AnswerYes()
-    {
-        Timer t = new Timer { Interval = 100 };
-        t.Tick += delegate
-        {
-            foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
-                if (f.Modal) f.DialogResult = DialogResult.Yes;
-        };
-        t.Start();
-        return t;
-    }
-
-    static string One(string sql)
-    {
-        string[,] g = new string[1, 1];
-        global.m_objDB.SQL_Select(sql, g);
-        return g[0, 0];
-    }
-
-    // A one-file LZH archive with a level-0 header and the stored (-lh0-) method (as in StubsTests).
-    static byte[] Lzh(string name, byte[] data)
-    {
-        int crc = 0;
-        foreach (byte d in data)
-        {
-            crc ^= d;
-            for (int i = 0; i < 8; i++) crc = (crc & 1) != 0 ? (crc >> 1) ^ 0xA001 : crc >> 1;
-        }
-        MemoryStream body = new MemoryStream();
-        BinaryWriter w = new BinaryWriter(body);
-        w.Write(Encoding.ASCII.GetBytes("-lh0-"));
-        w.Write(data.Length); w.Write(data.Length); w.Write(0); w.Write((byte)0x20); w.Write((byte)0);
-        w.Write((byte)name.Length); w.Write(Encoding.ASCII.GetBytes(name)); w.Write((ushort)crc);
-        byte[] h = body.ToArray();
-        int sum = 0;
-        foreach (byte b in h) sum += b;
-        MemoryStream all = new MemoryStream();
-        all.WriteByte((byte)h.Length); all.WriteByte((byte)sum);
-        all.Write(h, 0, h.Length); all.Write(data, 0, data.Length); all.WriteByte(0);
-        return all.ToArray();
-    }
 
     static void Table(clsDB db, string name, string cols)
     {

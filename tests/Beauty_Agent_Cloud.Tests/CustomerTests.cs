@@ -6,40 +6,11 @@ using System.Reflection;
 using System.Windows.Forms;
 using Beauty_Agent_Private_Cloud;
 using Xunit;
+using static TestEnv;
 
 // The customer screens (frm顧客基本データ, frm顧客検索) through their own buttons and handlers.
 public class CustomerTests
 {
-    static T Ctl<T>(Form f, string name) where T : Control
-    {
-        return (T)f.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(f);
-    }
-
-    static void Click(Form f, string name)
-    {
-        typeof(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic | BindingFlags.Instance)
-            .Invoke(Ctl<Control>(f, name), new object[] { new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0) });
-    }
-
-    // Answers はい / OK to every message box the handlers pop.
-    static Timer AnswerYes()
-    {
-        Timer t = new Timer { Interval = 100 };
-        t.Tick += delegate
-        {
-            foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
-                if (f.Modal) f.DialogResult = DialogResult.Yes;
-        };
-        t.Start();
-        return t;
-    }
-
-    static string One(string sql)
-    {
-        string[,] g = new string[1, 1];
-        global.m_objDB.SQL_Select(sql, g);
-        return g[0, 0];
-    }
 
     static frm顧客検索 Search(int iMode)
     {

@@ -8,6 +8,7 @@ using System.Reflection;
 using System.Threading.Tasks;
 using System.Windows.Forms;
 using Xunit;
+using static TestEnv;
 
 // The start (Program.Main) up to the main menu, the menu's buttons, the closing check, clsSNTP, the
 // licence screen's refusals and the backup.
@@ -49,13 +50,6 @@ public class MainMenuTests
                 udp.Send(rep, 48, ep);
             }
         });
-    }
-
-    static string One(string sql)
-    {
-        string[,] g = new string[1, 1];
-        global.m_objDB.SQL_Select(sql, g);
-        return g[0, 0];
     }
 
     [Fact]

@@ -6,6 +6,7 @@ using System.Threading;
 using System.Threading.Tasks;
 using System.Windows.Forms;
 using Xunit;
+using static TestEnv;
 
 // Sales registration (frm売上登録 with clsRegi, clsPosPrint, clsPosDrawer) through the screen's own buttons.
 public class RegisterTests
@@ -58,20 +59,6 @@ public class RegisterTests
             File.WriteAllText(dir + "Device/OK.DAT", "JOURNAL\r\n");
             return text;
         });
-    }
-
-    static Control Ctl(Form f, string name)
-    {
-        return (Control)typeof(frm売上登録).GetField(name, BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance).GetValue(f);
-    }
-
-    static void Click(Form f, params string[] names)
-    {
-        foreach (string name in names)
-        {
-            typeof(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic | BindingFlags.Instance)
-                .Invoke(Ctl(f, name), new object[] { new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0) });
-        }
     }
 
     static string[,] Rows(string sql, int count)

@@ -4,14 +4,11 @@ using System.Reflection;
 using System.Windows.Forms;
 using Beauty_Agent_Private_Cloud;
 using Xunit;
+using static TestEnv;
 
 // The screens that global.Show_* opens, through their form classes (the Show_ members open them modal).
 public class ScreensTests
 {
-    static T Ctl<T>(Form f, string name) where T : Control
-    {
-        return (T)f.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(f);
-    }
 
     static string[] Column(DataGridView g, int col)
     {

@@ -5,6 +5,7 @@ using System.Text;
 using System.Windows.Forms;
 using CButtonLib;
 using Xunit;
+using static TestEnv;
 
 // The stand-ins for outside libraries (CButton, LzhManager) and the forms that read their own resources.
 public class StubsTests
@@ -49,29 +50,6 @@ public class StubsTests
             Click(btn);
             Assert.Same(btn, sender);
         }
-    }
-
-    // A one-file LZH archive with a level-0 header and the stored (-lh0-) method.
-    static byte[] Lzh(string name, byte[] data)
-    {
-        int crc = 0;
-        foreach (byte d in data)
-        {
-            crc ^= d;
-            for (int i = 0; i < 8; i++) crc = (crc & 1) != 0 ? (crc >> 1) ^ 0xA001 : crc >> 1;
-        }
-        MemoryStream body = new MemoryStream();
-        BinaryWriter w = new BinaryWriter(body);
-        w.Write(Encoding.ASCII.GetBytes("-lh0-"));
-        w.Write(data.Length); w.Write(data.Length); w.Write(0); w.Write((byte)0x20); w.Write((byte)0);
-        w.Write((byte)name.Length); w.Write(Encoding.ASCII.GetBytes(name)); w.Write((ushort)crc);
-        byte[] h = body.ToArray();
-        int sum = 0;
-        foreach (byte b in h) sum += b;
-        MemoryStream all = new MemoryStream();
-        all.WriteByte((byte)h.Length); all.WriteByte((byte)sum);
-        all.Write(h, 0, h.Length); all.Write(data, 0, data.Length); all.WriteByte(0);
-        return all.ToArray();
     }
 
     [Fact]

@@ -1,5 +1,9 @@
 using System;
 using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Text;
+using System.Windows.Forms;
 
 // Fresh program folder for a test: the shipped settings file and schema copied into a new temporary
 // folder, then global.LoadParameter() creates the database there as the program does on its first start.
@@ -19,5 +23,69 @@ internal static class TestEnv
         global.m_iShopCode = 1;
         global.m_iTermCode = 1;
         return dir;
+    }
+
+    // A form's control by the name of its (private) field.
+    public static T Ctl<T>(Form f, string name) where T : Control
+    {
+        return (T)f.GetType().GetField(name, BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance).GetValue(f);
+    }
+
+    public static Control Ctl(Form f, string name)
+    {
+        return Ctl<Control>(f, name);
+    }
+
+    // Left clicks on the named controls in turn (a CButton raises ClickButtonArea).
+    public static void Click(Form f, params string[] names)
+    {
+        foreach (string name in names)
+        {
+            typeof(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(Ctl(f, name), new object[] { new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0) });
+        }
+    }
+
+    // Answers はい / OK to every message box that the handlers pop.
+    public static Timer AnswerYes()
+    {
+        Timer t = new Timer { Interval = 100 };
+        t.Tick += delegate
+        {
+            foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
+                if (f.Modal) f.DialogResult = DialogResult.Yes;
+        };
+        t.Start();
+        return t;
+    }
+
+    public static string One(string sql)
+    {
+        string[,] g = new string[1, 1];
+        global.m_objDB.SQL_Select(sql, g);
+        return g[0, 0];
+    }
+
+    // A one-file LZH archive with a level-0 header and the stored (-lh0-) method.
+    public static byte[] Lzh(string name, byte[] data)
+    {
+        int crc = 0;
+        foreach (byte d in data)
+        {
+            crc ^= d;
+            for (int i = 0; i < 8; i++) crc = (crc & 1) != 0 ? (crc >> 1) ^ 0xA001 : crc >> 1;
+        }
+        MemoryStream body = new MemoryStream();
+        BinaryWriter w = new BinaryWriter(body);
+        w.Write(Encoding.ASCII.GetBytes("-lh0-"));
+        w.Write(data.Length); w.Write(data.Length); w.Write(0); w.Write((byte)0x20); w.Write((byte)0);
+        w.Write((byte)name.Length); w.Write(Encoding.ASCII.GetBytes(name)); w.Write((ushort)crc);
+        byte[] h = body.ToArray();
+        int sum = 0;
+        foreach (byte b in h) sum += b;
+        MemoryStream all = new MemoryStream();
+        all.WriteByte((byte)h.Length); all.WriteByte((byte)sum);
+        all.Write(h, 0, h.Length); all.Write(data, 0, data.Length); all.WriteByte(0);
+        return all.ToArray();
     }
 }

@@ -67,8 +67,9 @@ class clsDB
 
     //--------------------------
     // 検索：結果を SELECT 順に grid へ入れ、grid の最終行で止める。件数を返す（エラーは 0）
+    // oArgs の値は @p0, @p1, ... に入る（SQL_Execute も同じ）
     //--------------------------
-    public int SQL_Select(string sSQL, string[,] sData)
+    public int SQL_Select(string sSQL, string[,] sData, params object[] oArgs)
     {
         int iRow = 0;
         string sAttach;
@@ -77,11 +78,11 @@ class clsDB
             string sSql = Translate(sSQL, out sAttach);
             if (sAttach != null)
             {
-                Run("ATTACH DATABASE @path AS ACCESS_IN", sAttach);
+                Run("ATTACH DATABASE @p0 AS ACCESS_IN", sAttach);
             }
             try
             {
-                using (SqliteCommand oCmd = new SqliteCommand(sSql, m_oCon))
+                using (SqliteCommand oCmd = Command(sSql, oArgs))
                 using (SqliteDataReader oReader = oCmd.ExecuteReader())
                 {
                     int iCol = Math.Min(oReader.FieldCount, sData.GetLength(1));
@@ -99,7 +100,7 @@ class clsDB
             {
                 if (sAttach != null)
                 {
-                    Run("DETACH DATABASE ACCESS_IN", null);
+                    Run("DETACH DATABASE ACCESS_IN");
                 }
             }
         }
@@ -114,12 +115,12 @@ class clsDB
     //--------------------------
     // 更新：成功で true、エラーで false（例外は投げない）
     //--------------------------
-    public bool SQL_Execute(string sSQL)
+    public bool SQL_Execute(string sSQL, params object[] oArgs)
     {
         try
         {
             string sAttach;
-            Run(Translate(sSQL, out sAttach), null);
+            Run(Translate(sSQL, out sAttach), oArgs);
             return true;
         }
         catch (Exception ex)
@@ -137,18 +138,10 @@ class clsDB
     {
         try
         {
-            using (SqliteCommand oCmd = new SqliteCommand(
-                "INSERT INTO TRAN_POS_E_JNL (SHOP_ID,TERM_ID,EOD_DATE,EOD_NO,DEN_NO,POS_DATETIME,POS_TIME,KUBUN,LINE_NO,LINE_STRING,CREATE_DATE)"
-                + " VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10)", m_oCon))
-            {
-                object[] oValues = { sSHOP_ID, sTERM_ID, ToDateText(sEOD_DATE), sEOD_NO, sDEN_NO, ToDateText(sPOS_DATE), sPOS_TIME, sKUBUN, sLINE_NO, sLINE_STRING,
-                                     DateTime.Now.ToString(m_sDATE_FORMAT, CultureInfo.InvariantCulture) };
-                for (int i = 0; i < oValues.Length; i++)
-                {
-                    oCmd.Parameters.AddWithValue("@p" + i, oValues[i] ?? DBNull.Value);
-                }
-                oCmd.ExecuteNonQuery();
-            }
+            Run("INSERT INTO TRAN_POS_E_JNL (SHOP_ID,TERM_ID,EOD_DATE,EOD_NO,DEN_NO,POS_DATETIME,POS_TIME,KUBUN,LINE_NO,LINE_STRING,CREATE_DATE)"
+                + " VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10)",
+                sSHOP_ID, sTERM_ID, ToDateText(sEOD_DATE), sEOD_NO, sDEN_NO, ToDateText(sPOS_DATE), sPOS_TIME, sKUBUN, sLINE_NO, sLINE_STRING,
+                DateTime.Now.ToString(m_sDATE_FORMAT, CultureInfo.InvariantCulture));
             return true;
         }
         catch (Exception ex)
@@ -158,16 +151,30 @@ class clsDB
         }
     }
 
-    void Run(string sSql, string sPath)
+    void Run(string sSql, params object[] oArgs)
     {
-        using (SqliteCommand oCmd = new SqliteCommand(sSql, m_oCon))
+        using (SqliteCommand oCmd = Command(sSql, oArgs))
         {
-            if (sPath != null)
-            {
-                oCmd.Parameters.AddWithValue("@path", sPath);
-            }
             oCmd.ExecuteNonQuery();
         }
+    }
+
+    // 値を @p0, @p1, ... に（null は NULL）
+    SqliteCommand Command(string sSql, object[] oArgs)
+    {
+        SqliteCommand oCmd = new SqliteCommand(sSql, m_oCon);
+        for (int i = 0; i < oArgs.Length; i++)
+        {
+            oCmd.Parameters.AddWithValue("@p" + i, oArgs[i] ?? DBNull.Value);
+        }
+        return oCmd;
+    }
+
+    // 日時の値 yyyy/MM/dd HH:mm:ss（日付でなければ null＝NULL。clsStr.StrDateTime の引数版）
+    public static string DateValue(string sValue)
+    {
+        DateTime dt;
+        return DateTime.TryParse(sValue, out dt) ? dt.ToString(m_sDATE_FORMAT, CultureInfo.InvariantCulture) : null;
     }
 
     //--------------------------

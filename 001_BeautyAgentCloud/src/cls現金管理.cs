@@ -127,7 +127,6 @@ internal class cls現金管理
     public void Set_TRAM_POS_GENKIN_UPDATE()
     {
         string sSQL;
-        clsStr objStr = new clsStr();
         sSQL = "";
         sSQL += " INSERT INTO TRAN_POS_GENKIN ";
         sSQL += " ( SHOP_ID, TERM_ID, EOD_DATE, EOD_NO, DEN_NO, KUBUN, POS_DATETIME, RIYUU_CODE";
@@ -137,29 +136,15 @@ internal class cls現金管理
         sSQL += " , COIN50_SURYO, COIN50_KINGAKU, COIN10_SURYO, COIN10_KINGAKU";
         sSQL += " , COIN5_SURYO, COIN5_KINGAKU, COIN1_SURYO, COIN1_KINGAKU";
         sSQL += " , RYOUGAE_KINSYU, KINGAKU ) ";
-        sSQL += " Values ( ";
-        sSQL = sSQL + "   " + this.m_oRs現金.SHOP_ID.ToString();
-        sSQL = sSQL + " , " + this.m_oRs現金.TERM_ID.ToString();
-        sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs現金.EOD_DATE);
-        sSQL = sSQL + " , " + this.m_oRs現金.EOD_NO.ToString();
-        sSQL = sSQL + " , " + this.m_oRs現金.DEN_NO.ToString();
-        sSQL = sSQL + " , " + this.m_oRs現金.KUBUN.ToString();
-        sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs現金.POS_DATETIME);
-        sSQL = sSQL + " , " + this.m_oRs現金.RIYUU_CODE.ToString();
-        sSQL = sSQL + " , " + GetSu10000() + " , " + GetGenkin10000();
-        sSQL = sSQL + " , " + GetSu5000() + " , " + GetGenkin5000();
-        sSQL = sSQL + " , " + GetSu2000() + " , " + GetGenkin2000();
-        sSQL = sSQL + " , " + GetSu1000() + " , " + GetGenkin1000();
-        sSQL = sSQL + " , " + GetSu500() + " , " + GetGenkin500();
-        sSQL = sSQL + " , " + GetSu100() + " , " + GetGenkin100();
-        sSQL = sSQL + " , " + GetSu50() + " , " + GetGenkin50();
-        sSQL = sSQL + " , " + GetSu10() + " , " + GetGenkin10();
-        sSQL = sSQL + " , " + GetSu5() + " , " + GetGenkin5();
-        sSQL = sSQL + " , " + GetSu1() + " , " + GetGenkin1();
-        sSQL += " , 0";
-        sSQL = sSQL + " , " + this.m_oRs現金.KINGAKU.ToString();
-        sSQL += " ) ";
-        this.GetDB().SQL_Execute(sSQL);
+        sSQL += " Values ( @p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7";
+        sSQL += " , @p8, @p9, @p10, @p11, @p12, @p13, @p14, @p15";
+        sSQL += " , @p16, @p17, @p18, @p19, @p20, @p21, @p22, @p23, @p24, @p25, @p26, @p27";
+        sSQL += " , 0, @p28 ) ";
+        this.GetDB().SQL_Execute(sSQL, this.m_oRs現金.SHOP_ID, this.m_oRs現金.TERM_ID, clsDB.DateValue(this.m_oRs現金.EOD_DATE),
+            this.m_oRs現金.EOD_NO, this.m_oRs現金.DEN_NO, this.m_oRs現金.KUBUN, clsDB.DateValue(this.m_oRs現金.POS_DATETIME), this.m_oRs現金.RIYUU_CODE,
+            GetSu10000(), GetGenkin10000(), GetSu5000(), GetGenkin5000(), GetSu2000(), GetGenkin2000(), GetSu1000(), GetGenkin1000(),
+            GetSu500(), GetGenkin500(), GetSu100(), GetGenkin100(), GetSu50(), GetGenkin50(), GetSu10(), GetGenkin10(),
+            GetSu5(), GetGenkin5(), GetSu1(), GetGenkin1(), this.m_oRs現金.KINGAKU);
     }
 
     public struct m_obj現金

@@ -51,17 +51,16 @@ public class frmコメント管理 : Form
 
         clsStr oclsStr = new clsStr();
         string[,] sData = new string[1, 1];
-        global.m_objDB.SQL_Select("Select max(DISPLAY_NO) From MST_COMMENT Where FIELD_NAME=" + oclsStr.StrChange(m_sFIELD_NAME), sData);
+        global.m_objDB.SQL_Select("Select max(DISPLAY_NO) From MST_COMMENT Where FIELD_NAME=@p0", sData, m_sFIELD_NAME);
 
-        string sNow = oclsStr.StrDateTime(DateTime.Now.ToString());
+        string sNow = clsDB.DateValue(DateTime.Now.ToString());
         string sStaff = oclsStr.GetVal(global.m_sSTAFF_ID);
         string sSQL = "";
         sSQL += " insert into MST_COMMENT ";
         sSQL += " (SHOP_ID, TERM_ID, FIELD_NAME, DISPLAY_NO, COMMENT, CREATE_DATE, CREATE_STAFF_ID, UPDATE_DATE, UPDATE_STAFF_ID)";
-        sSQL += " VALUES (" + global.m_iShopCode.ToString() + "," + global.m_iTermCode.ToString();
-        sSQL += "," + oclsStr.StrChange(m_sFIELD_NAME) + "," + (global.getInt(sData[0, 0]) + 1).ToString();
-        sSQL += "," + oclsStr.StrChange(txt_コメント.Text) + "," + sNow + "," + sStaff + "," + sNow + "," + sStaff + ")";
-        if (global.m_objDB.SQL_Execute(sSQL) == false)
+        sSQL += " VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p5,@p6)";
+        if (global.m_objDB.SQL_Execute(sSQL, global.m_iShopCode, global.m_iTermCode, m_sFIELD_NAME, global.getInt(sData[0, 0]) + 1,
+            txt_コメント.Text, sNow, sStaff) == false)
         {
             global.Show_ErrorMessage(this, new frmError(), "DB登録に失敗しました");
             return;
@@ -77,17 +76,16 @@ public class frmコメント管理 : Form
             return;
         }
 
-        clsStr oclsStr = new clsStr();
-        global.m_objDB.SQL_Execute("Delete From MST_COMMENT Where FIELD_NAME=" + oclsStr.StrChange(m_sFIELD_NAME)
-            + " and COMMENT=" + oclsStr.StrChange(list_コメント.SelectedItem.ToString()));
+        global.m_objDB.SQL_Execute("Delete From MST_COMMENT Where FIELD_NAME=@p0"
+            + " and COMMENT=@p1", m_sFIELD_NAME, list_コメント.SelectedItem.ToString());
         Set_List();
     }
 
     void Set_List()
     {
         string[,] sData = new string[1000, 1];
-        int iRow = global.m_objDB.SQL_Select("Select COMMENT From MST_COMMENT Where FIELD_NAME=" + new clsStr().StrChange(m_sFIELD_NAME)
-            + " Order by DISPLAY_NO", sData);
+        int iRow = global.m_objDB.SQL_Select("Select COMMENT From MST_COMMENT Where FIELD_NAME=@p0"
+            + " Order by DISPLAY_NO", sData, m_sFIELD_NAME);
         list_コメント.Items.Clear();
         for (int i = 0; i < iRow; i++)
         {

@@ -45,8 +45,8 @@ public class frm受付管理 : Form
         clsStr oclsStr = new clsStr();
         string sSQL = "";
         sSQL += " insert into TRAN_YOYAKU (USER_ID, YOYAKU_DATE) ";
-        sSQL += " VALUES (" + oclsStr.GetVal(m_sUSER_ID) + "," + oclsStr.StrDateTime(dtp_受付日.Value.ToString("yyyy/MM/dd HH:mm:00")) + ")";
-        if (global.m_objDB.SQL_Execute(sSQL) == false)
+        sSQL += " VALUES (@p0,@p1)";
+        if (global.m_objDB.SQL_Execute(sSQL, oclsStr.GetVal(m_sUSER_ID), clsDB.DateValue(dtp_受付日.Value.ToString("yyyy/MM/dd HH:mm:00"))) == false)
         {
             global.Show_ErrorMessage(this, new frmError(), "DB登録に失敗しました");
             return;
@@ -57,8 +57,8 @@ public class frm受付管理 : Form
     void Set_List()
     {
         string[,] sData = new string[999, 1];
-        int iRow = global.m_objDB.SQL_Select("Select YOYAKU_DATE From TRAN_YOYAKU Where USER_ID=" + new clsStr().GetVal(m_sUSER_ID)
-            + " Order by YOYAKU_DATE desc", sData);
+        int iRow = global.m_objDB.SQL_Select("Select YOYAKU_DATE From TRAN_YOYAKU Where USER_ID=@p0"
+            + " Order by YOYAKU_DATE desc", sData, new clsStr().GetVal(m_sUSER_ID));
         list_受付日.Items.Clear();
         for (int i = 0; i < iRow; i++)
         {

@@ -52,13 +52,14 @@ public class frm履歴参照 : Form
         sSQL += " ,WORK_STAFF_NAME ";
         sSQL += " FROM TRAN_POS_ITEM ";
         sSQL += " WHERE ";
-        sSQL += "     SHOP_ID=" + global.m_iShopCode.ToString();
-        sSQL += " and EOD_DATE between " + oclsStr.StrDateTime(sDay) + " and " + oclsStr.StrDateTime(sDay + " 23:59:59");
-        sSQL += " and DEN_NO=" + oclsStr.GetVal(sDEN_NO);
+        sSQL += "     SHOP_ID=@p0";
+        sSQL += " and EOD_DATE between @p1 and @p2";
+        sSQL += " and DEN_NO=@p3";
         sSQL += " and LINE_DELETE_FLG=0";
         sSQL += " Order by LINE_NO";
         this.Text = "売上明細 " + sDay + " 伝票No." + sDEN_NO;
-        Set_List(sSQL, new string[] { "行", "品名", "数量", "単価", "金額", "値引", "値引額", "担当" });
+        Set_List(sSQL, new string[] { "行", "品名", "数量", "単価", "金額", "値引", "値引額", "担当" },
+            global.m_iShopCode, clsDB.DateValue(sDay), clsDB.DateValue(sDay + " 23:59:59"), oclsStr.GetVal(sDEN_NO));
     }
 
     /// <summary>
@@ -80,9 +81,9 @@ public class frm履歴参照 : Form
         sSQL += "  ,主担当スタッフ名 ";
         sSQL += " FROM D売上情報 IN '' [Ms Access;PWD=YOUR_DB_PASSWORD;DATABASE=" + global.m_sDATA_CONVERT_OLD_FILE_PATH + ";] ";
         sSQL += " where ";
-        sSQL += "  ReceiptID =" + oclsStr.GetVal(sReceiptID);
+        sSQL += "  ReceiptID =@p0";
         this.Text = "売上明細（旧データ） " + sDATE + " 伝票No." + sReceiptID;
-        Set_List(sSQL, new string[] { "伝票", "日時", "明細数", "税込", "値引", "預り", "釣", "支払方法", "主担当" });
+        Set_List(sSQL, new string[] { "伝票", "日時", "明細数", "税込", "値引", "預り", "釣", "支払方法", "主担当" }, oclsStr.GetVal(sReceiptID));
     }
 
     /// <summary>
@@ -90,7 +91,7 @@ public class frm履歴参照 : Form
     /// </summary>
     public void Set_施術カルテ(string sUSER_ID)
     {
-        string sWhere = " WHERE USER_ID=" + new clsStr().GetVal(sUSER_ID);
+        string sWhere = " WHERE USER_ID=@p0";
         string sSQL = "";
         sSQL += " Select HAIR_DATE, 'カット', CUT_STAFF_NAME, CUT_INFO_01, CUT_COMMENT01, CUT_BIKOU FROM TRAN_USER_HAIR_CUT" + sWhere;
         sSQL += " UNION ALL Select HAIR_DATE, 'カラー', COLOR_STAFF_NAME, COLOR_INFO_01, COLOR_COMMENT_01, COLOR_BIKOU FROM TRAN_USER_HAIR_COLOR" + sWhere;
@@ -98,13 +99,13 @@ public class frm履歴参照 : Form
         sSQL += " UNION ALL Select HAIR_DATE, 'ストレート', STRAIGHT_STAFF_NAME, STRAIGHT_YAKUEKI1, STRAIGHT_COMMENT01, STRAIGHT_BIKOU FROM TRAN_USER_HAIR_STRAIGHT" + sWhere;
         sSQL += " Order by 1 desc";
         this.Text = "施術カルテ 顧客ID:" + sUSER_ID + " " + global.Get_USER_NAME(sUSER_ID);
-        Set_List(sSQL, new string[] { "施術日", "施術", "担当", "内容", "コメント", "備考" });
+        Set_List(sSQL, new string[] { "施術日", "施術", "担当", "内容", "コメント", "備考" }, new clsStr().GetVal(sUSER_ID));
     }
 
-    void Set_List(string sSQL, string[] sHeader)
+    void Set_List(string sSQL, string[] sHeader, params object[] oArgs)
     {
         string[,] sData = new string[999, sHeader.Length];
-        int iRow = global.m_objDB.SQL_Select(sSQL, sData);
+        int iRow = global.m_objDB.SQL_Select(sSQL, sData, oArgs);
 
         grid_一覧.Rows.Clear();
         grid_一覧.Columns.Clear();

@@ -87,8 +87,8 @@ static partial class global
         if (sUSER_ID != "")
         {
             string[,] sData = new string[1, 8];
-            if (m_objDB.SQL_Select("Select USER_ID, USER_NAME, USER_NAME_KANA, TEL1, MAIL1, ZIP_CODE, ADDRESS1, ADDRESS2 From MST_USER Where USER_ID="
-                + new clsStr().GetVal(sUSER_ID), sData) > 0)
+            if (m_objDB.SQL_Select("Select USER_ID, USER_NAME, USER_NAME_KANA, TEL1, MAIL1, ZIP_CODE, ADDRESS1, ADDRESS2 From MST_USER Where USER_ID=@p0",
+                sData, new clsStr().GetVal(sUSER_ID)) > 0)
             {
                 lstUser.Add(new string[] { sData[0, 0], sData[0, 1], sData[0, 2], sData[0, 3], sData[0, 4], sData[0, 5], sData[0, 6], sData[0, 7] });
             }

@@ -208,19 +208,19 @@ static partial class global
     }
 
     //--------------------------------
-    // MST_SYSTEM（店舗・端末ごとの設定）
+    // MST_SYSTEM（店舗・端末ごとの設定）：条件は @p0～@p3、値は @p4（oArgs に入る）
     //--------------------------------
-    static string Get_DB_INI_Where(string sSection, string sItem)
+    static string Get_DB_INI_Where(string sSection, string sItem, string sValue, out object[] oArgs)
     {
-        clsStr cStr = new clsStr();
-        return " Where SHOP_ID=" + m_iShopCode.ToString() + " and TERM_ID=" + m_iTermCode.ToString()
-             + " and SECTION_NAME=" + cStr.StrChange(sSection) + " and ITEM_NAME=" + cStr.StrChange(sItem);
+        oArgs = new object[] { m_iShopCode, m_iTermCode, sSection, sItem, sValue ?? "" };
+        return " Where SHOP_ID=@p0 and TERM_ID=@p1 and SECTION_NAME=@p2 and ITEM_NAME=@p3";
     }
 
     public static string Get_DB_INI(string sSection, string sItem)
     {
+        object[] oArgs;
         string[,] sData = new string[1, 1];
-        if (m_objDB.SQL_Select("Select ITEM_VALUE From MST_SYSTEM" + Get_DB_INI_Where(sSection, sItem), sData) <= 0) return "";
+        if (m_objDB.SQL_Select("Select ITEM_VALUE From MST_SYSTEM" + Get_DB_INI_Where(sSection, sItem, "", out oArgs), sData, oArgs) <= 0) return "";
         return sData[0, 0] ?? "";
     }
 
@@ -231,16 +231,15 @@ static partial class global
 
     public static bool Set_DB_INI(string sSection, string sItem, string sValue)
     {
-        clsStr cStr = new clsStr();
+        object[] oArgs;
+        string sWhere = Get_DB_INI_Where(sSection, sItem, sValue, out oArgs);
         string[,] sData = new string[1, 1];
-        m_objDB.SQL_Select("Select Count(*) From MST_SYSTEM" + Get_DB_INI_Where(sSection, sItem), sData);
+        m_objDB.SQL_Select("Select Count(*) From MST_SYSTEM" + sWhere, sData, oArgs);
         if (getInt(sData[0, 0]) > 0)
         {
-            return m_objDB.SQL_Execute("Update MST_SYSTEM Set ITEM_VALUE=" + cStr.StrChange(sValue) + Get_DB_INI_Where(sSection, sItem));
+            return m_objDB.SQL_Execute("Update MST_SYSTEM Set ITEM_VALUE=@p4" + sWhere, oArgs);
         }
-        return m_objDB.SQL_Execute("Insert into MST_SYSTEM (SHOP_ID, TERM_ID, SECTION_NAME, ITEM_NAME, ITEM_VALUE) Values ("
-            + m_iShopCode.ToString() + "," + m_iTermCode.ToString() + "," + cStr.StrChange(sSection) + ","
-            + cStr.StrChange(sItem) + "," + cStr.StrChange(sValue) + ")");
+        return m_objDB.SQL_Execute("Insert into MST_SYSTEM (SHOP_ID, TERM_ID, SECTION_NAME, ITEM_NAME, ITEM_VALUE) Values (@p0,@p1,@p2,@p3,@p4)", oArgs);
     }
 
     //--------------------------------
@@ -248,17 +247,16 @@ static partial class global
     //--------------------------------
     public static void Set_SystemCode_Add(string sKind, string sNo, string sValue, string sName)
     {
-        clsStr cStr = new clsStr();
-        string sWhere = " Where CODE_KIND=" + cStr.StrChange(sKind) + " and CODE_NO=" + getInt(sNo).ToString();
+        object[] oArgs = { sKind, getInt(sNo), sValue, sName };
+        string sWhere = " Where CODE_KIND=@p0 and CODE_NO=@p1";
         string[,] sData = new string[1, 1];
-        m_objDB.SQL_Select("Select Count(*) From MST_SYSTEM_CODE" + sWhere, sData);
+        m_objDB.SQL_Select("Select Count(*) From MST_SYSTEM_CODE" + sWhere, sData, oArgs);
         if (getInt(sData[0, 0]) > 0)
         {
-            m_objDB.SQL_Execute("Update MST_SYSTEM_CODE Set CODE_VALUE=" + cStr.StrChange(sValue) + ", CODE_NAME=" + cStr.StrChange(sName) + sWhere);
+            m_objDB.SQL_Execute("Update MST_SYSTEM_CODE Set CODE_VALUE=@p2, CODE_NAME=@p3" + sWhere, oArgs);
             return;
         }
-        m_objDB.SQL_Execute("Insert into MST_SYSTEM_CODE (CODE_KIND, CODE_NO, CODE_VALUE, CODE_NAME) Values ("
-            + cStr.StrChange(sKind) + "," + getInt(sNo).ToString() + "," + cStr.StrChange(sValue) + "," + cStr.StrChange(sName) + ")");
+        m_objDB.SQL_Execute("Insert into MST_SYSTEM_CODE (CODE_KIND, CODE_NO, CODE_VALUE, CODE_NAME) Values (@p0,@p1,@p2,@p3)", oArgs);
     }
 
     //--------------------------------
@@ -296,8 +294,8 @@ static partial class global
     static string[,] Get_SystemCode(string sKind)
     {
         string[,] sData = new string[1000, 2];
-        int iCnt = m_objDB.SQL_Select("Select CODE_VALUE, CODE_NAME From MST_SYSTEM_CODE Where CODE_KIND="
-            + new clsStr().StrChange(sKind) + " Order by CODE_NO", sData);
+        int iCnt = m_objDB.SQL_Select("Select CODE_VALUE, CODE_NAME From MST_SYSTEM_CODE Where CODE_KIND=@p0"
+            + " Order by CODE_NO", sData, sKind);
         string[,] sRet = new string[Math.Max(iCnt, 0), 2];
         for (int i = 0; i < sRet.GetLength(0); i++)
         {
@@ -387,8 +385,8 @@ static partial class global
         string sField = (combo.Tag ?? "").ToString();
         if (sField == "") sField = combo.Name;
         string[,] sData = new string[1000, 1];
-        int iCnt = m_objDB.SQL_Select("Select COMMENT From MST_COMMENT Where FIELD_NAME=" + new clsStr().StrChange(sField)
-            + " Order by DISPLAY_NO", sData);
+        int iCnt = m_objDB.SQL_Select("Select COMMENT From MST_COMMENT Where FIELD_NAME=@p0"
+            + " Order by DISPLAY_NO", sData, sField);
         combo.Items.Clear();
         for (int i = 0; i < iCnt; i++) combo.Items.Add(sData[i, 0] ?? "");
         combo.Text = sValue;
@@ -615,7 +613,7 @@ static partial class global
         int i;
         if (!int.TryParse((sUserID ?? "").Trim(), out i)) return "";
         string[,] sData = new string[1, 1];
-        if (m_objDB.SQL_Select("Select USER_NAME From MST_USER Where USER_ID=" + i.ToString(), sData) <= 0) return "";
+        if (m_objDB.SQL_Select("Select USER_NAME From MST_USER Where USER_ID=@p0", sData, i) <= 0) return "";
         return sData[0, 0] ?? "";
     }
 
@@ -623,8 +621,7 @@ static partial class global
     public static int Set_JYOUSHO(string sZip, ref string sKen, ref string sShi, ref string sCho)
     {
         string[,] sData = new string[100, 3];
-        int iCnt = m_objDB.SQL_Select("Select PREF, CITY, TOWN From MST_ZIP Where ZIP="
-            + new clsStr().StrChange(sZip), sData);
+        int iCnt = m_objDB.SQL_Select("Select PREF, CITY, TOWN From MST_ZIP Where ZIP=@p0", sData, sZip);
         if (iCnt > 0)
         {
             sKen = sData[0, 0] ?? "";

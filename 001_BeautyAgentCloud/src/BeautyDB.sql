@@ -3,7 +3,7 @@
 -- postcodes (global.Set_JYOUSHO): MST_ZIP (ZIP, PREF, CITY, TOWN)
 -- Schema of the program's database (SQLite in a file that keeps its .mdb name).
 -- One CREATE TABLE per table that the code reads or writes, each ending with a semicolon at a line end.
--- Dates are stored as text yyyy/MM/dd HH:mm:ss. The temp_ tables are made by clsSeisan_Tenken itself.
+-- Dates are stored as text yyyy/MM/dd HH:mm:ss. The other temp_ tables are made by clsSeisan_Tenken itself.
 
 CREATE TABLE MST_SYSTEM (
    SHOP_ID INTEGER
@@ -796,6 +796,49 @@ CREATE TABLE TRAN_USER_HISTORY (
 CREATE TABLE TRAN_YOYAKU (
    USER_ID INTEGER
   ,YOYAKU_DATE DATETIME
+);
+
+-- Work tables that the closing (clsSeisan_Tenken) reads and updates but never creates or drops.
+CREATE TABLE temp_TRAN_POS_KAIKEI2 (
+   SHOP_ID INTEGER
+  ,TERM_ID INTEGER
+  ,EOD_DATE DATETIME
+  ,EOD_NO INTEGER
+  ,DEN_NO INTEGER
+  ,LINE_NO INTEGER
+  ,KUBUN INTEGER
+  ,POS_DATETIME DATETIME
+  ,DELETE_FLG INTEGER DEFAULT 0
+  ,KAIKEI_NAME TEXT
+  ,KAIKEI_TYPE INTEGER
+  ,KAIKEI_ID INTEGER
+  ,KAIKEI_QTY INTEGER
+  ,KAIKEI_AZUKARI NUMERIC
+  ,KAIKEI_URIAGE NUMERIC
+  ,GENKIN_TURI NUMERIC
+  ,SYOHINKEN_TURI NUMERIC
+  ,CARD_NUMBER TEXT
+  ,CARD_NAME TEXT
+  ,MEMBER_ID TEXT
+  ,TOKUISAKI_CODE TEXT
+  ,TOKUISAKI_NAME TEXT
+  ,COUPON_CODE TEXT
+  ,CARD_GAISYA_CODE TEXT
+  ,HIURIAGE_FLG INTEGER
+  ,CREATE_DATE DATETIME
+  ,CREATE_STAFF_ID INTEGER
+  ,UPDATE_DATE DATETIME
+  ,UPDATE_STAFF_ID INTEGER
+  ,DUMMY_SURYO INTEGER
+);
+
+CREATE TABLE temp_TRAN_POS_TEIKI (
+   KUBUN INTEGER
+  ,SURYO INTEGER
+  ,KINGAKU_NUKI NUMERIC
+  ,KINGAKU_KOMI NUMERIC
+  ,Kingaku_Zei NUMERIC
+  ,DUMMY_SURYO INTEGER
 );
 
 -- A new database starts on business day 1, dated the day it is made, with cash as its payment.

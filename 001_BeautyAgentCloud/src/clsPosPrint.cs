@@ -612,6 +612,7 @@ class clsPosPrint
 
             // ***明細***
             int iLine = 0;
+            int iGyosu = 0, iTensu = 0;     // 取り消されていない行の行数と点数
             // The loop stops before GetUpperBound(0), so the last array slot is never read. Slots
             // with SHOP_ID 0 count as empty and are skipped.
             for (iLine = 0; iLine < cRegi.m_oRs明細.GetUpperBound(0); iLine++)
@@ -637,6 +638,8 @@ class clsPosPrint
                     else
                     {
                         lineStr += strSep + "<DELETE_FLG>       OFF";
+                        iGyosu++;
+                        iTensu += buf_ms.Suryo;
                     }
                     lineStr += strSep + "<PLU_CODE1>        " + buf_ms.PLU_CODE;
                     lineStr += strSep + "<PLU_CODE2>        ";
@@ -761,11 +764,10 @@ class clsPosPrint
             lineStr += strSep + "<KYAKUSOU_CODE>        ";
             lineStr += strSep + "<KYAKUSOU_NAME>        ";
 
-            // The customer count, line count and item count are always written as 1, whatever the
-            // detail holds.
+            // One customer per slip; the line count and item count are those of the lines not cancelled.
             lineStr += strSep + "<KYAKUSU>              " + "1";
-            lineStr += strSep + "<GYOSU>                " + "1";
-            lineStr += strSep + "<TENSU>                " + "1";
+            lineStr += strSep + "<GYOSU>                " + iGyosu;
+            lineStr += strSep + "<TENSU>                " + iTensu;
 
             lineStr += strSep + "<AZUKARI>              " + (cRegi.m_oRs合計.AZUKARI_Gaku * iZPlus).ToString("0");
             lineStr += strSep + "<GOUKEI_GAKU>          " + (cRegi.m_oRs合計.Goukei_Kingaku_Komi * iZPlus).ToString("0");

@@ -268,6 +268,9 @@ public partial class frm売上登録
 	{
 		if (global.Show_MSG_YesNo(this, new frmMsg_YesNo(), "注文を取り消しますか？") == DialogResult.Yes)
 		{
+			cRegi.Set_TRAM_POS_TTL_Add();
+			cRegi.m_oRs合計.DELETE_FLG = 1;     //一括取消：客面表示を消す
+			Set_客面表示_proc();
 			Set_新規伝票_proc();
 		}
 	}
@@ -366,6 +369,7 @@ public partial class frm売上登録
 		}
 		cRegi = c;
 		cRegi.m_iKUBUN = iKUBUN;
+		cRegi.m_oRs合計.temp_CREATE_STAFF_NAME = global.m_sSTAFF_NAME;
 		Set_伝票出力_proc();
 		Set_新規伝票_proc();
 	}

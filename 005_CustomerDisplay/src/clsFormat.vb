@@ -6,7 +6,7 @@
 ''' </summary>
 Public Class clsFormat
 
-    '取引終了(会計済み: KAIKEI ブロックあり)
+    '取引終了(会計済み: KAIKEI ブロックの預り額が合計に届いた)
     Public m_b取引終了 As Boolean
     'KUBUN (1:売上 2:返品 3:レジマイナス)、一括取消は 999
     Public m_iType As Integer
@@ -20,6 +20,7 @@ Public Class clsFormat
     Public Function ReadFile(ByVal mData As String, ByRef mMsg As String) As Boolean
         Dim mBlock As Dictionary(Of String, String) = m_oHeader
         Dim i As Integer
+        Dim dAzukari As Decimal = 0
 
         m_oHeader.Clear()
         m_oMeisai.Clear()
@@ -37,8 +38,11 @@ Public Class clsFormat
             ElseIf mLine.StartsWith("<") Then
                 i = mLine.IndexOf(">")
                 If i > 0 Then mBlock(mLine.Substring(1, i - 1)) = mLine.Substring(i + 1).Trim()
+                If mLine.StartsWith("<KAIKEI_AZUKARI>") Then dAzukari += Val(mBlock("KAIKEI_AZUKARI"))
             End If
         Next
+        '分割払いの途中(預りが合計に届かない)は取引中
+        If m_b取引終了 Then m_b取引終了 = Math.Abs(dAzukari) >= Math.Abs(Val(GetTag(m_oHeader, "GOUKEI_GAKU")))
 
         If Not m_oHeader.ContainsKey("KUBUN") Then
             mMsg = "HEADER がありません"

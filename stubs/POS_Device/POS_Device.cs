@@ -1,8 +1,9 @@
 // Stand-in for the receipt printer and cash drawer device programs (settings PrinterApp / DrawerApp).
-// Watches the Device folder beside it: answers ###_PRINT.DAT with OK.DAT (ERROR.DAT if unreadable) and
-// keeps the receipt text in Device\receipts\, answers ###_DRAWER_OPEN.DAT with OK_DRAWER.DAT, and ends
-// when no Beauty_Agent_Cloud process remains (under Mono, where other processes are named mono-sgen: when
-// the process that started it has ended).
+// Watches the Device folder beside it: answers ###_PRINT.DAT with OK.DAT holding the text that it printed,
+// which the register stores as the journal (ERROR.DAT if unreadable), and keeps that text in
+// Device\receipts\, answers ###_DRAWER_OPEN.DAT with OK_DRAWER.DAT, and ends when no Beauty_Agent_Cloud
+// process remains (under Mono, where other processes are named mono-sgen: when the process that started
+// it has ended).
 using System;
 using System.IO;
 using System.Text;
@@ -29,7 +30,9 @@ static class POS_Device
                 }
                 catch (Exception e) { sReply = "ERROR.DAT"; sText = e.Message; }
                 try { File.Delete(sPrint); } catch { }
-                File.WriteAllText(Path.Combine(sDir, sReply), sReply == "OK.DAT" ? "" : sText, enc);
+                File.WriteAllText(Path.Combine(sDir, "reply.$$$"), sText, enc);      // whole before the register sees it
+                File.Delete(Path.Combine(sDir, sReply));
+                File.Move(Path.Combine(sDir, "reply.$$$"), Path.Combine(sDir, sReply));
             }
             string sDrawer = Path.Combine(sDir, "###_DRAWER_OPEN.DAT");
             if (File.Exists(sDrawer))

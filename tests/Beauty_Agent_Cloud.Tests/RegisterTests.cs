@@ -1,25 +1,29 @@
+using System;
+using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using System.Reflection;
 using System.Text;
-using System.Threading;
-using System.Threading.Tasks;
 using System.Windows.Forms;
 using Xunit;
 using static TestEnv;
 
 // Sales registration (frm売上登録 with clsRegi, clsPosPrint, clsPosDrawer) through the screen's own buttons.
-public class RegisterTests
+public class RegisterTests : IDisposable
 {
     string m_sDir;
+    Process m_oPrinter;
 
     frm売上登録 Open(string sUSER_ID = "")
     {
         m_sDir = TestEnv.NewDatabase();
         Directory.CreateDirectory(m_sDir + "Device");
+        // the printer stand-in (stubs/POS_Device) in the program folder, as Program.Main starts it
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "POS_Device.exe"), m_sDir + "POS_Device.exe");
+        m_oPrinter = Process.Start(new ProcessStartInfo(m_sDir + "POS_Device.exe") { UseShellExecute = false });
         clsPosPrint.m_strPath = "";
         typeof(clsPosDrawer).GetField("m_strPath", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, "");
-        global.m_sPrinterApp = "printer";
+        global.m_sPrinterApp = "POS_Device.exe";
         global.m_sRealTRAN_FLG = "";
         foreach (string sql in new[] {
             "insert into MST_POS_BUMON (SHOP_ID, BUMON_ID, BUMON_NAME, DISPLAY_NO) values (1, 10, 'Hair', 1)",
@@ -44,21 +48,20 @@ public class RegisterTests
         return f;
     }
 
-    // Stands in for the printer program: takes the print file and answers OK.DAT with one journal line.
-    Task<string> AnswerPrinter()
+    public void Dispose()
     {
-        string dir = m_sDir;
-        return Task.Run(() =>
-        {
-            string dat = dir + "Device/###_PRINT.DAT";
-            for (int i = 0; i < 150 && !File.Exists(dat); i++) Thread.Sleep(100);
-            if (!File.Exists(dat)) return "";
-            Thread.Sleep(100);
-            string text = File.ReadAllText(dat, Encoding.GetEncoding(global.m_sEncoding));
-            File.Delete(dat);
-            File.WriteAllText(dir + "Device/OK.DAT", "JOURNAL\r\n");
-            return text;
-        });
+        m_oPrinter.Kill();
+    }
+
+    static string[] Lines(string text)
+    {
+        return text.TrimEnd('\r', '\n').Split(new[] { "\r\n", "\n" }, StringSplitOptions.None);
+    }
+
+    // The text of the last slip that the stand-in printed
+    string Printed()
+    {
+        return File.ReadAllText(Directory.GetFiles(m_sDir + "Device/receipts").Max());
     }
 
     static string[,] Rows(string sql, int count)
@@ -71,22 +74,20 @@ public class RegisterTests
     // Cut 3300 + Color 5500 = 8800, paid in cash with the tender keys
     string Sale(frm売上登録 f, params string[] tender)
     {
-        Task<string> printer = AnswerPrinter();
         Click(f, "Btn_商品01", "Btn_商品02");
         Click(f, tender);
         Click(f, "CBtn_T_現計");
-        return printer.Result;
+        return Printed();
     }
 
     // The slip number on the tenkey, then the その他 menu
     string Other(frm売上登録 f, string item)
     {
-        Task<string> printer = AnswerPrinter();
         Click(f, "CBtn_Ten_1", "CBtn_その他");
         ToolStripItem mnu = Ctl(f, "CBtn_その他").ContextMenuStrip.Items.Cast<ToolStripItem>().First(m => m.Text == item);
         if (mnu is ToolStripMenuItem && ((ToolStripMenuItem)mnu).DropDownItems.Count > 0) mnu = ((ToolStripMenuItem)mnu).DropDownItems[0];
         mnu.PerformClick();
-        return printer.Result;
+        return Printed();
     }
 
     [Fact]
@@ -104,7 +105,11 @@ public class RegisterTests
         Assert.Equal("5", item[1, 2]);
         string[,] kaikei = Rows("select KAIKEI_NAME, KAIKEI_AZUKARI, KAIKEI_URIAGE, GENKIN_TURI from TRAN_POS_KAIKEI where DEN_NO=1", 1);
         Assert.Equal(new[] { "現金", "10000", "8800", "1200" }, Enumerable.Range(0, 4).Select(i => kaikei[0, i]));
-        Assert.Equal("JOURNAL", Rows("select LINE_STRING from TRAN_POS_E_JNL where DEN_NO=1", 1)[0, 0]);
+        // the journal holds the lines that the printer printed
+        string[] jnl = Lines(print);
+        string[,] rows = new string[200, 1];
+        Assert.Equal(jnl.Length, global.m_objDB.SQL_Select("select LINE_STRING from TRAN_POS_E_JNL where DEN_NO=1 order by LINE_NO", rows));
+        Assert.Equal(jnl, Enumerable.Range(0, jnl.Length).Select(i => rows[i, 0]));
 
         Assert.Contains("<TYPE_URIAGE>", print);
         Assert.Contains("<TURI>                 1200", print);
@@ -121,21 +126,24 @@ public class RegisterTests
     }
 
     [Fact]
-    public void CancelledLine_IsLeftOutOfTheTotal()
+    public void CancelledLine_IsLeftOutOfTheTotalAndTheCount()
     {
         frm売上登録 f = Open();
-        Task<string> printer = AnswerPrinter();
-        Click(f, "Btn_商品01", "Btn_商品02");
+        Click(f, "Btn_商品01", "Btn_商品02", "Btn_商品01", "Btn_商品02");
         ((ListView)Ctl(f, "ListView_明細")).Items[0].Selected = true;
         Click(f, "Btn_明細_行取消");
-        Assert.Equal("5,500", Ctl(f, "Label_合計").Text);
+        Assert.Equal("14,300", Ctl(f, "Label_合計").Text);
+        Assert.Contains("<TENSU>                3", File.ReadAllText(m_sDir + "###_CDISPLAY.DAT", Encoding.GetEncoding(global.m_sEncoding)));
         Click(f, "CBtn_T_現計");
-        Assert.Contains("<DELETE_FLG>       ON", printer.Result);
+        string print = Printed();
+        Assert.Contains("<DELETE_FLG>       ON", print);
+        Assert.Contains("<GYOSU>                3", print);
+        Assert.Contains("<TENSU>                3", print);
 
         string[,] ttl = Rows("select ITEM_GYOUSU, GOUKEI_KINGAKU_KOMI from TRAN_POS_TTL where DEN_NO=1", 1);
-        Assert.Equal("1", ttl[0, 0]);
-        Assert.Equal("5500", ttl[0, 1]);
-        Assert.Equal("1", Rows("select LINE_DELETE_FLG from TRAN_POS_ITEM where DEN_NO=1 and PLU_NAME='Cut'", 1)[0, 0]);
+        Assert.Equal("3", ttl[0, 0]);
+        Assert.Equal("14300", ttl[0, 1]);
+        Assert.Equal("1", Rows("select sum(LINE_DELETE_FLG) from TRAN_POS_ITEM where DEN_NO=1 and PLU_NAME='Cut'", 1)[0, 0]);
         f.Close();
     }
 
@@ -162,7 +170,7 @@ public class RegisterTests
         string[,] moto = Rows("select REGMINUS_FLG, LINE_DELETE_ID, LINE_DELETE_RIYU from TRAN_POS_TTL where DEN_NO=1", 1);
         Assert.Equal(new[] { "1", "3", "Mistake" }, Enumerable.Range(0, 3).Select(i => moto[0, i]));
         Assert.Contains("<TYPE_REGMINUS>", print);
-        Rows("select LINE_STRING from TRAN_POS_E_JNL where DEN_NO=2", 1);
+        Assert.Equal("1", One("select count(*) from TRAN_POS_E_JNL where DEN_NO=2 and LINE_STRING='<TYPE_REGMINUS>'"));
         f.Close();
     }
 
@@ -187,10 +195,11 @@ public class RegisterTests
         frm売上登録 f = Open();
         global.m_sRealTRAN_FLG = "1";
         global.m_sRealTRAN_DIR = m_sDir + "TRAN" + Path.DirectorySeparatorChar;
-        Sale(f);
+        string print = Sale(f);
 
         string[] lines = File.ReadAllLines(global.m_sRealTRAN_DIR + "TRAN_0001_01_20261215_000001.dat").Where(l => l != "").ToArray();
-        Assert.Equal(new[] { "H0", "H1", "H2", "H4", "H4", "H5" }, lines.Select(l => l.Split('\t')[0]));
+        Assert.Equal(new[] { "H0", "H1", "H2", "H4", "H4", "H5" }, lines.Take(6).Select(l => l.Split('\t')[0]));
+        Assert.Equal(Lines(print)[1], lines[6].Split('\t')[10]);      // the journal's second line
         Assert.Contains("\t8800\t", lines[1]);
         global.m_sRealTRAN_FLG = "";
         f.Close();

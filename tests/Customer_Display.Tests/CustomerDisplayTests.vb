@@ -12,12 +12,12 @@ Public Class CustomerDisplayTests
     End Function
 
     ' A sale as clsPosPrint writes it (a return's amounts and every discount negated).
-    Private Shared Function Sale(ByVal kubun As Integer, ByVal kingaku As Integer, ByVal nebiki As Integer, ByVal paid As Boolean) As String
+    Private Shared Function Sale(ByVal kubun As Integer, ByVal kingaku As Integer, ByVal nebiki As Integer, ByVal paid As Integer) As String
         Dim s As String = "<TYPE_URIAGE>" & vbCrLf & "<<HEADER>>" & vbCrLf & "<KUBUN>         " & kubun & vbCrLf &
             "<<MEISAI>>" & vbCrLf & "<DELETE_FLG>       OFF" & vbCrLf & "<PLU_NAME>         カット" & vbCrLf &
             "<SURYO>            1" & vbCrLf & "<WARI>             0" & vbCrLf & "<TANKA>            " & kingaku & vbCrLf &
             "<KINGAKU>          " & kingaku & vbCrLf & "<NEWARIBIKI_GAKU>  " & -nebiki & vbCrLf & "<NEWARIBIKI_NAME>  会員割引" & vbCrLf
-        If paid Then s &= "<<KAIKEI>>" & vbCrLf & "<KAIKEI_AZUKARI>   5000" & vbCrLf
+        If paid > 0 Then s &= "<<KAIKEI>>" & vbCrLf & "<KAIKEI_AZUKARI>   " & paid & vbCrLf
         Return s & "<<FOOTER>>" & vbCrLf & "<STAFF_CODE>           7" & vbCrLf & "<STAFF_NAME>           山田" & vbCrLf &
             "<TENSU>                1" & vbCrLf & "<AZUKARI>              " & kingaku - nebiki & vbCrLf &
             "<GOUKEI_GAKU>          " & kingaku - nebiki & vbCrLf & "<TURI>                 0" & vbCrLf & "<NEWARIBIKI_GAKU>      0" & vbCrLf
@@ -28,16 +28,19 @@ Public Class CustomerDisplayTests
         Dim f As New clsFormat
         Dim msg As String = Nothing
 
-        Assert.True(f.ReadFile(Sale(1, 4000, 500, True), msg))
+        Assert.True(f.ReadFile(Sale(1, 4000, 500, 5000), msg))
         Assert.Equal("売上", f.GetKubun())
         Assert.Equal(1, f.GetMeisaiCount())
         Assert.Equal({"OFF", "カット", "1", "4000", "500", "会員割引"},
                      {f.GetDeleteFlg(0), f.GetPluName(0), f.GetSuryo(0), f.GetKingaku(0), f.GetNewaribikigaku(0), f.GetNewaribikiName(0)})
         Assert.Equal({"3500", "0", "3500", "0", "7 山田"}, {f.GetGoukeigaku(), f.GetGokeiNewaribikigaku(), f.GetAzukarigaku(), f.GetTuri(), f.GetStaff()})
         Assert.True(f.m_b取引終了)
+        ' The first of two payments leaves the sale open.
+        f.ReadFile(Sale(1, 4000, 500, 1000), msg)
+        Assert.False(f.m_b取引終了)
 
         ' The display puts the minus on a return itself, so the file's sign comes off.
-        Assert.True(f.ReadFile(Sale(2, -3000, 0, False), msg))
+        Assert.True(f.ReadFile(Sale(2, -3000, 0, 0), msg))
         Assert.Equal("返品", f.GetKubun())
         Assert.Equal({"3000", "3000", "3000"}, {f.GetTanka(0), f.GetKingaku(0), f.GetGoukeigaku()})
         Assert.Equal(2, f.m_iType)
@@ -56,7 +59,7 @@ Public Class CustomerDisplayTests
         pVFD_READING_PATH = d & "READING.txt"
 
         Assert.Equal("", Get_DataFile())
-        Dim data As String = Sale(1, 4000, 0, False)
+        Dim data As String = Sale(1, 4000, 0, 0)
         File.WriteAllText(pVFD_PATH, data, Encoding.GetEncoding("Shift_JIS"))
         File.WriteAllText(pVFD_WRITING_PATH, "")
         Assert.Equal("NG", Get_DataFile())

@@ -185,6 +185,9 @@ static class Program
             return;
         }
 
+        //精算済みなら次の営業日を開く
+        global.Set_営業日開始_proc();
+
         global.m_strEXCEL_DIR = global.GetAppPath() + @"EXCEL\";            //印刷用Excelパターンファイル格納フォルダ
        
         global.Show_Splash("起動中です…", "外部モジュール起動中・・・", 85, true);    //スプラッシュ表示

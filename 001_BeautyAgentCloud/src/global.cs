@@ -709,6 +709,19 @@ static partial class global
         m_lstProcess.Clear();
     }
 
+    // 起動時：前の営業日が精算済み（EOD_FLG）なら、今日の日付で次の営業日を開く
+    public static void Set_営業日開始_proc()
+    {
+        if (m_iEOD_FLG != 1) return;
+        string sDate = DateTime.Today.ToString("yyyy/MM/dd 00:00:00");
+        Set_DB_INI("SYSTEM", "EOD_NO", (m_iEOD_No + 1).ToString());
+        Set_DB_INI("SYSTEM", "EOD_DATE", sDate);
+        Set_DB_INI("SYSTEM", "SOD_DATE", sDate);
+        Set_DB_INI("SYSTEM", "SOD_FLG", "1");
+        Set_DB_INI("SYSTEM", "EOD_FLG", "0");
+        cMST.Load_MST_TERM();
+    }
+
     public static void Set_DrawerOpen(int iKubun)
     {
         Set_Log("global", "Set_DrawerOpen", "ドロワーオープン 区分=" + iKubun.ToString() + " 担当=" + m_sSTAFF_ID);

@@ -1,5 +1,6 @@
 using System;
 using System.Drawing;
+using System.Linq;
 using System.Windows.Forms;
 
 /// <summary>
@@ -49,6 +50,12 @@ public class mdi基本 : Form
         combo_担当者.SelectedIndexChanged += combo_担当者_SelectedIndexChanged;
         combo_担当者_SelectedIndexChanged(null, null);
         FormClosed += delegate { if (!global.m_bアプリ終了) global.All_Off(); };     //バックアップ画面は自分で All_Off する
+        //画面の中の Application.Exit でこのメニューまで閉じられると Mono では Run が終わらない：画面だけ閉じ、メニューは後で自分で閉じる
+        FormClosing += (s, e) =>
+        {
+            Form[] dlg = Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToArray();
+            if (e.CloseReason == CloseReason.ApplicationExitCall && dlg.Length > 0) { e.Cancel = true; foreach (Form f in dlg) f.Close(); }
+        };
     }
 
     private Button Add_Button(string sText, EventHandler h)
@@ -116,6 +123,11 @@ public class mdi基本 : Form
         {
             global.Show_ErrorMessage(this, new frmError(), sErr);
         }
+        else if (sX_or_Z == "Z")
+        {
+            global.m_iEOD_FLG = 1;          //精算済み：次の起動で次の営業日を開く
+            global.Set_DB_INI("SYSTEM", "EOD_FLG", "1");
+        }
     }
 
     private void Btn_時刻合わせ_Click(object sender, EventArgs e)
@@ -127,6 +139,7 @@ public class mdi基本 : Form
     private void Btn_バックアップ_Click(object sender, EventArgs e)
     {
         Show_Screen(new Beauty_Agent_Cloud.frmバックアップ管理());
+        if (global.m_bアプリ終了) Close();      //バックアップ後はプログラムを終える
     }
 
     private void Btn_ライセンス認証_Click(object sender, EventArgs e)

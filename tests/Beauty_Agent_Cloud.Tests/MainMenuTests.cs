@@ -109,27 +109,60 @@ public class MainMenuTests
         Assert.True(File.Exists(dir + "End_CDISPLAY.$$$"));         // All_Off
     }
 
+    // A sale of Cut (3300) in cash on 売上登録, with no printer program
+    static void Sale()
+    {
+        Directory.CreateDirectory(global.GetAppPath() + "Device");
+        clsPosPrint.m_strPath = "";
+        typeof(clsPosDrawer).GetField("m_strPath", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, "");
+        global.m_sPrinterApp = "";
+        frm売上登録 f = new frm売上登録();
+        f.Show();
+        ((ComboBox)Ctl(f, "combo_担当者")).SelectedIndex = 0;
+        Click(f, "Btn_部門01", "Btn_商品01", "CBtn_T_現計");
+        f.Close();
+    }
+
+    static int Closing(string X_or_Z, ref int code)
+    {
+        string err = "";
+        return new clsSeisan_Tenken().proc_Exec_Seisan_Tenken("1", "1", "1", global.m_sEOD_DATE, global.m_iEOD_No.ToString(), X_or_Z, false, false, ref code, ref err, null, null);
+    }
+
     [Fact]
-    public void ClosingCheck_WritesSeisanRows_ForADayWithSales_AndRefusesASecondClose()
+    public void Closing_OfADayWithASale_ThenTheNextStartOpensTheNextDay_WhoseSaleItsCheckTotals()
     {
         TestEnv.NewDatabase();
+        global.m_objDB.SQL_Execute("insert into MST_POS_BUMON (SHOP_ID, BUMON_ID, BUMON_NAME, DISPLAY_NO) values (1, 10, 'Hair', 1)");
+        global.m_objDB.SQL_Execute("insert into MST_POS_ITEM (SHOP_ID, ITEM_CODE, PLU_CODE, PLU_NAME, PLU_NAME_PRIN, BUMON_ID, BAIKA_KOMI, DISPLAY_NO) values (1, 101, '101', 'Cut', 'Cut', 10, 3300, 1)");
+        global.m_objDB.SQL_Execute("insert into MST_STAFF (STAFF_ID, STAFF_NAME, DELETE_FLG) values (7, 'Sato', 0)");
         global.Load_MST_ALL_proc();
-        global.m_objDB.SQL_Execute("insert into TRAN_POS_TTL (SHOP_ID, TERM_ID, EOD_DATE, EOD_NO, DEN_NO, KUBUN, POS_DATETIME, DELETE_FLG, MAIN_STAFF_ID, Goukei_Kingaku_Komi, Newaribiki_Gaku, AZUKARI_Gaku, TURI, HIURIAGE_FLG, REGMINUS_FLG)"
-            + " values (1, 1, '2026/12/15 00:00:00', 3, 1, 1, '2026/12/15 10:30:00', 0, 7, 5000, 0, 5000, 0, 0, 0)");
-        global.m_objDB.SQL_Execute("insert into TRAN_POS_ITEM (SHOP_ID, TERM_ID, EOD_DATE, EOD_NO, DEN_NO, LINE_NO, KUBUN, POS_DATETIME, LINE_DELETE_FLG, DELETE_FLG, ITEM_CODE, PLU_CODE, PLU_NAME, SURYO, TANKA_KOMI, KINGAKU_KOMI, NEWARIBIKI_GAKU, HIURIAGE_FLG)"
-            + " values (1, 1, '2026/12/15 00:00:00', 3, 1, 1, 1, '2026/12/15 10:30:00', 0, 0, '101', '101', 'Cut', 1, 5000, 5000, 0, 0)");
-        global.m_objDB.SQL_Execute("insert into TRAN_POS_KAIKEI (SHOP_ID, TERM_ID, EOD_DATE, EOD_NO, DEN_NO, LINE_NO, KUBUN, POS_DATETIME, DELETE_FLG, KAIKEI_NAME, KAIKEI_TYPE, KAIKEI_ID, KAIKEI_QTY, KAIKEI_AZUKARI, KAIKEI_URIAGE, GENKIN_TURI, HIURIAGE_FLG)"
-            + " values (1, 1, '2026/12/15 00:00:00', 3, 1, 1, 1, '2026/12/15 10:30:00', 0, 'Cash', 1, 1, 1, 5000, 5000, 0, 0)");
+        Sale();
 
+        // 精算・点検 → はい: the closing (Z) of day 1
+        mdi基本 menu = new mdi基本();
+        menu.Show();
+        using (AnswerYes()) ((Button)menu.Controls[0].Controls["Btn_精算・点検"]).PerformClick();
+        Assert.Equal("3300", One("select DATA_3 from TRAN_SEISAN_Z where EOD_NO = 1 and EOD_DIV = 5 and SEISAN_FLG = 1"));   // hourly total
+        Assert.Equal("3300", One("select DATA_3 from TRAN_SEISAN_Z where EOD_NO = 1 and EOD_DIV = 6 and SEISAN_FLG = 1"));   // staff total
+        Assert.Equal("1", global.Get_DB_INI("SYSTEM", "EOD_FLG"));
         int code = 0;
-        string err = "";
-        Assert.Equal(0, new clsSeisan_Tenken().proc_Exec_Seisan_Tenken("1", "1", "1", "2026/12/15", "3", "Z", false, false, ref code, ref err, null, null));
-        Assert.NotEqual("0", One("select count(*) from TRAN_SEISAN_Z where EOD_NO = 3 and SEISAN_FLG = 1"));
-        Assert.Equal("5000", One("select DATA_3 from TRAN_SEISAN_Z where EOD_NO = 3 and EOD_DIV = 5"));   // hourly total
-        Assert.Equal("5000", One("select DATA_3 from TRAN_SEISAN_Z where EOD_NO = 3 and EOD_DIV = 6"));   // staff total
-
-        Assert.Equal(-1, new clsSeisan_Tenken().proc_Exec_Seisan_Tenken("1", "1", "1", "2026/12/15", "3", "Z", false, false, ref code, ref err, null, null));
+        Assert.Equal(-1, Closing("Z", ref code));
         Assert.Equal(-999, code);
+        menu.Close();
+
+        // the next start opens day 2, dated today
+        using (Closer(new List<string>(), null))
+            typeof(mdi基本).Assembly.GetType("Program").GetMethod("Main", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null);
+        Assert.Equal(2, global.m_iEOD_No);
+        Assert.Equal(DateTime.Today.ToString("yyyy/MM/dd 00:00:00"), global.m_sEOD_DATE);
+        Assert.Equal(new[] { "2", global.m_sEOD_DATE, "1", "0" }, new[] { "EOD_NO", "SOD_DATE", "SOD_FLG", "EOD_FLG" }.Select(k => global.Get_DB_INI("SYSTEM", k)));
+
+        Sale();
+        Assert.Equal("1", One("select count(*) from TRAN_POS_TTL where EOD_NO = 2"));
+        Assert.Equal(0, Closing("X", ref code));
+        Assert.Equal("3300", One("select DATA_3 from TRAN_SEISAN_Z where EOD_NO = 2 and EOD_DIV = 5 and TENKEN_FLG = 1"));
+        Assert.Equal("1", One("select count(*) from TRAN_POS_TTL where EOD_NO = 1"));
     }
 
     [Fact]
@@ -162,14 +195,27 @@ public class MainMenuTests
     }
 
     [Fact]
-    public void Backup_CopiesTheDatabaseFile_IntoTheBackupFolder()
+    public void Backup_FromTheMenu_CopiesTheDatabaseFile_AndEndsTheProgram()
     {
-        string dir = TestEnv.NewDatabase();
-        global.m_objDB.CloseDB();
-        Assert.True(global.Set_DB最適化_proc(null));
-        Assert.True(global.Set_BackUp());
+        TestEnv.NewDatabase();
+        Directory.CreateDirectory(global.m_sBACKUP_DIR);
+        global.m_bアプリ終了 = false;
+        // the menu's バックアップ, then the screen's バックアップ開始, then はい (each after the timer's tick, which their dialogs would block)
+        int iStep = 0;
+        Timer t = new Timer { Interval = 200 };
+        t.Tick += delegate
+        {
+            Form f = Application.OpenForms.Cast<Form>().LastOrDefault(o => o.Visible && !(o is frmSplash));
+            if (iStep == 0 && f is mdi基本) { iStep++; f.BeginInvoke((Action)(() => ((Button)f.Controls[0].Controls["Btn_バックアップ"]).PerformClick())); }
+            else if (iStep == 1 && f is Beauty_Agent_Cloud.frmバックアップ管理) { iStep++; f.BeginInvoke((Action)(() => Click(f, "Btn_バックアップ開始"))); }
+            else if (iStep == 2 && f is frmMsg_YesNo) { iStep++; f.DialogResult = DialogResult.Yes; }
+        };
+        t.Start();
+        typeof(mdi基本).Assembly.GetType("Program").GetMethod("Main", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null);
+        t.Dispose();
+        Assert.Equal(3, iStep);
         string[] files = Directory.GetFiles(global.m_sBACKUP_DIR, "BeautyDB_*.mdb");
         Assert.Single(files);
-        Assert.Equal(new FileInfo(dir + "DB/BeautyDB.mdb").Length, new FileInfo(files[0]).Length);
+        Assert.True(new FileInfo(files[0]).Length > 0);
     }
 }

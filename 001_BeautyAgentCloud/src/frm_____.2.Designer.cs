@@ -194,6 +194,7 @@ public partial class frm現金_出金
         this.FormBorderStyle = FormBorderStyle.None;
         this.StartPosition = FormStartPosition.CenterScreen;
         this.Name = "frm現金_出金";
+        this.Name = "frm現金_出金";
         this.Text = "出金";
         this.Controls.AddRange(new Control[] { this.Panel_Header, this.Label_Title2, this.button_Kubun1, this.button_Kubun2, this.button_Kubun3, this.button_Kubun4, this.button_Kubun5, this.button_Kubun6, this.button_Kubun7, this.button_Kubun8, this.button_Kubun9, this.button_Kubun10, this.button_Kubun11, this.button_Kubun12, this.panel1, this.panel2, this.Panel_Footer });
         this.Load += new System.EventHandler(this.frmKanri_Genkin_Syukkin_Load);

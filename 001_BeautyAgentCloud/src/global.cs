@@ -379,17 +379,16 @@ static partial class global
         Set_ComboValue(combo, sValue);
     }
 
-    // MST_COMMENT の項目（FIELD_NAME はコンボの Tag、無ければ Name）
-    public static void Set_Combo_コメント(ComboBox combo, string sValue)
+    // MST_COMMENT の項目 sField のコメントを一覧に（空ならコンボ自身の項目：Tag、無ければ Name）
+    public static void Set_Combo_コメント(ComboBox combo, string sField)
     {
-        string sField = (combo.Tag ?? "").ToString();
+        if (sField == "") sField = (combo.Tag ?? "").ToString();
         if (sField == "") sField = combo.Name;
         string[,] sData = new string[1000, 1];
         int iCnt = m_objDB.SQL_Select("Select COMMENT From MST_COMMENT Where FIELD_NAME=@p0"
             + " Order by DISPLAY_NO", sData, sField);
         combo.Items.Clear();
         for (int i = 0; i < iCnt; i++) combo.Items.Add(sData[i, 0] ?? "");
-        combo.Text = sValue;
     }
 
     //--------------------------------

@@ -31,14 +31,20 @@ public class CustomerTests
     public void Save_NewCustomer_ThenLoadByIdWithEnter()
     {
         TestEnv.NewDatabase();
+        global.m_objDB.SQL_Execute("insert into MST_COMMENT (FIELD_NAME, DISPLAY_NO, COMMENT) values ('combo_custom02', 1, 'VIP')");
         frm顧客基本データ f = new frm顧客基本データ();
         f.Show();
         Ctl<TextBox>(f, "txt_USER_NAME").Text = "山田花子";
         Ctl<TextBox>(f, "txt_TEL1").Text = "03-1111-2222";
-        Ctl<ComboBox>(f, "combo_custom01").Text = "VIP";
+        ComboBox custom = Ctl<ComboBox>(f, "combo_custom02");
+        Assert.Equal(new object[] { "VIP" }, custom.Items.Cast<object>());    // the custom item's comments, none chosen
+        custom.SelectedIndex = 0;
         using (AnswerYes()) Click(f, "Btn_保存");
         Assert.Equal("1", Ctl<TextBox>(f, "txt_USER_ID").Text);
         Assert.Equal("山田花子", One("select USER_NAME from MST_USER where USER_ID=1"));
+        string[,] c = new string[1, 18];
+        global.m_objDB.SQL_Select("select " + string.Join(",", Enumerable.Range(1, 18).Select(i => "CUSTOM" + i.ToString("00"))) + " from MST_USER where USER_ID=1", c);
+        Assert.Equal(Enumerable.Range(1, 18).Select(i => i == 2 ? "VIP" : ""), Enumerable.Range(0, 18).Select(i => c[0, i]));
 
         Click(f, "Btn_新規");
         Assert.Equal("", Ctl<TextBox>(f, "txt_USER_NAME").Text);
@@ -48,7 +54,7 @@ public class CustomerTests
         typeof(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(f, new object[] { new KeyPressEventArgs('\r') });
         Assert.Equal("山田花子", Ctl<TextBox>(f, "txt_USER_NAME").Text);
         Assert.Equal("03-1111-2222", Ctl<TextBox>(f, "txt_TEL1").Text);
-        Assert.Equal("VIP", Ctl<ComboBox>(f, "combo_custom01").Text);
+        Assert.Equal("VIP", Ctl<ComboBox>(f, "combo_custom02").Text);
         f.Close();
     }
 

@@ -16,6 +16,7 @@ namespace Beauty_Agent_Private_Cloud
             dlg_Open.Multiselect = true;
             dlg_Open.Filter = "JPEG|*.jpg";
             ClientSize = new Size(1180, 760);
+            Name = "frm顧客基本データ";
             Text = "顧客基本データ";
             KeyPreview = true;
             Load += frm顧客基本データ_Load;

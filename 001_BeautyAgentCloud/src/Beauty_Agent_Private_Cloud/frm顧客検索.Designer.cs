@@ -9,6 +9,7 @@ namespace Beauty_Agent_Private_Cloud
         private void InitializeComponent()
         {
             ClientSize = new Size(1180, 760);
+            Name = "frm顧客検索";
             Text = "顧客検索";
             Load += frm最適提案日_Load;
 

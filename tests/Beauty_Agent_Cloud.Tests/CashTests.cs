@@ -1,5 +1,4 @@
 using System.IO;
-using System.Reflection;
 using System.Text;
 using System.Threading;
 using System.Threading.Tasks;
@@ -13,10 +12,7 @@ public class CashTests
     static string Setup()
     {
         string dir = TestEnv.NewDatabase();
-        Directory.CreateDirectory(dir + "Device");
-        // both device classes keep the folder of the first call: point them at this test's folder
-        clsPosPrint.m_strPath = "";
-        typeof(clsPosDrawer).GetField("m_strPath", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, "");
+        DeviceFolder();
         global.m_sPrinterApp = "printer";
         global.m_objDB.SQL_Execute("insert into MST_POS_NYUKIN (SHOP_ID, NYUKIN_KUBUN, NYUKIN_KUBUN_NAME) values (1, 7, 'Change')");
         global.m_objDB.SQL_Execute("insert into MST_POS_SYUKKIN (SHOP_ID, SYUKKIN_KUBUN, SYUKKIN_KUBUN_NAME) values (1, 3, 'Stock')");

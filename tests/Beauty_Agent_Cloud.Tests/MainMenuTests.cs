@@ -58,7 +58,7 @@ public class MainMenuTests
         TestEnv.NewDatabase();
         List<string> seen = new List<string>();
         using (Closer(seen, null))
-            typeof(mdi基本).Assembly.GetType("Program").GetMethod("Main", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null);
+            StartProgram();
         Assert.Equal(new[] { "mdi基本" }, seen);                                  // the menu, and no dialog before it
         Assert.Equal(1, global.Get_DB_INI_Int("SYSTEM_FIX", "20181022_2300"));   // the last FIX_SQL file ran
     }
@@ -112,9 +112,7 @@ public class MainMenuTests
     // A sale of Cut (3300) in cash on 売上登録, with no printer program
     static void Sale()
     {
-        Directory.CreateDirectory(global.GetAppPath() + "Device");
-        clsPosPrint.m_strPath = "";
-        typeof(clsPosDrawer).GetField("m_strPath", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, "");
+        DeviceFolder();
         global.m_sPrinterApp = "";
         frm売上登録 f = new frm売上登録();
         f.Show();
@@ -153,7 +151,7 @@ public class MainMenuTests
 
         // the next start opens day 2, dated today
         using (Closer(new List<string>(), null))
-            typeof(mdi基本).Assembly.GetType("Program").GetMethod("Main", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null);
+            StartProgram();
         Assert.Equal(2, global.m_iEOD_No);
         Assert.Equal(DateTime.Today.ToString("yyyy/MM/dd 00:00:00"), global.m_sEOD_DATE);
         Assert.Equal(new[] { "2", global.m_sEOD_DATE, "1", "0" }, new[] { "EOD_NO", "SOD_DATE", "SOD_FLG", "EOD_FLG" }.Select(k => global.Get_DB_INI("SYSTEM", k)));
@@ -211,7 +209,7 @@ public class MainMenuTests
             else if (iStep == 2 && f is frmMsg_YesNo) { iStep++; f.DialogResult = DialogResult.Yes; }
         };
         t.Start();
-        typeof(mdi基本).Assembly.GetType("Program").GetMethod("Main", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null);
+        StartProgram();
         t.Dispose();
         Assert.Equal(3, iStep);
         string[] files = Directory.GetFiles(global.m_sBACKUP_DIR, "BeautyDB_*.mdb");

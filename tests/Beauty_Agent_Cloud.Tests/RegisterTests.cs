@@ -2,7 +2,6 @@ using System;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
-using System.Reflection;
 using System.Text;
 using System.Windows.Forms;
 using Xunit;
@@ -17,12 +16,10 @@ public class RegisterTests : IDisposable
     frm売上登録 Open(string sUSER_ID = "")
     {
         m_sDir = TestEnv.NewDatabase();
-        Directory.CreateDirectory(m_sDir + "Device");
+        DeviceFolder();
         // the printer stand-in (stubs/POS_Device) in the program folder, as Program.Main starts it
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "POS_Device.exe"), m_sDir + "POS_Device.exe");
         m_oPrinter = Process.Start(new ProcessStartInfo(m_sDir + "POS_Device.exe") { UseShellExecute = false });
-        clsPosPrint.m_strPath = "";
-        typeof(clsPosDrawer).GetField("m_strPath", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, "");
         global.m_sPrinterApp = "POS_Device.exe";
         global.m_sRealTRAN_FLG = "";
         foreach (string sql in new[] {

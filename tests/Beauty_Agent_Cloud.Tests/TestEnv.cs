@@ -25,6 +25,21 @@ internal static class TestEnv
         return dir;
     }
 
+    // The program folder's Device folder, for the printer and drawer classes: both keep the folder of
+    // their first call, so they are pointed at this test's folder again.
+    public static void DeviceFolder()
+    {
+        Directory.CreateDirectory(global.GetAppPath() + "Device");
+        clsPosPrint.m_strPath = "";
+        typeof(clsPosDrawer).GetField("m_strPath", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, "");
+    }
+
+    // Program.Main, as the program starts
+    public static void StartProgram()
+    {
+        typeof(mdi基本).Assembly.GetType("Program").GetMethod("Main", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null);
+    }
+
     // A form's control by the name of its (private) field.
     public static T Ctl<T>(Form f, string name) where T : Control
     {

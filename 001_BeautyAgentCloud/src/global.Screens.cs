@@ -211,14 +211,15 @@ static partial class global
         Start_Shell(null, sUrl + Uri.EscapeDataString(sKey), "ブラウザを起動できませんでした");
     }
 
-    // 関連付けられたプログラムで開く（Mono では xdg-open）
+    // 関連付けられたプログラムで開く（Unix では xdg-open にアドレスを渡す）
     static void Start_Shell(Form frm, string sUrl, string sErrMsg)
     {
         try
         {
-            ProcessStartInfo psi = new ProcessStartInfo(sUrl);
-            psi.UseShellExecute = true;
-            Process.Start(psi);
+            if (Environment.OSVersion.Platform == PlatformID.Unix)
+                Process.Start(new ProcessStartInfo("xdg-open", "\"" + sUrl + "\"") { UseShellExecute = false });
+            else
+                Process.Start(new ProcessStartInfo(sUrl) { UseShellExecute = true });
         }
         catch (Exception ex)
         {

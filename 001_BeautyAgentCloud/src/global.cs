@@ -388,6 +388,7 @@ static partial class global
         int iCnt = m_objDB.SQL_Select("Select COMMENT From MST_COMMENT Where FIELD_NAME=@p0"
             + " Order by DISPLAY_NO", sData, sField);
         combo.Items.Clear();
+        combo.Text = "";
         for (int i = 0; i < iCnt; i++) combo.Items.Add(sData[i, 0] ?? "");
     }
 

@@ -1,3 +1,4 @@
+using System;
 using System.Drawing;
 using System.Drawing.Imaging;
 using System.IO;
@@ -48,6 +49,7 @@ public class CustomerTests
 
         Click(f, "Btn_新規");
         Assert.Equal("", Ctl<TextBox>(f, "txt_USER_NAME").Text);
+        Assert.Equal("", custom.Text);      // the next customer does not take the custom item over
         TextBox id = Ctl<TextBox>(f, "txt_USER_ID");
         id.Text = "1";
         f.ActiveControl = id;
@@ -114,7 +116,48 @@ public class CustomerTests
         Ctl<NumericUpDown>(s, "numericUpDown2").Value = 7;
         Click(s, "Btn_検索_バースデー");
         Assert.Equal(new[] { "2" }, Ids(s));
+
+        Ctl<ComboBox>(s, "combo_custom01").Text = "VIP";
+        Click(s, "Btn_新規");       // クリア
+        Assert.Equal("", Ctl<ComboBox>(s, "combo_custom01").Text);
         s.Close();
+    }
+
+    [Fact]
+    public void HelpAndMail_OpenTheirAddressesThroughXdgOpen()
+    {
+        TestEnv.NewDatabase();
+        string sDir = Path.Combine(Path.GetTempPath(), "xdg" + Guid.NewGuid().ToString("N"));
+        Directory.CreateDirectory(sDir);
+        File.WriteAllText(Path.Combine(sDir, "xdg-open"), "#!/bin/sh\necho \"$1\" >> \"$0.log\"\n");
+        System.Diagnostics.Process.Start("chmod", "+x " + sDir + "/xdg-open").WaitForExit();
+        string sPath = Environment.GetEnvironmentVariable("PATH");
+        Environment.SetEnvironmentVariable("PATH", sDir + ":" + sPath);
+        try
+        {
+            global.Set_DB_INI("SYSTEM", "HELP_URL", "http://help.example/?key=");
+            frm顧客検索 s = Search(0);
+            global.m_objDB.SQL_Execute("update MST_USER set MAIL1='hanako@example.jp' where USER_ID=1");
+            frm顧客基本データ f = new frm顧客基本データ();
+            f.Show();
+            using (AnswerYes())     // closes the error message if xdg-open can't be started
+            {
+                Click(s, "Btn_ヘルプ");
+                Ctl<TextBox>(s, "txt_郵便").Text = "100";
+                Click(s, "Btn_検索_一般", "Btn_出力");
+                Click(f, "Btn_ヘルプ");
+            }
+            string sLog = Path.Combine(sDir, "xdg-open.log");
+            for (int i = 0; i < 100 && (!File.Exists(sLog) || File.ReadAllLines(sLog).Length < 3); i++) System.Threading.Thread.Sleep(50);
+            Assert.Equal(new[] { "http://help.example/?key=" + Uri.EscapeDataString(f.Name), "http://help.example/?key=" + Uri.EscapeDataString(s.Name), "mailto:hanako@example.jp" }.OrderBy(l => l),
+                File.ReadAllLines(sLog).OrderBy(l => l));
+            s.Close();
+            f.Close();
+        }
+        finally
+        {
+            Environment.SetEnvironmentVariable("PATH", sPath);
+        }
     }
 
     [Fact]

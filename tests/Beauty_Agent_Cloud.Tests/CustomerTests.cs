@@ -126,11 +126,10 @@ public class CustomerTests
     [Fact]
     public void HelpAndMail_OpenTheirAddressesThroughXdgOpen()
     {
-        TestEnv.NewDatabase();
-        string sDir = Path.Combine(Path.GetTempPath(), "xdg" + Guid.NewGuid().ToString("N"));
-        Directory.CreateDirectory(sDir);
-        File.WriteAllText(Path.Combine(sDir, "xdg-open"), "#!/bin/sh\necho \"$1\" >> \"$0.log\"\n");
-        System.Diagnostics.Process.Start("chmod", "+x " + sDir + "/xdg-open").WaitForExit();
+        string sDir = TestEnv.NewDatabase();     // the program's folder, also the recording xdg-open's
+        string sOpen = Path.Combine(sDir, "xdg-open");
+        File.WriteAllText(sOpen, "#!/bin/sh\necho \"$1\" >> \"$0.log\"\n");
+        System.Diagnostics.Process.Start("chmod", "+x " + sOpen).WaitForExit();
         string sPath = Environment.GetEnvironmentVariable("PATH");
         Environment.SetEnvironmentVariable("PATH", sDir + ":" + sPath);
         try
@@ -147,7 +146,7 @@ public class CustomerTests
                 Click(s, "Btn_検索_一般", "Btn_出力");
                 Click(f, "Btn_ヘルプ");
             }
-            string sLog = Path.Combine(sDir, "xdg-open.log");
+            string sLog = sOpen + ".log";
             for (int i = 0; i < 100 && (!File.Exists(sLog) || File.ReadAllLines(sLog).Length < 3); i++) System.Threading.Thread.Sleep(50);
             Assert.Equal(new[] { "http://help.example/?key=" + Uri.EscapeDataString(f.Name), "http://help.example/?key=" + Uri.EscapeDataString(s.Name), "mailto:hanako@example.jp" }.OrderBy(l => l),
                 File.ReadAllLines(sLog).OrderBy(l => l));

@@ -117,6 +117,24 @@ public class CustomerTests
         Click(s, "Btn_検索_バースデー");
         Assert.Equal(new[] { "2" }, Ids(s));
 
+        // this month and next month together
+        DateTime d = DateTime.Today;
+        global.m_objDB.SQL_Execute("update MST_USER set BIRTHDAY_MM=" + d.Month + " where USER_ID=1");
+        global.m_objDB.SQL_Execute("update MST_USER set BIRTHDAY_MM=" + d.AddMonths(1).Month + " where USER_ID=2");
+        Ctl<RadioButton>(s, "radioButton1").Checked = true;
+        Ctl<CheckBox>(s, "checkBox1").Checked = true;
+        Ctl<CheckBox>(s, "checkBox2").Checked = true;
+        Click(s, "Btn_検索_バースデー");
+        Assert.Equal(new[] { "1", "2" }, Ids(s).OrderBy(i => i));
+
+        // the next 5 weeks always pass a month end
+        global.m_objDB.SQL_Execute("update MST_USER set BIRTHDAY_MM=" + d.AddDays(10).Month + ", BIRTHDAY_DD=" + d.AddDays(10).Day + " where USER_ID=1");
+        global.m_objDB.SQL_Execute("update MST_USER set BIRTHDAY_MM=" + d.AddDays(-1).Month + ", BIRTHDAY_DD=" + d.AddDays(-1).Day + " where USER_ID=2");
+        Ctl<RadioButton>(s, "radioButton2").Checked = true;
+        Ctl<NumericUpDown>(s, "numericUpDown1").Value = 5;
+        Click(s, "Btn_検索_バースデー");
+        Assert.Equal(new[] { "1" }, Ids(s));
+
         Ctl<ComboBox>(s, "combo_custom01").Text = "VIP";
         Click(s, "Btn_新規");       // クリア
         Assert.Equal("", Ctl<ComboBox>(s, "combo_custom01").Text);

@@ -48,8 +48,7 @@ namespace Beauty_Agent_Private_Cloud
                 STR絞り込み2 = "";
 
                 // If neither box is checked, no month filter is added and every customer with
-                // USER_ID > 0 is returned. If both are checked, both conditions are added with
-                // "and".
+                // USER_ID > 0 is returned. If both are checked, either month matches.
                 if (this.checkBox1.Checked == true)
                 {
                     // "MM" gives two digits, such as "05", which the SQL reads as the number 5.
@@ -61,6 +60,11 @@ namespace Beauty_Agent_Private_Cloud
                     // AddMonths(1) wraps the year, so in December this gives "01".
                     STR次月 = DateTime.Now.AddMonths(1).ToString("MM");
                     STR絞り込み2 = "  and BIRTHDAY_MM=" + STR次月;
+                    if (STR月.Length > 0)
+                    {
+                        STR絞り込み1 = "  and BIRTHDAY_MM in (" + STR月 + "," + STR次月 + ")";
+                        STR絞り込み2 = "";
+                    }
                 }
 
                 str = "";
@@ -94,15 +98,19 @@ namespace Beauty_Agent_Private_Cloud
                 // The spinner counts weeks, so 2 gives 14 days ahead.
                 int intCtrlNUD_表示日数 = Convert.ToInt32(this.numericUpDown1.Value) * 7;
                 string STR開始月 = DateTime.Now.ToString("MM");
-                // Month and day are each bounded on their own. For example, with 2 weeks from the
-                // 10th of March, months run 03 to 03 and days run 10 to 24.
+                // Month and day are combined as MMdd, and a range past year end wraps. For example,
+                // with 2 weeks from the 10th of March, the range runs 0310 to 0324.
                 string STR終了月 = DateTime.Now.AddDays(intCtrlNUD_表示日数).ToString("MM");
-
-                string STR月1 = "  and BIRTHDAY_MM Between " + STR開始月 + " and " + STR終了月;
 
                 string STR日 = DateTime.Now.ToString("dd");
                 string STR次日 = DateTime.Now.AddDays(intCtrlNUD_表示日数).ToString("dd");
-                string STR日1= "  and BIRTHDAY_DD Between " + STR日 + " and " + STR次日;
+                string STR開始 = STR開始月 + STR日;
+                string STR終了 = STR終了月 + STR次日;
+
+                string STR月1 = string.CompareOrdinal(STR開始, STR終了) <= 0
+                    ? "  and BIRTHDAY_MM*100+BIRTHDAY_DD Between " + STR開始 + " and " + STR終了
+                    : "  and ( BIRTHDAY_MM*100+BIRTHDAY_DD >= " + STR開始 + " or BIRTHDAY_MM*100+BIRTHDAY_DD <= " + STR終了 + " )";
+                string STR日1 = "";
 
                 str = "";
                 str = str + " SELECT  ";

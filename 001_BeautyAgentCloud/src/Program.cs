@@ -169,9 +169,9 @@ static class Program
         if (global.Get_DB_INI_Int("SYSTEM_FIX", "20181202_0200") != 1)
         {
             global.Set_SystemCode_Add("1036", "1", "0", "無し");
-            global.Set_SystemCode_Add("1036", "1", "1", "あり");
+            global.Set_SystemCode_Add("1036", "2", "1", "あり");
             global.Set_SystemCode_Add("1037", "1", "0", "無し");
-            global.Set_SystemCode_Add("1037", "1", "1", "あり");
+            global.Set_SystemCode_Add("1037", "2", "1", "あり");
             global.Set_DB_INI("SYSTEM_FIX", "20181202_0200", "1");
         }
 

@@ -61,6 +61,7 @@ public class MainMenuTests
             StartProgram();
         Assert.Equal(new[] { "mdi基本" }, seen);                                  // the menu, and no dialog before it
         Assert.Equal(1, global.Get_DB_INI_Int("SYSTEM_FIX", "20181022_2300"));   // the last FIX_SQL file ran
+        Assert.Equal("4", One("select count(*) from MST_SYSTEM_CODE where CODE_KIND in ('1036', '1037')"));   // 無し and あり of both lists
     }
 
     [Fact]

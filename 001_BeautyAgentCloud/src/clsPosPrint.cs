@@ -25,6 +25,7 @@ class clsPosPrint
         }
         // ロゴを出力する場合のフラグ
         int iPreView = 1;
+        int iSaveLanguage = global.m_iLanguage;
 
         bool bCommercial = false;
 
@@ -274,7 +275,7 @@ class clsPosPrint
         // 出力ファイル移動
         System.IO.File.Move(strPath, buf_file);
         // 言語コードを戻す
-        global.m_iLanguage = 1;
+        global.m_iLanguage = iSaveLanguage;
         //--------------------
         // 印刷終了待ち
         //--------------------
@@ -800,7 +801,7 @@ class clsPosPrint
                     string strSKName = " \\" + global.getKingaku(cRegi.m_oRsサ券値引[iLineNo].NEBIKI_GAKU.ToString());
                     string strSK1 = strSK.Replace("%NAME%", strSKName);
 
-                    lineStr = lineStr + strSep + "<FOOTER_WARIKOMI_LINE" + ((iLineNo + 1)).ToString() + ">  " + strSK1;
+                    lineStr = (iLineNo == 0 ? "" : lineStr + strSep) + "<FOOTER_WARIKOMI_LINE" + ((iLineNo + 1)).ToString() + ">  " + strSK1;
                 }
                 objSW.WriteLine(lineStr);
             }

@@ -129,8 +129,7 @@ internal class clsRegi
 
     /// <summary>
     /// Clears the slip number, point-card number, line counters and the settled flag for a new
-    /// sale. It does not reset the service-voucher counter or the array contents. Stale lines past
-    /// the counters remain until they are overwritten.
+    /// sale. The item and payment arrays are emptied, so no lines from an earlier sale remain.
     /// </summary>
     public void Init()
     {
@@ -139,6 +138,9 @@ internal class clsRegi
         this.m_i明細_LineNo = 0;
         this.m_i会計_LineNo = 0;
         this.m_i値割引_LineNo = 0;
+        this.m_iサ券値引_LineNo = 0;
+        Array.Clear(this.m_oRs明細, 0, this.m_oRs明細.Length);
+        Array.Clear(this.m_oRs会計, 0, this.m_oRs会計.Length);
         this.m_b確定FLG = false;
     }
 
@@ -467,16 +469,15 @@ internal class clsRegi
     {
         decimal num;
         // Takes the voucher amount off the unit price and rebuilds the line as if the quantity
-        // were 1. For example, 1080 minus a 200 voucher gives 880. The tax-exclusive price is 880
-        // - floor(880 * 8 / 108) = 880 - 65 = 815, and the tax is 65. The index is the zero-based
-        // slot of the target item.
+        // were 1. For example, 1100 minus a 200 voucher gives 900. At a rate of 10, the
+        // tax-exclusive price is 900 - floor(900 * 10 / 110) = 900 - 81 = 819, and the tax is 81.
+        // The index is the zero-based slot of the target item.
         num = this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi - m_dcサ券値引額;
         this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi = num;
         this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi = decimal.One * num;
-        // The 8/108 ratio is fixed here and does not follow global.m_iTAX_RATE.
-        this.m_oRs明細[m_i対象明細_LineNo].Tanka_Nuki = num - Math.Floor(num * new decimal(8) / new decimal(108));
+        this.m_oRs明細[m_i対象明細_LineNo].Tanka_Nuki = num - Math.Floor(num * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
         this.m_oRs明細[m_i対象明細_LineNo].Tanka_Zei = this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi - this.m_oRs明細[m_i対象明細_LineNo].Tanka_Nuki;
-        this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Nuki = this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi - Math.Floor(this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi * new decimal(8) / new decimal(108));
+        this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Nuki = this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi - Math.Floor(this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
         this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Zei = this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi - this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Nuki;
         this.m_oRsサ券値引[this.m_iサ券値引_LineNo].SHOP_ID = global.m_iShopCode;
         this.m_oRsサ券値引[this.m_iサ券値引_LineNo].TERM_NO = global.m_iTermCode;
@@ -529,15 +530,14 @@ internal class clsRegi
         this.m_oRs明細[this.m_i明細_LineNo].Suryo = m_i数量;
         this.m_oRs明細[this.m_i明細_LineNo].Tanka_Komi = m_i単価税込;
         this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi = (decimal)m_i数量 * m_i単価税込;
-        // Splits the tax-inclusive price into net price and tax, rounding the tax down. For 1080
-        // the tax is floor(80) = 80 and the net is 1000. For 1000 the tax is floor(74.07) = 74 and
-        // the net is 926.
-        this.m_oRs明細[this.m_i明細_LineNo].Tanka_Nuki = m_i単価税込 - Math.Floor(m_i単価税込 * new decimal(8) / new decimal(108));
+        // Splits the tax-inclusive price into net price and tax at the configured rate, rounding
+        // the tax down. At a rate of 10, for 1100 the tax is 100 and the net is 1000. For 1000 the
+        // tax is floor(90.90) = 90 and the net is 910.
+        this.m_oRs明細[this.m_i明細_LineNo].Tanka_Nuki = m_i単価税込 - Math.Floor(m_i単価税込 * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
         this.m_oRs明細[this.m_i明細_LineNo].Tanka_Zei = this.m_oRs明細[this.m_i明細_LineNo].Tanka_Komi - this.m_oRs明細[this.m_i明細_LineNo].Tanka_Nuki;
         // The amount's tax is computed from the line total, not as quantity times unit tax. For 3
-        // x 1000, the tax is floor(3000 * 8 / 108) = 222, whereas 3 x 74 = 222 only by chance.
-        // Other totals can differ by 1.
-        this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Nuki = this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi - Math.Floor(this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi * new decimal(8) / new decimal(108));
+        // x 1000 at a rate of 10, the tax is floor(3000 * 10 / 110) = 272, whereas 3 x 90 = 270.
+        this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Nuki = this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi - Math.Floor(this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
         this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Zei = this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi - this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Nuki;
         // getInt is used because the user id arrives as text.
         this.m_oRs明細[this.m_i明細_LineNo].USER_ID = global.getInt(m_sUSER_ID);

@@ -91,11 +91,12 @@ public class RegisterTests : IDisposable
     public void CashSale_WithChange_SavesPrintsJournalsAndShowsDisplay()
     {
         frm売上登録 f = Open("7");
+        global.m_iTAX_RATE = 10;            // TAX_RATE in the settings (the shipped file says 8)
         Assert.Equal("Suzuki", Ctl(f, "txt_USER_NAME").Text);
         string print = Sale(f, "CBtn_T_10000");
 
-        string[,] ttl = Rows("select KUBUN, ITEM_GYOUSU, GOUKEI_KINGAKU_KOMI, AZUKARI_GAKU, TURI, MAIN_STAFF_ID, USER_ID, USER_NAME from TRAN_POS_TTL where DEN_NO=1", 1);
-        Assert.Equal(new[] { "1", "2", "8800", "10000", "1200", "5", "7", "Suzuki" }, Enumerable.Range(0, 8).Select(i => ttl[0, i]));
+        string[,] ttl = Rows("select KUBUN, ITEM_GYOUSU, GOUKEI_KINGAKU_KOMI, AZUKARI_GAKU, TURI, MAIN_STAFF_ID, USER_ID, USER_NAME, GOUKEI_KINGAKU_NUKI, GOUKEI_KINGAKU_ZEI from TRAN_POS_TTL where DEN_NO=1", 1);
+        Assert.Equal(new[] { "1", "2", "8800", "10000", "1200", "5", "7", "Suzuki", "8000", "800" }, Enumerable.Range(0, 10).Select(i => ttl[0, i]));
         string[,] item = Rows("select PLU_NAME, KINGAKU_KOMI, WORK_STAFF_ID from TRAN_POS_ITEM where DEN_NO=1 order by LINE_NO", 2);
         Assert.Equal("Cut", item[0, 0]);
         Assert.Equal("5500", item[1, 1]);

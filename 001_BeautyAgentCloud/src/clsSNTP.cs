@@ -44,6 +44,7 @@ public class clsSNTP
             // Binding to port 0 lets the OS pick a free local port; replies must come back to that
             // port.
             System.Net.Sockets.UdpClient udp = new System.Net.Sockets.UdpClient(ipEp);
+            udp.Client.ReceiveTimeout = 5000;
 
             iSendData = new byte[48];
             // Byte 0 packs LI, version and mode: 3<<6 | 4<<3 | 3 = 0xE3.
@@ -68,8 +69,8 @@ public class clsSNTP
             // サーバーから受信（送信した要求に対応する応答のみ採用）
             while (true)
             {
-                // Receive has no timeout set, so with no matching reply this loop blocks
-                // indefinitely.
+                // Receive times out when no datagram arrives, which throws and lands in the
+                // catch.
                 iReceiveData = udp.Receive(ref ipEp);
                 if (IsReplyToRequest(iSendData, iReceiveData, ipEp))
                 {

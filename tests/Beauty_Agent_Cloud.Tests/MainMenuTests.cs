@@ -173,6 +173,14 @@ public class MainMenuTests
         Task<string> t = Task.Run(() => clsSNTP.Get_SNTP_DateTime());
         Assert.True(t.Wait(5000));
         Assert.Equal(new DateTime(2030, 1, 2, 12, 4, 5).ToString(), t.Result);
+
+        // a server that never answers: the wait runs out and the local time comes back
+        Assert.True(sntp.Wait(5000));
+        using (new UdpClient(new IPEndPoint(IPAddress.Loopback, 123)))
+        {
+            t = Task.Run(() => clsSNTP.Get_SNTP_DateTime());
+            Assert.True(t.Wait(15000));
+        }
     }
 
     [Theory]

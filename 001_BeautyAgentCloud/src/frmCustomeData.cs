@@ -34,7 +34,7 @@ public partial class frm顧客基本データ : Form
         // Layout is "28", a 4-digit shop code and a 6-digit customer ID. For example, shop 12 and
         // ID 345 give "28" + "0012" + "000345" = "280012000345", which is 12 characters. The zero
         // formats pad but never truncate, so a shop code above 9999 or an ID above 999999 makes
-        // the string longer.
+        // the string longer, and no barcode is made.
         string sBCD = "28" + sShopCode + global.getInt(txt_USER_ID.Text).ToString("000000");
         clsJAN clsJAN = new clsJAN();
         string s = "";
@@ -42,12 +42,6 @@ public partial class frm顧客基本データ : Form
         if (sBCD.Length == 12)
         {
             s = clsJAN.MakeJAN13Digit(sBCD);
-        }
-        else if (sBCD.Length == 13)
-        {
-            // A 13-character string comes from one part having an extra digit. Only its first 12
-            // characters are passed on, so its last character is dropped.
-            s = clsJAN.MakeJAN13Digit(sBCD.Substring(0, 12));
         }
         else
         {
@@ -445,7 +439,10 @@ public partial class frm顧客基本データ : Form
         }
 
         dlg_Open.InitialDirectory = m_sDir;
-        dlg_Open.ShowDialog(this);
+        if (dlg_Open.ShowDialog(this) != DialogResult.OK)
+        {
+            return;
+        }
 
         if (dlg_Open.FileNames.Length < 1)
         {

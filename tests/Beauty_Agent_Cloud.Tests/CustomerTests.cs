@@ -57,6 +57,15 @@ public class CustomerTests
         Assert.Equal("山田花子", Ctl<TextBox>(f, "txt_USER_NAME").Text);
         Assert.Equal("03-1111-2222", Ctl<TextBox>(f, "txt_TEL1").Text);
         Assert.Equal("VIP", Ctl<ComboBox>(f, "combo_custom02").Text);
+
+        // the barcode: "28", the shop, the ID and a check digit; a seven-digit ID does not fit
+        TextBox bcd = Ctl<TextBox>(f, "txt_USER_BCD");
+        using (AnswerYes()) Ctl<Button>(f, "Btn_BCD生成").PerformClick();
+        Assert.Equal("28" + global.m_iShopCode.ToString("0000") + "000001", bcd.Text.Substring(0, 12));
+        bcd.Text = "";
+        id.Text = "1000000";
+        using (AnswerYes()) Ctl<Button>(f, "Btn_BCD生成").PerformClick();
+        Assert.Equal("", bcd.Text);
         f.Close();
     }
 

@@ -147,7 +147,7 @@ public partial class frm顧客基本データ : Form
 		sSQL += " ,BIRTHDAY_YYYY    	=	" + ToSqlNumber(this.spin_生年.Text);
 		sSQL += " ,SKYPE_ID    		=	" + oclsStr.StrChange(txt_Skype_ID.Text);
 		sSQL += " ,LINE_ID    		=	" + oclsStr.StrChange(txt_LINE_ID.Text);
-		sSQL += " ,YUSOU_DM_FLG    	=	" + chk_お知らせ郵送OK.Checked;
+		sSQL += " ,YUSOU_DM_FLG    	=	" + global.getBool_to_Int(chk_お知らせ郵送OK.Checked).ToString();
 		sSQL += " ,NIGATE    		    =	" + oclsStr.StrChange(combo_苦手.Text);
 		sSQL += " ,NARAIGOTO    		=	" + oclsStr.StrChange(combo_習事.Text);
 		sSQL += " ,GAKKOU    		    =	" + oclsStr.StrChange(combo_学校.Text);

@@ -10,7 +10,7 @@ public class ClsDbTests
         string sSchema = null;
         for (string d = AppDomain.CurrentDomain.BaseDirectory; d != null && sSchema == null; d = Path.GetDirectoryName(d))
         {
-            foreach (string s in new[] { Path.Combine(d, "BeautyDB.sql"), Path.Combine(d, "001_BeautyAgentCloud", "src", "BeautyDB.sql") })
+            foreach (string s in new[] { Path.Combine(d, "BeautyDB.sql"), Path.Combine(d, "Beauty_Agent_Cloud", "BeautyDB.sql") })
             {
                 if (sSchema == null && File.Exists(s)) { sSchema = s; }
             }

@@ -110,7 +110,6 @@ namespace Beauty_Agent_Private_Cloud
                 string STR月1 = string.CompareOrdinal(STR開始, STR終了) <= 0
                     ? "  and BIRTHDAY_MM*100+BIRTHDAY_DD Between " + STR開始 + " and " + STR終了
                     : "  and ( BIRTHDAY_MM*100+BIRTHDAY_DD >= " + STR開始 + " or BIRTHDAY_MM*100+BIRTHDAY_DD <= " + STR終了 + " )";
-                string STR日1 = "";
 
                 str = "";
                 str = str + " SELECT  ";
@@ -133,7 +132,6 @@ namespace Beauty_Agent_Private_Cloud
                 str = str + " WHERE ";
                 str = str + "  USER_ID > 0";
                 str = str + STR月1;
-                str = str + STR日1;
             }
             else if (this.radioButton3.Checked == true)
             {

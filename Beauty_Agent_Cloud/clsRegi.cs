@@ -161,10 +161,10 @@ internal class clsRegi
     /// </summary>
     public int Set_New_DEN_No()
     {
-        int num;
-        num = global.Get_DB_INI_Int("SYSTEM", "DEN_No");
-        num++;
-        this.m_iDEN_No = num;
+        int iDEN_No;
+        iDEN_No = global.Get_DB_INI_Int("SYSTEM", "DEN_No");
+        iDEN_No++;
+        this.m_iDEN_No = iDEN_No;
         return this.m_iDEN_No;
     }
 
@@ -174,9 +174,9 @@ internal class clsRegi
     /// </summary>
     public void Set_New_DEN_No_UPDATE()
     {
-        bool flag;
-        flag = global.Set_DB_INI("SYSTEM", "DEN_No", this.m_iDEN_No.ToString());
-        if (!flag)
+        bool bSaved;
+        bSaved = global.Set_DB_INI("SYSTEM", "DEN_No", this.m_iDEN_No.ToString());
+        if (!bSaved)
         {
             MessageBox.Show("DB更新時にエラーが発生しました。\nエラー伝票No：>>" + this.m_iDEN_No.ToString());
         }
@@ -203,108 +203,108 @@ internal class clsRegi
         this.m_oRs合計.TURI = decimal.Zero;
         // Item lines are read until the first slot whose SHOP_ID is 0. Lines marked deleted are
         // recalculated but left out of the count and totals.
-        for (int num3 = 0; num3 < this.m_oRs明細.GetUpperBound(0); num3++)
+        for (int i = 0; i < this.m_oRs明細.GetUpperBound(0); i++)
         {
-            if (this.m_oRs明細[num3].SHOP_ID == 0)
+            if (this.m_oRs明細[i].SHOP_ID == 0)
             {
                 break;
             }
 
             // Line amounts are rebuilt from quantity and unit prices before they are summed, so
             // any direct edit to a line's amounts is overwritten here.
-            this.m_oRs明細[num3].Calc_Kingaku();
+            this.m_oRs明細[i].Calc_Kingaku();
 
-            if (this.m_oRs明細[num3].LINE_DELETE_FLG == 0)
+            if (this.m_oRs明細[i].LINE_DELETE_FLG == 0)
             {
                 this.m_oRs合計.Item_GyouSu = this.m_oRs合計.Item_GyouSu + 1;
-                this.m_oRs合計.Goukei_Kingaku_Komi += this.m_oRs明細[num3].Kingaku_Komi;
-                this.m_oRs合計.Goukei_Kingaku_Nuki += this.m_oRs明細[num3].Kingaku_Nuki;
+                this.m_oRs合計.Goukei_Kingaku_Komi += this.m_oRs明細[i].Kingaku_Komi;
+                this.m_oRs合計.Goukei_Kingaku_Nuki += this.m_oRs明細[i].Kingaku_Nuki;
             }
         }
 
-        bool flag;
-        flag = false;
+        bool b支払済;
+        b支払済 = false;
 
-        decimal num6;
-        num6 = this.m_oRs合計.Goukei_Kingaku_Komi;
+        decimal dc残額;
+        dc残額 = this.m_oRs合計.Goukei_Kingaku_Komi;
         // Spreads the remaining amount due over the payment lines in order. Each line takes up to
         // its tendered amount. Once a line covers what is left, every later line is cleared by
         // setting SHOP_ID to 0. For example, with a total of 10000, a card line of 6000 records
         // 6000 and leaves 4000. A following cash line of 5000 then records 4000 sold and 1000
         // change.
-        for (int num3 = 0; num3 < this.m_oRs会計.GetUpperBound(0); num3++)
+        for (int i = 0; i < this.m_oRs会計.GetUpperBound(0); i++)
         {
             // Empty slots are skipped rather than ending the loop, because earlier passes may have
             // cleared a slot in the middle of the list.
-            if (this.m_oRs会計[num3].SHOP_ID == 0)
+            if (this.m_oRs会計[i].SHOP_ID == 0)
             {
                 continue;
             }
 
-            if (flag)
+            if (b支払済)
             {
-                this.m_oRs会計[num3].SHOP_ID = 0;
+                this.m_oRs会計[i].SHOP_ID = 0;
             }
             else
             {
-                this.m_oRs会計[num3].KAIKEI_URIAGE = num6;
+                this.m_oRs会計[i].KAIKEI_URIAGE = dc残額;
                 // Credit, point-card and account payments never give change. If the tendered
                 // amount covers the rest, change stays zero and the sale counts as settled.
-                if (this.m_oRs会計[num3].KAIKEI_TYPE == 20 || this.m_oRs会計[num3].KAIKEI_TYPE == 21 || this.m_oRs会計[num3].KAIKEI_TYPE == 81 || this.m_oRs会計[num3].KAIKEI_TYPE == 80 || this.m_oRs会計[num3].KAIKEI_TYPE == 41)
+                if (this.m_oRs会計[i].KAIKEI_TYPE == 20 || this.m_oRs会計[i].KAIKEI_TYPE == 21 || this.m_oRs会計[i].KAIKEI_TYPE == 81 || this.m_oRs会計[i].KAIKEI_TYPE == 80 || this.m_oRs会計[i].KAIKEI_TYPE == 41)
                 {
-                    decimal num7;
-                    num7 = this.m_oRs会計[num3].KAIKEI_AZUKARI - this.m_oRs会計[num3].KAIKEI_URIAGE;
-                    if (num7 >= decimal.Zero)
+                    decimal dc差額;
+                    dc差額 = this.m_oRs会計[i].KAIKEI_AZUKARI - this.m_oRs会計[i].KAIKEI_URIAGE;
+                    if (dc差額 >= decimal.Zero)
                     {
-                        this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
-                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
-                        flag = true;
+                        this.m_oRs会計[i].GENKIN_TURI = decimal.Zero;
+                        this.m_oRs会計[i].SYOHINKEN_TURI = decimal.Zero;
+                        b支払済 = true;
                     }
                     else
                     {
                         // Shortfall case: this line only covers its tendered amount, and the rest
                         // carries to the next line. For example, 4000 due against 1500 tendered
                         // leaves 2500 for the next line.
-                        num6 = num7 * decimal.MinusOne;
-                        this.m_oRs会計[num3].KAIKEI_URIAGE = this.m_oRs会計[num3].KAIKEI_AZUKARI;
-                        this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
-                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
+                        dc残額 = dc差額 * decimal.MinusOne;
+                        this.m_oRs会計[i].KAIKEI_URIAGE = this.m_oRs会計[i].KAIKEI_AZUKARI;
+                        this.m_oRs会計[i].GENKIN_TURI = decimal.Zero;
+                        this.m_oRs会計[i].SYOHINKEN_TURI = decimal.Zero;
                     }
                 }
-                else if (this.m_oRs会計[num3].KAIKEI_TYPE == 51)
+                else if (this.m_oRs会計[i].KAIKEI_TYPE == 51)
                 {
-                    decimal num8;
-                    num8 = this.m_oRs会計[num3].KAIKEI_AZUKARI - this.m_oRs会計[num3].KAIKEI_URIAGE;
-                    if (num8 >= decimal.Zero)
+                    decimal dc差額;
+                    dc差額 = this.m_oRs会計[i].KAIKEI_AZUKARI - this.m_oRs会計[i].KAIKEI_URIAGE;
+                    if (dc差額 >= decimal.Zero)
                     {
-                        this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
-                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
-                        flag = true;
+                        this.m_oRs会計[i].GENKIN_TURI = decimal.Zero;
+                        this.m_oRs会計[i].SYOHINKEN_TURI = decimal.Zero;
+                        b支払済 = true;
                     }
                     else
                     {
-                        num6 = num8 * decimal.MinusOne;
-                        this.m_oRs会計[num3].KAIKEI_URIAGE = this.m_oRs会計[num3].KAIKEI_AZUKARI;
-                        this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
-                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
+                        dc残額 = dc差額 * decimal.MinusOne;
+                        this.m_oRs会計[i].KAIKEI_URIAGE = this.m_oRs会計[i].KAIKEI_AZUKARI;
+                        this.m_oRs会計[i].GENKIN_TURI = decimal.Zero;
+                        this.m_oRs会計[i].SYOHINKEN_TURI = decimal.Zero;
                     }
                 }
-                else if (this.m_oRs会計[num3].KAIKEI_TYPE == 1)
+                else if (this.m_oRs会計[i].KAIKEI_TYPE == 1)
                 {
-                    decimal num9;
-                    num9 = this.m_oRs会計[num3].KAIKEI_AZUKARI - this.m_oRs会計[num3].KAIKEI_URIAGE;
-                    if (num9 >= decimal.Zero)
+                    decimal dc差額;
+                    dc差額 = this.m_oRs会計[i].KAIKEI_AZUKARI - this.m_oRs会計[i].KAIKEI_URIAGE;
+                    if (dc差額 >= decimal.Zero)
                     {
-                        this.m_oRs会計[num3].GENKIN_TURI = num9;
-                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
-                        flag = true;
+                        this.m_oRs会計[i].GENKIN_TURI = dc差額;
+                        this.m_oRs会計[i].SYOHINKEN_TURI = decimal.Zero;
+                        b支払済 = true;
                     }
                     else
                     {
-                        num6 = num9 * decimal.MinusOne;
-                        this.m_oRs会計[num3].KAIKEI_URIAGE = this.m_oRs会計[num3].KAIKEI_AZUKARI;
-                        this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
-                        this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
+                        dc残額 = dc差額 * decimal.MinusOne;
+                        this.m_oRs会計[i].KAIKEI_URIAGE = this.m_oRs会計[i].KAIKEI_AZUKARI;
+                        this.m_oRs会計[i].GENKIN_TURI = decimal.Zero;
+                        this.m_oRs会計[i].SYOHINKEN_TURI = decimal.Zero;
                     }
                 }
             }
@@ -315,16 +315,16 @@ internal class clsRegi
         this.m_oRs合計.SYOHINKEN_TURI = decimal.Zero;
         // Totals stop at the first empty slot. This relies on the lines being packed from index 0,
         // which Set_会計_現金最終行へ keeps true.
-        for (int num3 = 0; num3 < this.m_oRs会計.GetUpperBound(0); num3++)
+        for (int i = 0; i < this.m_oRs会計.GetUpperBound(0); i++)
         {
-            if (this.m_oRs会計[num3].SHOP_ID == 0)
+            if (this.m_oRs会計[i].SHOP_ID == 0)
             {
                 break;
             }
 
-            this.m_oRs合計.AZUKARI_Gaku += this.m_oRs会計[num3].KAIKEI_AZUKARI;
-            this.m_oRs合計.TURI += this.m_oRs会計[num3].GENKIN_TURI;
-            this.m_oRs合計.SYOHINKEN_TURI += this.m_oRs会計[num3].SYOHINKEN_TURI;
+            this.m_oRs合計.AZUKARI_Gaku += this.m_oRs会計[i].KAIKEI_AZUKARI;
+            this.m_oRs合計.TURI += this.m_oRs会計[i].GENKIN_TURI;
+            this.m_oRs合計.SYOHINKEN_TURI += this.m_oRs会計[i].SYOHINKEN_TURI;
             // Tax is taken out of the tax-inclusive total, rounded down. At a rate of 10, a total
             // of 11000 gives floor(11000 * 10 / 110) = 1000. The value depends only on the total,
             // so every pass through this loop gives the same result. It is only set when at least
@@ -358,9 +358,9 @@ internal class clsRegi
         sSQL = "";
         objStr = new clsStr();
         // Inserts one row per discount record, including ones marked deleted.
-        for (int num3 = 0; num3 < this.m_i値割引_LineNo; num3++)
+        for (int i = 0; i < this.m_i値割引_LineNo; i++)
         {
-            if (this.m_oRs値割引[num3].SHOP_ID == 0)
+            if (this.m_oRs値割引[i].SHOP_ID == 0)
             {
                 break;
             }
@@ -390,25 +390,25 @@ internal class clsRegi
             sSQL += " ) ";
             sSQL += " VALUES ";
             sSQL += " ( ";
-            sSQL = sSQL + "   " + this.m_oRs値割引[num3].SHOP_ID.ToString();
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].TERM_NO.ToString();
-            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[num3].EOD_DATE);
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].EOD_NO.ToString();
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].DEN_NO.ToString();
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].LINE_NO.ToString();
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].KUBUN.ToString();
-            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[num3].POS_DATETIME);
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].DELETE_FLG.ToString();
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].NEWARIBIKI_TYPE.ToString();
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].NEWARIBIKI_ID.ToString();
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].NEWARIBIKI_GAKU.ToString();
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].NEWARIBIKI_LINE_NO.ToString();
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].WARIBIKI_RITSU.ToString();
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].HIURIAGE_FLG.ToString();
-            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[num3].CREATE_DATE);
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].CREATE_STAFF;
-            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[num3].UPDATE_DATE);
-            sSQL = sSQL + " , " + this.m_oRs値割引[num3].UPDATE_STAFF;
+            sSQL = sSQL + "   " + this.m_oRs値割引[i].SHOP_ID.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].TERM_NO.ToString();
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[i].EOD_DATE);
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].EOD_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].DEN_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].LINE_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].KUBUN.ToString();
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[i].POS_DATETIME);
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].DELETE_FLG.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].NEWARIBIKI_TYPE.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].NEWARIBIKI_ID.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].NEWARIBIKI_GAKU.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].NEWARIBIKI_LINE_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].WARIBIKI_RITSU.ToString();
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].HIURIAGE_FLG.ToString();
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[i].CREATE_DATE);
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].CREATE_STAFF;
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs値割引[i].UPDATE_DATE);
+            sSQL = sSQL + " , " + this.m_oRs値割引[i].UPDATE_STAFF;
             sSQL += "  )";
             sSQL += "  ";
             this.GetDB().SQL_Execute(sSQL);
@@ -421,14 +421,14 @@ internal class clsRegi
     /// </summary>
     public void Set_TRAM_POS_値割引_Del(int m_i対象明細_LineNo)
     {
-        for (int num3 = 0; num3 < this.m_oRs値割引.GetUpperBound(0); num3++)
+        for (int i = 0; i < this.m_oRs値割引.GetUpperBound(0); i++)
         {
-            if (this.m_oRs値割引[num3].NEWARIBIKI_LINE_NO == m_i対象明細_LineNo)
+            if (this.m_oRs値割引[i].NEWARIBIKI_LINE_NO == m_i対象明細_LineNo)
             {
-                this.m_oRs値割引[num3].DELETE_FLG = 1;
-                this.m_oRs値割引[num3].NEWARIBIKI_TYPE = 0;
-                this.m_oRs値割引[num3].NEWARIBIKI_ID = 0;
-                this.m_oRs値割引[num3].NEWARIBIKI_GAKU = decimal.Zero;
+                this.m_oRs値割引[i].DELETE_FLG = 1;
+                this.m_oRs値割引[i].NEWARIBIKI_TYPE = 0;
+                this.m_oRs値割引[i].NEWARIBIKI_ID = 0;
+                this.m_oRs値割引[i].NEWARIBIKI_GAKU = decimal.Zero;
                 break;
             }
         }
@@ -467,15 +467,15 @@ internal class clsRegi
     /// </summary>
     public void Set_TRAM_POS_サービス券値引_Add(int m_i対象明細_LineNo, decimal m_dcサ券値引額, string m_sサ券値引名, string m_sサ券値引CODE)
     {
-        decimal num;
+        decimal dc値引後単価;
         // Takes the voucher amount off the unit price and rebuilds the line as if the quantity
         // were 1. For example, 1100 minus a 200 voucher gives 900. At a rate of 10, the
         // tax-exclusive price is 900 - floor(900 * 10 / 110) = 900 - 81 = 819, and the tax is 81.
         // The index is the zero-based slot of the target item.
-        num = this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi - m_dcサ券値引額;
-        this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi = num;
-        this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi = decimal.One * num;
-        this.m_oRs明細[m_i対象明細_LineNo].Tanka_Nuki = num - Math.Floor(num * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
+        dc値引後単価 = this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi - m_dcサ券値引額;
+        this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi = dc値引後単価;
+        this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi = decimal.One * dc値引後単価;
+        this.m_oRs明細[m_i対象明細_LineNo].Tanka_Nuki = dc値引後単価 - Math.Floor(dc値引後単価 * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
         this.m_oRs明細[m_i対象明細_LineNo].Tanka_Zei = this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi - this.m_oRs明細[m_i対象明細_LineNo].Tanka_Nuki;
         this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Nuki = this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi - Math.Floor(this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
         this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Zei = this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi - this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Nuki;
@@ -565,16 +565,16 @@ internal class clsRegi
         clsStr objStr;
         sSQL = "";
         objStr = new clsStr();
-        for (int num3 = 0; num3 < this.m_i明細_LineNo; num3++)
+        for (int i = 0; i < this.m_i明細_LineNo; i++)
         {
-            if (this.m_oRs明細[num3].SHOP_ID == 0)
+            if (this.m_oRs明細[i].SHOP_ID == 0)
             {
                 break;
             }
 
             // Copies the total's slip number onto the line so the rows stay joined to their
             // header.
-            this.m_oRs明細[num3].DEN_NO = this.m_oRs合計.DEN_NO;
+            this.m_oRs明細[i].DEN_NO = this.m_oRs合計.DEN_NO;
             sSQL = "";
             sSQL += " INSERT INTO TRAN_POS_ITEM  ";
             sSQL += " ( ";
@@ -617,44 +617,44 @@ internal class clsRegi
             sSQL += " ) ";
             sSQL += " VALUES ";
             sSQL += " ( ";
-            sSQL = sSQL + "   " + this.m_oRs明細[num3].SHOP_ID.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].TERM_NO.ToString();
-            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[num3].EOD_DATE);
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].EOD_NO.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].DEN_NO.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].LINE_NO.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].KUBUN.ToString();
-            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[num3].POS_DATETIME);
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].LINE_DELETE_FLG.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].DELETE_FLG.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].BUMON_ID.ToString();
-            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].PLU_CODE);
-            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].PLU_NAME);
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].Suryo.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].Tanka_Komi.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].Tanka_Nuki.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].Tanka_Zei.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].Kingaku_Komi.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].Kingaku_Nuki.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].Kingaku_Zei.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].USER_ID.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].work_STAFF_ID.ToString();
-            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].work_STAFF_NAME);
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].work_STAFF_POINT.ToString();
-            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].LINE_DELETE_ID);
-            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].LINE_DELETE_RIYU);
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].NEWARIBIKI_ID.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].NEWARIBIKI_GAKU.ToString();
-            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[num3].NEWARIBIKI_NAME);
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].HIURIAGE_FLG.ToString();
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].BUMON_KUBUN.ToString();
+            sSQL = sSQL + "   " + this.m_oRs明細[i].SHOP_ID.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].TERM_NO.ToString();
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[i].EOD_DATE);
+            sSQL = sSQL + " , " + this.m_oRs明細[i].EOD_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].DEN_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].LINE_NO.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].KUBUN.ToString();
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[i].POS_DATETIME);
+            sSQL = sSQL + " , " + this.m_oRs明細[i].LINE_DELETE_FLG.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].DELETE_FLG.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].BUMON_ID.ToString();
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[i].PLU_CODE);
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[i].PLU_NAME);
+            sSQL = sSQL + " , " + this.m_oRs明細[i].Suryo.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].Tanka_Komi.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].Tanka_Nuki.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].Tanka_Zei.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].Kingaku_Komi.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].Kingaku_Nuki.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].Kingaku_Zei.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].USER_ID.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].work_STAFF_ID.ToString();
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[i].work_STAFF_NAME);
+            sSQL = sSQL + " , " + this.m_oRs明細[i].work_STAFF_POINT.ToString();
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[i].LINE_DELETE_ID);
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[i].LINE_DELETE_RIYU);
+            sSQL = sSQL + " , " + this.m_oRs明細[i].NEWARIBIKI_ID.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].NEWARIBIKI_GAKU.ToString();
+            sSQL = sSQL + " , " + objStr.StrChange(this.m_oRs明細[i].NEWARIBIKI_NAME);
+            sSQL = sSQL + " , " + this.m_oRs明細[i].HIURIAGE_FLG.ToString();
+            sSQL = sSQL + " , " + this.m_oRs明細[i].BUMON_KUBUN.ToString();
             // RYOUKIN_MEMO is always written as an empty string.
             sSQL = sSQL + " , " + objStr.StrChange(string.Empty);
-            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[num3].CREATE_DATE);
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[i].CREATE_DATE);
             // Staff ids are inserted without quotes, so they must hold numeric text.
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].CREATE_STAFF;
-            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[num3].UPDATE_DATE);
-            sSQL = sSQL + " , " + this.m_oRs明細[num3].UPDATE_STAFF;
+            sSQL = sSQL + " , " + this.m_oRs明細[i].CREATE_STAFF;
+            sSQL = sSQL + " , " + objStr.StrDateTime(this.m_oRs明細[i].UPDATE_DATE);
+            sSQL = sSQL + " , " + this.m_oRs明細[i].UPDATE_STAFF;
             sSQL += "  )";
             sSQL += "  ";
             this.GetDB().SQL_Execute(sSQL);
@@ -715,48 +715,48 @@ internal class clsRegi
     /// </summary>
     public void Set_会計_現金最終行へ()
     {
-        m_obj会計[] array;
-        int num;
-        m_obj会計[] array2;
-        // array[0] starts as a default struct, so its KAIKEI_AZUKARI is 0 before the first cash
+        m_obj会計[] o現金;
+        int iLineCount;
+        m_obj会計[] o詰替;
+        // o現金[0] starts as a default struct, so its KAIKEI_AZUKARI is 0 before the first cash
         // line is added in.
-        array = new m_obj会計[1];
-        for (int num3 = 0; num3 < this.m_i会計_LineNo; num3++)
+        o現金 = new m_obj会計[1];
+        for (int i = 0; i < this.m_i会計_LineNo; i++)
         {
-            if (this.m_oRs会計[num3].KAIKEI_TYPE == 1)
+            if (this.m_oRs会計[i].KAIKEI_TYPE == 1)
             {
-                // The running sum is saved before Array.Copy overwrites array[0] with the current
+                // The running sum is saved before Array.Copy overwrites o現金[0] with the current
                 // cash line, and is added back afterwards. This means the merged line keeps the
                 // other fields of the last cash line found.
-                decimal num4 = array[0].KAIKEI_AZUKARI;
-                Array.Copy(this.m_oRs会計, num3, array, 0, 1);
-                array[0].KAIKEI_AZUKARI += num4;
-                this.m_oRs会計[num3].KAIKEI_TYPE = 0;
+                decimal dc預り計 = o現金[0].KAIKEI_AZUKARI;
+                Array.Copy(this.m_oRs会計, i, o現金, 0, 1);
+                o現金[0].KAIKEI_AZUKARI += dc預り計;
+                this.m_oRs会計[i].KAIKEI_TYPE = 0;
                 // DEN_NO -1 marks the slot as merged so the compaction below drops it. SHOP_ID is
                 // not cleared here, so SHOP_ID alone does not mark these slots.
-                this.m_oRs会計[num3].DEN_NO = -1;
-                this.m_oRs会計[num3].LINE_NO = 0;
-                this.m_oRs会計[num3].KUBUN = 0;
-                this.m_oRs会計[num3].POS_DATETIME = "";
-                this.m_oRs会計[num3].KAIKEI_TYPE = 0;
-                this.m_oRs会計[num3].KAIKEI_ID = 0;
-                this.m_oRs会計[num3].KAIKEI_QTY = 0;
-                this.m_oRs会計[num3].KAIKEI_AZUKARI = decimal.Zero;
-                this.m_oRs会計[num3].KAIKEI_URIAGE = decimal.Zero;
-                this.m_oRs会計[num3].GENKIN_TURI = decimal.Zero;
-                this.m_oRs会計[num3].SYOHINKEN_TURI = decimal.Zero;
-                this.m_oRs会計[num3].KAIKEI_NAME = "";
-                this.m_oRs会計[num3].CARD_NUMBER = "";
+                this.m_oRs会計[i].DEN_NO = -1;
+                this.m_oRs会計[i].LINE_NO = 0;
+                this.m_oRs会計[i].KUBUN = 0;
+                this.m_oRs会計[i].POS_DATETIME = "";
+                this.m_oRs会計[i].KAIKEI_TYPE = 0;
+                this.m_oRs会計[i].KAIKEI_ID = 0;
+                this.m_oRs会計[i].KAIKEI_QTY = 0;
+                this.m_oRs会計[i].KAIKEI_AZUKARI = decimal.Zero;
+                this.m_oRs会計[i].KAIKEI_URIAGE = decimal.Zero;
+                this.m_oRs会計[i].GENKIN_TURI = decimal.Zero;
+                this.m_oRs会計[i].SYOHINKEN_TURI = decimal.Zero;
+                this.m_oRs会計[i].KAIKEI_NAME = "";
+                this.m_oRs会計[i].CARD_NUMBER = "";
             }
         }
 
         // When no cash was tendered, the method returns early and no compaction is done.
-        if (array[0].KAIKEI_AZUKARI == decimal.Zero)
+        if (o現金[0].KAIKEI_AZUKARI == decimal.Zero)
         {
             return;
         }
 
-        Array.Copy(array, 0, this.m_oRs会計, this.m_i会計_LineNo, 1);
+        Array.Copy(o現金, 0, this.m_oRs会計, this.m_i会計_LineNo, 1);
         // This number is temporary. The compaction loop below renumbers every kept line from 1.
         this.m_oRs会計[this.m_i会計_LineNo].LINE_NO = this.m_i会計_LineNo;
         this.m_oRs会計[this.m_i会計_LineNo].CREATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
@@ -764,25 +764,25 @@ internal class clsRegi
         this.m_oRs会計[this.m_i会計_LineNo].UPDATE_DATE = DateAndTime.Now.ToString("yyyy/MM/dd HH:mm:ss");
         this.m_oRs会計[this.m_i会計_LineNo].UPDATE_STAFF = global.m_sSTAFF_ID;
         this.m_i会計_LineNo++;
-        num = 0;
+        iLineCount = 0;
         // The compacted list holds at most 9 lines, and only the first 9 slots of the 10-slot
         // array are rebuilt.
-        array2 = new m_obj会計[9];
-        for (int num3 = 0; num3 < this.m_i会計_LineNo; num3++)
+        o詰替 = new m_obj会計[9];
+        for (int i = 0; i < this.m_i会計_LineNo; i++)
         {
-            if (this.m_oRs会計[num3].DEN_NO != -1)
+            if (this.m_oRs会計[i].DEN_NO != -1)
             {
-                Array.Copy(this.m_oRs会計, num3, array2, num, 1);
-                array2[num].LINE_NO = num + 1;
-                num++;
+                Array.Copy(this.m_oRs会計, i, o詰替, iLineCount, 1);
+                o詰替[iLineCount].LINE_NO = iLineCount + 1;
+                iLineCount++;
             }
         }
 
         // The packed copy replaces the array so that the loops stopping at the first empty slot
         // see every line.
         Array.Clear(this.m_oRs会計, 0, 9);
-        Array.Copy(array2, 0, this.m_oRs会計, 0, 9);
-        this.m_i会計_LineNo = num;
+        Array.Copy(o詰替, 0, this.m_oRs会計, 0, 9);
+        this.m_i会計_LineNo = iLineCount;
     }
 
     /// <summary>
@@ -794,9 +794,9 @@ internal class clsRegi
         clsStr objStr;
         sSQL = "";
         objStr = new clsStr();
-        for (int num3 = 0; num3 < this.m_i会計_LineNo; num3++)
+        for (int i = 0; i < this.m_i会計_LineNo; i++)
         {
-            if (this.m_oRs会計[num3].SHOP_ID == 0)
+            if (this.m_oRs会計[i].SHOP_ID == 0)
             {
                 break;
             }
@@ -836,35 +836,35 @@ internal class clsRegi
             sSQL += " ) ";
             sSQL += " Values ";
             sSQL += " ( ";
-            sSQL = sSQL + "  " + this.m_oRs会計[num3].SHOP_ID;
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].TERM_NO;
-            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[num3].EOD_DATE);
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].EOD_NO;
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].DEN_NO;
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].LINE_NO;
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].KUBUN;
-            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[num3].POS_DATETIME);
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].DELETE_FLG;
-            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].KAIKEI_NAME);
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].KAIKEI_TYPE;
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].KAIKEI_ID;
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].KAIKEI_QTY;
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].KAIKEI_AZUKARI;
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].KAIKEI_URIAGE;
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].GENKIN_TURI;
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].SYOHINKEN_TURI;
-            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].CARD_NUMBER);
-            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].CARD_NAME);
-            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].MEMBER_ID);
-            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].TOKUISAKI_CODE);
-            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].TOKUISAKI_NAME);
-            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].COUPON_CODE);
-            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[num3].CARD_GAISYA_CODE);
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].HIURIAGE_FLG;
-            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[num3].CREATE_DATE);
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].CREATE_STAFF;
-            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[num3].UPDATE_DATE);
-            sSQL = sSQL + " ," + this.m_oRs会計[num3].UPDATE_STAFF;
+            sSQL = sSQL + "  " + this.m_oRs会計[i].SHOP_ID;
+            sSQL = sSQL + " ," + this.m_oRs会計[i].TERM_NO;
+            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[i].EOD_DATE);
+            sSQL = sSQL + " ," + this.m_oRs会計[i].EOD_NO;
+            sSQL = sSQL + " ," + this.m_oRs会計[i].DEN_NO;
+            sSQL = sSQL + " ," + this.m_oRs会計[i].LINE_NO;
+            sSQL = sSQL + " ," + this.m_oRs会計[i].KUBUN;
+            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[i].POS_DATETIME);
+            sSQL = sSQL + " ," + this.m_oRs会計[i].DELETE_FLG;
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[i].KAIKEI_NAME);
+            sSQL = sSQL + " ," + this.m_oRs会計[i].KAIKEI_TYPE;
+            sSQL = sSQL + " ," + this.m_oRs会計[i].KAIKEI_ID;
+            sSQL = sSQL + " ," + this.m_oRs会計[i].KAIKEI_QTY;
+            sSQL = sSQL + " ," + this.m_oRs会計[i].KAIKEI_AZUKARI;
+            sSQL = sSQL + " ," + this.m_oRs会計[i].KAIKEI_URIAGE;
+            sSQL = sSQL + " ," + this.m_oRs会計[i].GENKIN_TURI;
+            sSQL = sSQL + " ," + this.m_oRs会計[i].SYOHINKEN_TURI;
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[i].CARD_NUMBER);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[i].CARD_NAME);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[i].MEMBER_ID);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[i].TOKUISAKI_CODE);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[i].TOKUISAKI_NAME);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[i].COUPON_CODE);
+            sSQL = sSQL + " ," + objStr.StrChange(this.m_oRs会計[i].CARD_GAISYA_CODE);
+            sSQL = sSQL + " ," + this.m_oRs会計[i].HIURIAGE_FLG;
+            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[i].CREATE_DATE);
+            sSQL = sSQL + " ," + this.m_oRs会計[i].CREATE_STAFF;
+            sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[i].UPDATE_DATE);
+            sSQL = sSQL + " ," + this.m_oRs会計[i].UPDATE_STAFF;
             sSQL += " ) ";
             this.GetDB().SQL_Execute(sSQL);
         }
@@ -1002,19 +1002,19 @@ internal class clsRegi
     public void Set_取引区分変更_prpc(int m_iSET_KUBUN)
     {
         this.m_oRs合計.KUBUN = m_iSET_KUBUN;
-        for (int num2 = 0; num2 < this.m_i明細_LineNo; num2++)
+        for (int i = 0; i < this.m_i明細_LineNo; i++)
         {
-            this.m_oRs明細[num2].KUBUN = m_iSET_KUBUN;
+            this.m_oRs明細[i].KUBUN = m_iSET_KUBUN;
         }
 
-        for (int num3 = 0; num3 < this.m_i会計_LineNo; num3++)
+        for (int i = 0; i < this.m_i会計_LineNo; i++)
         {
-            this.m_oRs会計[num3].KUBUN = m_iSET_KUBUN;
+            this.m_oRs会計[i].KUBUN = m_iSET_KUBUN;
         }
 
-        for (int num2 = 0; num2 < this.m_i値割引_LineNo; num2++)
+        for (int i = 0; i < this.m_i値割引_LineNo; i++)
         {
-            this.m_oRs値割引[num2].KUBUN = m_iSET_KUBUN;
+            this.m_oRs値割引[i].KUBUN = m_iSET_KUBUN;
         }
     }
 
@@ -1024,14 +1024,14 @@ internal class clsRegi
     /// </summary>
     public int Set_TRAN_DB_UpDate()
     {
-        int num;
-        num = 0;
+        int iResult;
+        iResult = 0;
         this.Set_TRAM_POS_Item_UPDATE();
         this.Set_TRAM_POS_TTL_UPDATE();
         this.Set_TRAM_POS_KAIKEI_UPDATE();
         this.Set_TRAM_POS_値割引_UPDATE();
         this.Set_New_DEN_No_UPDATE();
-        return num;
+        return iResult;
     }
 
     /// <summary>
@@ -1040,12 +1040,12 @@ internal class clsRegi
     /// </summary>
     public int Set_TRAN_DB_UpDate_Pカード()
     {
-        int num;
-        num = 0;
+        int iResult;
+        iResult = 0;
         this.Set_TRAM_POS_TTL_UPDATE();
         this.Set_TRAM_POS_KAIKEI_UPDATE();
         this.Set_New_DEN_No_UPDATE();
-        return num;
+        return iResult;
     }
 
     /// <summary>
@@ -1098,63 +1098,63 @@ internal class clsRegi
     /// </summary>
     public bool Update_E_Jnl()
     {
-        string text;
-        string text2;
-        int num;
+        string sFile;
+        string sLine;
+        int iLineNo;
         clsStr objStr;
         StreamReader streamReader;
-        text = "";
-        text2 = "";
-        num = 0;
+        sFile = "";
+        sLine = "";
+        iLineNo = 0;
         objStr = new clsStr();
-        text = global.GetAppPath() + "Device\\OK.DAT";
-        if (File.Exists(text))
+        sFile = global.GetAppPath() + "Device\\OK.DAT";
+        if (File.Exists(sFile))
         {
-            streamReader = new StreamReader(text, Encoding.GetEncoding(global.m_sEncoding));
+            streamReader = new StreamReader(sFile, Encoding.GetEncoding(global.m_sEncoding));
             // Short pause after opening the file before reading.
             Thread.Sleep(20);
             while (true)
             {
-                text2 = streamReader.ReadLine();
-                if (text2 == null)
+                sLine = streamReader.ReadLine();
+                if (sLine == null)
                 {
                     break;
                 }
 
-                num++;
+                iLineNo++;
                 // The time argument takes everything after the date in "yyyy/MM/dd HH:mm:ss" and
                 // drops the colons, so "12:34:56" becomes "123456". This call passes the full
                 // date-time as the date, where the other journal calls pass only the first 10
                 // characters.
-                if (!global.m_objDB.execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), global.m_sEOD_DATE, global.m_iEOD_No.ToString(), this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME, this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), num.ToString(), text2))
+                if (!global.m_objDB.execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), global.m_sEOD_DATE, global.m_iEOD_No.ToString(), this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME, this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), iLineNo.ToString(), sLine))
                 {
                     MessageBox.Show("エラー：execDB_proc_TRAN_POS_E_JNL");
                 }
             }
 
             streamReader.Close();
-            File.Delete(text);
+            File.Delete(sFile);
         }
 
-        text = global.GetAppPath() + "Device\\ERROR.DAT";
-        if (File.Exists(text))
+        sFile = global.GetAppPath() + "Device\\ERROR.DAT";
+        if (File.Exists(sFile))
         {
-            StreamReader streamReader2 = new StreamReader(text, Encoding.GetEncoding(global.m_sEncoding));
-            int num6 = 0;
+            StreamReader streamReader2 = new StreamReader(sFile, Encoding.GetEncoding(global.m_sEncoding));
+            int iReadCount = 0;
             while (true)
             {
-                text2 = streamReader2.ReadLine();
+                sLine = streamReader2.ReadLine();
                 // The first line read is counted but not stored.
-                num6++;
-                if (num6 != 1)
+                iReadCount++;
+                if (iReadCount != 1)
                 {
-                    if (text2 == null)
+                    if (sLine == null)
                     {
                         break;
                     }
 
-                    num++;
-                    if (!this.GetDB().execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), global.m_sEOD_DATE, global.m_iEOD_No.ToString(), this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME.Substring(0, 10), this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), num.ToString(), text2))
+                    iLineNo++;
+                    if (!this.GetDB().execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), global.m_sEOD_DATE, global.m_iEOD_No.ToString(), this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME.Substring(0, 10), this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), iLineNo.ToString(), sLine))
                     {
                         MessageBox.Show("エラー：execDB_proc_TRAN_POS_E_JNL");
                     }
@@ -1162,7 +1162,7 @@ internal class clsRegi
             }
 
             streamReader2.Close();
-            File.Delete(text);
+            File.Delete(sFile);
         }
 
         return true;
@@ -1175,16 +1175,16 @@ internal class clsRegi
     public bool Update_E_Jnl_再登録(string srtData, string srtEOD_DATE, string m_sDEO_No)
     {
         StringReader stringReader;
-        string text;
-        int num;
+        string sLine;
+        int iLineNo;
         clsStr objStr;
-        num = 0;
+        iLineNo = 0;
         objStr = new clsStr();
         stringReader = new StringReader(srtData);
-        while ((text = stringReader.ReadLine()) != null)
+        while ((sLine = stringReader.ReadLine()) != null)
         {
-            num++;
-            if (!this.GetDB().execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), srtEOD_DATE, m_sDEO_No, this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME.Substring(0, 10), this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), num.ToString(), text))
+            iLineNo++;
+            if (!this.GetDB().execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), srtEOD_DATE, m_sDEO_No, this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME.Substring(0, 10), this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), iLineNo.ToString(), sLine))
             {
                 MessageBox.Show("エラー：execDB_proc_TRAN_POS_E_JNL");
             }
@@ -1199,16 +1199,16 @@ internal class clsRegi
     public bool Update_E_Jnl(string srtData)
     {
         StringReader stringReader;
-        string text;
-        int num;
+        string sLine;
+        int iLineNo;
         clsStr objStr;
-        num = 0;
+        iLineNo = 0;
         objStr = new clsStr();
         stringReader = new StringReader(srtData);
-        while ((text = stringReader.ReadLine()) != null)
+        while ((sLine = stringReader.ReadLine()) != null)
         {
-            num++;
-            if (!this.GetDB().execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), global.m_sEOD_DATE, global.m_iEOD_No.ToString(), this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME.Substring(0, 10), this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), num.ToString(), text))
+            iLineNo++;
+            if (!this.GetDB().execDB_proc_TRAN_POS_E_JNL(global.m_iShopCode.ToString(), global.m_iTermCode.ToString(), global.m_sEOD_DATE, global.m_iEOD_No.ToString(), this.m_oRs合計.DEN_NO.ToString(), this.m_oRs合計.POS_DATETIME.Substring(0, 10), this.m_oRs合計.POS_DATETIME.Substring(11).Replace(":", ""), this.m_oRs合計.KUBUN.ToString(), iLineNo.ToString(), sLine))
             {
                 MessageBox.Show("エラー：execDB_proc_TRAN_POS_E_JNL");
             }
@@ -1226,253 +1226,253 @@ internal class clsRegi
     public bool Set_Load_Data_proc(int m_iDEN, ref string m_sMSG)
     {
         bool bResult;
-        string text;
-        string[,] array;
-        string[,] array2;
-        string[,] array3;
+        string sDEN_No;
+        string[,] sTTL;
+        string[,] s明細;
+        string[,] s会計;
         clsStr objStr;
-        int num3;
-        int num4;
-        string text5;
+        int i明細数;
+        int i会計数;
+        string sSQL;
         bResult = true;
         // The number comes from an int, so it is always numeric when placed in the SQL.
-        text = m_iDEN.ToString();
+        sDEN_No = m_iDEN.ToString();
         objStr = new clsStr();
-        text5 = "";
-        array = new string[99, 40];
-        array2 = new string[99, 40];
-        array3 = new string[99, 40];
-        num3 = 0;
-        num4 = 0;
-        text5 = "";
-        text5 += "SELECT  ";
-        text5 += "  SHOP_ID ";
-        text5 += " ,TERM_ID ";
-        text5 += " ,EOD_DATE ";
-        text5 += " ,EOD_NO ";
-        text5 += " ,DEN_NO ";
-        text5 += " ,KUBUN ";
-        text5 += " ,POS_DATETIME ";
-        text5 += " ,DELETE_FLG ";
-        text5 += " ,MOTO_DEN_NO ";
-        text5 += " ,YOYAKU_ID ";
-        text5 += " ,USER_ID ";
-        text5 += " ,USER_NAME ";
-        text5 += " ,USER_SHOP_ID ";
-        text5 += " ,MAIN_STAFF_ID ";
-        text5 += " ,MAIN_STAFF_NAME ";
-        text5 += " ,STAFF_NOMINATION_FLG ";
-        text5 += " ,ITEM_GYOUSU ";
-        text5 += " ,GOUKEI_KINGAKU_KOMI ";
-        text5 += " ,GOUKEI_KINGAKU_NUKI ";
-        text5 += " ,GOUKEI_KINGAKU_ZEI ";
-        text5 += " ,NEWARIBIKI_GAKU ";
-        text5 += " ,AZUKARI_GAKU ";
-        text5 += " ,TURI ";
-        text5 += " ,SYOHINKEN_TURI ";
-        text5 += " ,PREPAID_ID ";
-        text5 += " ,REGMINUS_FLG ";
-        text5 += " ,RYOSYUSYO_FLG ";
-        text5 += " ,HIURIAGE_FLG ";
-        text5 += " ,LINE_DELETE_ID ";
-        text5 += " ,LINE_DELETE_RIYU ";
-        text5 += " ,CREATE_DATE ";
-        text5 += " ,CREATE_STAFF_ID ";
-        text5 += " ,UPDATE_DATE ";
-        text5 += " ,UPDATE_STAFF_ID ";
-        text5 += " FROM TRAN_POS_TTL ";
-        text5 += " WHERE  ";
-        text5 = text5 + "    DEN_NO=" + text;
-        if (this.GetDB().SQL_Select(text5, array) <= 0)
+        sSQL = "";
+        sTTL = new string[99, 40];
+        s明細 = new string[99, 40];
+        s会計 = new string[99, 40];
+        i明細数 = 0;
+        i会計数 = 0;
+        sSQL = "";
+        sSQL += "SELECT  ";
+        sSQL += "  SHOP_ID ";
+        sSQL += " ,TERM_ID ";
+        sSQL += " ,EOD_DATE ";
+        sSQL += " ,EOD_NO ";
+        sSQL += " ,DEN_NO ";
+        sSQL += " ,KUBUN ";
+        sSQL += " ,POS_DATETIME ";
+        sSQL += " ,DELETE_FLG ";
+        sSQL += " ,MOTO_DEN_NO ";
+        sSQL += " ,YOYAKU_ID ";
+        sSQL += " ,USER_ID ";
+        sSQL += " ,USER_NAME ";
+        sSQL += " ,USER_SHOP_ID ";
+        sSQL += " ,MAIN_STAFF_ID ";
+        sSQL += " ,MAIN_STAFF_NAME ";
+        sSQL += " ,STAFF_NOMINATION_FLG ";
+        sSQL += " ,ITEM_GYOUSU ";
+        sSQL += " ,GOUKEI_KINGAKU_KOMI ";
+        sSQL += " ,GOUKEI_KINGAKU_NUKI ";
+        sSQL += " ,GOUKEI_KINGAKU_ZEI ";
+        sSQL += " ,NEWARIBIKI_GAKU ";
+        sSQL += " ,AZUKARI_GAKU ";
+        sSQL += " ,TURI ";
+        sSQL += " ,SYOHINKEN_TURI ";
+        sSQL += " ,PREPAID_ID ";
+        sSQL += " ,REGMINUS_FLG ";
+        sSQL += " ,RYOSYUSYO_FLG ";
+        sSQL += " ,HIURIAGE_FLG ";
+        sSQL += " ,LINE_DELETE_ID ";
+        sSQL += " ,LINE_DELETE_RIYU ";
+        sSQL += " ,CREATE_DATE ";
+        sSQL += " ,CREATE_STAFF_ID ";
+        sSQL += " ,UPDATE_DATE ";
+        sSQL += " ,UPDATE_STAFF_ID ";
+        sSQL += " FROM TRAN_POS_TTL ";
+        sSQL += " WHERE  ";
+        sSQL = sSQL + "    DEN_NO=" + sDEN_No;
+        if (this.GetDB().SQL_Select(sSQL, sTTL) <= 0)
         {
             m_sMSG = "対象データが見つかりません。";
             bResult = true;
         }
         else
         {
-            this.m_oRs合計.SHOP_ID = global.getInt(array[0, 0]);
-            this.m_oRs合計.TERM_NO = global.getInt(array[0, 1]);
-            this.m_oRs合計.EOD_DATE = array[0, 2];
-            this.m_oRs合計.EOD_NO = global.getInt(array[0, 3]);
-            this.m_oRs合計.DEN_NO = global.getInt(array[0, 4]);
-            this.m_oRs合計.KUBUN = global.getInt(array[0, 5]);
-            this.m_oRs合計.POS_DATETIME = array[0, 6];
-            this.m_oRs合計.DELETE_FLG = global.getInt(array[0, 7]);
-            this.m_oRs合計.MOTO_DEN_NO = global.getInt(array[0, 8]);
-            this.m_oRs合計.YOYAKU_ID = global.getInt(array[0, 9]);
-            this.m_oRs合計.USER_ID = global.getInt(array[0, 10]);
-            this.m_oRs合計.USER_NAME = array[0, 11];
-            this.m_oRs合計.USER_SHOP_ID = global.getInt(array[0, 12]);
-            this.m_oRs合計.MAIN_STAFF_ID = global.getInt(array[0, 13]);
-            this.m_oRs合計.MAIN_STAFF_NAME = array[0, 14];
-            this.m_oRs合計.STAFF_NOMINATION_FLG = global.getInt(array[0, 15]);
-            this.m_oRs合計.Item_GyouSu = global.getInt(array[0, 16]);
+            this.m_oRs合計.SHOP_ID = global.getInt(sTTL[0, 0]);
+            this.m_oRs合計.TERM_NO = global.getInt(sTTL[0, 1]);
+            this.m_oRs合計.EOD_DATE = sTTL[0, 2];
+            this.m_oRs合計.EOD_NO = global.getInt(sTTL[0, 3]);
+            this.m_oRs合計.DEN_NO = global.getInt(sTTL[0, 4]);
+            this.m_oRs合計.KUBUN = global.getInt(sTTL[0, 5]);
+            this.m_oRs合計.POS_DATETIME = sTTL[0, 6];
+            this.m_oRs合計.DELETE_FLG = global.getInt(sTTL[0, 7]);
+            this.m_oRs合計.MOTO_DEN_NO = global.getInt(sTTL[0, 8]);
+            this.m_oRs合計.YOYAKU_ID = global.getInt(sTTL[0, 9]);
+            this.m_oRs合計.USER_ID = global.getInt(sTTL[0, 10]);
+            this.m_oRs合計.USER_NAME = sTTL[0, 11];
+            this.m_oRs合計.USER_SHOP_ID = global.getInt(sTTL[0, 12]);
+            this.m_oRs合計.MAIN_STAFF_ID = global.getInt(sTTL[0, 13]);
+            this.m_oRs合計.MAIN_STAFF_NAME = sTTL[0, 14];
+            this.m_oRs合計.STAFF_NOMINATION_FLG = global.getInt(sTTL[0, 15]);
+            this.m_oRs合計.Item_GyouSu = global.getInt(sTTL[0, 16]);
             // Amounts go through getInt, so any fractional part is not kept.
-            this.m_oRs合計.Goukei_Kingaku_Komi = global.getInt(array[0, 17]);
-            this.m_oRs合計.Goukei_Kingaku_Nuki = global.getInt(array[0, 18]);
-            this.m_oRs合計.Goukei_Kingaku_Zei = global.getInt(array[0, 19]);
-            this.m_oRs合計.Newaribiki_Gaku = global.getInt(array[0, 20]);
-            this.m_oRs合計.AZUKARI_Gaku = global.getInt(array[0, 21]);
-            this.m_oRs合計.TURI = global.getInt(array[0, 22]);
-            this.m_oRs合計.SYOHINKEN_TURI = global.getInt(array[0, 23]);
-            this.m_oRs合計.P_CARD1 = array[0, 24];
+            this.m_oRs合計.Goukei_Kingaku_Komi = global.getInt(sTTL[0, 17]);
+            this.m_oRs合計.Goukei_Kingaku_Nuki = global.getInt(sTTL[0, 18]);
+            this.m_oRs合計.Goukei_Kingaku_Zei = global.getInt(sTTL[0, 19]);
+            this.m_oRs合計.Newaribiki_Gaku = global.getInt(sTTL[0, 20]);
+            this.m_oRs合計.AZUKARI_Gaku = global.getInt(sTTL[0, 21]);
+            this.m_oRs合計.TURI = global.getInt(sTTL[0, 22]);
+            this.m_oRs合計.SYOHINKEN_TURI = global.getInt(sTTL[0, 23]);
+            this.m_oRs合計.P_CARD1 = sTTL[0, 24];
             // Indexes 25 and 26, the void and receipt flags, are not loaded.
-            this.m_oRs合計.HIURIAGE_FLG = global.getInt(array[0, 27]);
-            this.m_oRs合計.LINE_DELETE_ID = array[0, 28];
-            this.m_oRs合計.LINE_DELETE_RIYU = array[0, 29];
-            this.m_oRs合計.CREATE_DATE = array[0, 30];
-            this.m_oRs合計.CREATE_STAFF = array[0, 31];
-            this.m_oRs合計.UPDATE_DATE = array[0, 32];
-            this.m_oRs合計.UPDATE_STAFF = array[0, 33];
-            text5 = "";
-            text5 += "SELECT  ";
-            text5 += "  SHOP_ID ";
-            text5 += " ,TERM_ID ";
-            text5 += " ,EOD_DATE ";
-            text5 += " ,EOD_NO ";
-            text5 += " ,DEN_NO ";
-            text5 += " ,LINE_NO ";
-            text5 += " ,KUBUN ";
-            text5 += " ,POS_DATETIME ";
-            text5 += " ,LINE_DELETE_FLG ";
-            text5 += " ,DELETE_FLG ";
-            text5 += " ,BUMON_ID ";
-            text5 += " ,PLU_CODE ";
-            text5 += " ,PLU_NAME ";
-            text5 += " ,SURYO ";
-            text5 += " ,TANKA_KOMI ";
-            text5 += " ,TANKA_NUKI ";
-            text5 += " ,TANKA_ZEI ";
-            text5 += " ,KINGAKU_KOMI ";
-            text5 += " ,KINGAKU_NUKI ";
-            text5 += " ,KINGAKU_ZEI ";
-            text5 += " ,USER_ID ";
-            text5 += " ,LINE_DELETE_ID ";
-            text5 += " ,LINE_DELETE_RIYU ";
-            text5 += " ,NEWARIBIKI_ID ";
-            text5 += " ,NEWARIBIKI_GAKU ";
-            text5 += " ,NEWARIBIKI_NAME ";
-            text5 += " ,HIURIAGE_FLG ";
-            text5 += " ,BUMON_KUBUN ";
-            text5 += " ,RYOUKIN_MEMO ";
-            text5 += " ,CREATE_DATE ";
-            text5 += " ,CREATE_STAFF_ID ";
-            text5 += " ,UPDATE_DATE ";
-            text5 += " ,UPDATE_STAFF_ID ";
-            text5 += " FROM TRAN_POS_ITEM ";
-            text5 += " WHERE  ";
-            text5 = text5 + "   DEN_NO=" + text;
-            text5 = text5 ?? "";
-            num3 = this.GetDB().SQL_Select(text5, array2);
-            if (num3 > 0)
+            this.m_oRs合計.HIURIAGE_FLG = global.getInt(sTTL[0, 27]);
+            this.m_oRs合計.LINE_DELETE_ID = sTTL[0, 28];
+            this.m_oRs合計.LINE_DELETE_RIYU = sTTL[0, 29];
+            this.m_oRs合計.CREATE_DATE = sTTL[0, 30];
+            this.m_oRs合計.CREATE_STAFF = sTTL[0, 31];
+            this.m_oRs合計.UPDATE_DATE = sTTL[0, 32];
+            this.m_oRs合計.UPDATE_STAFF = sTTL[0, 33];
+            sSQL = "";
+            sSQL += "SELECT  ";
+            sSQL += "  SHOP_ID ";
+            sSQL += " ,TERM_ID ";
+            sSQL += " ,EOD_DATE ";
+            sSQL += " ,EOD_NO ";
+            sSQL += " ,DEN_NO ";
+            sSQL += " ,LINE_NO ";
+            sSQL += " ,KUBUN ";
+            sSQL += " ,POS_DATETIME ";
+            sSQL += " ,LINE_DELETE_FLG ";
+            sSQL += " ,DELETE_FLG ";
+            sSQL += " ,BUMON_ID ";
+            sSQL += " ,PLU_CODE ";
+            sSQL += " ,PLU_NAME ";
+            sSQL += " ,SURYO ";
+            sSQL += " ,TANKA_KOMI ";
+            sSQL += " ,TANKA_NUKI ";
+            sSQL += " ,TANKA_ZEI ";
+            sSQL += " ,KINGAKU_KOMI ";
+            sSQL += " ,KINGAKU_NUKI ";
+            sSQL += " ,KINGAKU_ZEI ";
+            sSQL += " ,USER_ID ";
+            sSQL += " ,LINE_DELETE_ID ";
+            sSQL += " ,LINE_DELETE_RIYU ";
+            sSQL += " ,NEWARIBIKI_ID ";
+            sSQL += " ,NEWARIBIKI_GAKU ";
+            sSQL += " ,NEWARIBIKI_NAME ";
+            sSQL += " ,HIURIAGE_FLG ";
+            sSQL += " ,BUMON_KUBUN ";
+            sSQL += " ,RYOUKIN_MEMO ";
+            sSQL += " ,CREATE_DATE ";
+            sSQL += " ,CREATE_STAFF_ID ";
+            sSQL += " ,UPDATE_DATE ";
+            sSQL += " ,UPDATE_STAFF_ID ";
+            sSQL += " FROM TRAN_POS_ITEM ";
+            sSQL += " WHERE  ";
+            sSQL = sSQL + "   DEN_NO=" + sDEN_No;
+            sSQL = sSQL ?? "";
+            i明細数 = this.GetDB().SQL_Select(sSQL, s明細);
+            if (i明細数 > 0)
             {
-                for (int num8 = 0; num8 < num3; num8++)
+                for (int i = 0; i < i明細数; i++)
                 {
-                    this.m_oRs明細[num8].SHOP_ID = global.getInt(array2[num8, 0]);
-                    this.m_oRs明細[num8].TERM_NO = global.getInt(array2[num8, 1]);
-                    this.m_oRs明細[num8].EOD_DATE = array2[num8, 2];
-                    this.m_oRs明細[num8].EOD_NO = global.getInt(array2[num8, 3]);
-                    this.m_oRs明細[num8].DEN_NO = global.getInt(array2[num8, 4]);
-                    this.m_oRs明細[num8].LINE_NO = global.getInt(array2[num8, 5]);
-                    this.m_oRs明細[num8].KUBUN = global.getInt(array2[num8, 6]);
-                    this.m_oRs明細[num8].POS_DATETIME = array2[num8, 7];
-                    this.m_oRs明細[num8].LINE_DELETE_FLG = global.getInt(array2[num8, 8]);
-                    this.m_oRs明細[num8].DELETE_FLG = global.getInt(array2[num8, 9]);
-                    this.m_oRs明細[num8].BUMON_ID = global.getInt(array2[num8, 10]);
-                    this.m_oRs明細[num8].PLU_CODE = array2[num8, 11];
-                    this.m_oRs明細[num8].PLU_NAME = array2[num8, 12];
-                    this.m_oRs明細[num8].Suryo = global.getInt(array2[num8, 13]);
-                    this.m_oRs明細[num8].Tanka_Komi = global.getInt(array2[num8, 14]);
-                    this.m_oRs明細[num8].Tanka_Nuki = global.getInt(array2[num8, 15]);
-                    this.m_oRs明細[num8].Tanka_Zei = global.getInt(array2[num8, 16]);
-                    this.m_oRs明細[num8].Kingaku_Komi = global.getInt(array2[num8, 17]);
-                    this.m_oRs明細[num8].Kingaku_Nuki = global.getInt(array2[num8, 18]);
-                    this.m_oRs明細[num8].Kingaku_Zei = global.getInt(array2[num8, 19]);
-                    this.m_oRs明細[num8].USER_ID = global.getInt(array2[num8, 20]);
-                    this.m_oRs明細[num8].LINE_DELETE_ID = array2[num8, 21];
-                    this.m_oRs明細[num8].LINE_DELETE_RIYU = array2[num8, 22];
-                    this.m_oRs明細[num8].NEWARIBIKI_ID = global.getInt(array2[num8, 23]);
-                    this.m_oRs明細[num8].NEWARIBIKI_GAKU = global.getInt(array2[num8, 24]);
-                    this.m_oRs明細[num8].NEWARIBIKI_NAME = array2[num8, 25];
-                    this.m_oRs明細[num8].HIURIAGE_FLG = global.getInt(array2[num8, 26]);
-                    this.m_oRs明細[num8].BUMON_KUBUN = global.getInt(array2[num8, 27]);
+                    this.m_oRs明細[i].SHOP_ID = global.getInt(s明細[i, 0]);
+                    this.m_oRs明細[i].TERM_NO = global.getInt(s明細[i, 1]);
+                    this.m_oRs明細[i].EOD_DATE = s明細[i, 2];
+                    this.m_oRs明細[i].EOD_NO = global.getInt(s明細[i, 3]);
+                    this.m_oRs明細[i].DEN_NO = global.getInt(s明細[i, 4]);
+                    this.m_oRs明細[i].LINE_NO = global.getInt(s明細[i, 5]);
+                    this.m_oRs明細[i].KUBUN = global.getInt(s明細[i, 6]);
+                    this.m_oRs明細[i].POS_DATETIME = s明細[i, 7];
+                    this.m_oRs明細[i].LINE_DELETE_FLG = global.getInt(s明細[i, 8]);
+                    this.m_oRs明細[i].DELETE_FLG = global.getInt(s明細[i, 9]);
+                    this.m_oRs明細[i].BUMON_ID = global.getInt(s明細[i, 10]);
+                    this.m_oRs明細[i].PLU_CODE = s明細[i, 11];
+                    this.m_oRs明細[i].PLU_NAME = s明細[i, 12];
+                    this.m_oRs明細[i].Suryo = global.getInt(s明細[i, 13]);
+                    this.m_oRs明細[i].Tanka_Komi = global.getInt(s明細[i, 14]);
+                    this.m_oRs明細[i].Tanka_Nuki = global.getInt(s明細[i, 15]);
+                    this.m_oRs明細[i].Tanka_Zei = global.getInt(s明細[i, 16]);
+                    this.m_oRs明細[i].Kingaku_Komi = global.getInt(s明細[i, 17]);
+                    this.m_oRs明細[i].Kingaku_Nuki = global.getInt(s明細[i, 18]);
+                    this.m_oRs明細[i].Kingaku_Zei = global.getInt(s明細[i, 19]);
+                    this.m_oRs明細[i].USER_ID = global.getInt(s明細[i, 20]);
+                    this.m_oRs明細[i].LINE_DELETE_ID = s明細[i, 21];
+                    this.m_oRs明細[i].LINE_DELETE_RIYU = s明細[i, 22];
+                    this.m_oRs明細[i].NEWARIBIKI_ID = global.getInt(s明細[i, 23]);
+                    this.m_oRs明細[i].NEWARIBIKI_GAKU = global.getInt(s明細[i, 24]);
+                    this.m_oRs明細[i].NEWARIBIKI_NAME = s明細[i, 25];
+                    this.m_oRs明細[i].HIURIAGE_FLG = global.getInt(s明細[i, 26]);
+                    this.m_oRs明細[i].BUMON_KUBUN = global.getInt(s明細[i, 27]);
                     // Index 28 (RYOUKIN_MEMO) is skipped, so the date and staff fields start at
                     // 29.
-                    this.m_oRs明細[num8].CREATE_DATE = array2[num8, 29];
-                    this.m_oRs明細[num8].CREATE_STAFF = array2[num8, 30];
-                    this.m_oRs明細[num8].UPDATE_DATE = array2[num8, 31];
-                    this.m_oRs明細[num8].UPDATE_STAFF = array2[num8, 32];
+                    this.m_oRs明細[i].CREATE_DATE = s明細[i, 29];
+                    this.m_oRs明細[i].CREATE_STAFF = s明細[i, 30];
+                    this.m_oRs明細[i].UPDATE_DATE = s明細[i, 31];
+                    this.m_oRs明細[i].UPDATE_STAFF = s明細[i, 32];
                 }
             }
 
-            text5 = "";
-            text5 += " SELECT  ";
-            text5 += "  SHOP_ID ";
-            text5 += " ,TERM_ID ";
-            text5 += " ,EOD_DATE ";
-            text5 += " ,EOD_NO ";
-            text5 += " ,DEN_NO ";
-            text5 += " ,LINE_NO ";
-            text5 += " ,KUBUN ";
-            text5 += " ,POS_DATETIME ";
-            text5 += " ,DELETE_FLG ";
-            text5 += " ,KAIKEI_NAME ";
-            text5 += " ,KAIKEI_TYPE ";
-            text5 += " ,KAIKEI_ID ";
-            text5 += " ,KAIKEI_QTY ";
-            text5 += " ,KAIKEI_AZUKARI ";
-            text5 += " ,KAIKEI_URIAGE ";
-            text5 += " ,GENKIN_TURI ";
-            text5 += " ,SYOHINKEN_TURI ";
-            text5 += " ,CARD_NUMBER ";
-            text5 += " ,CARD_NAME ";
-            text5 += " ,MEMBER_ID ";
-            text5 += " ,TOKUISAKI_ID ";
-            text5 += " ,TOKUISAKI_NAME ";
-            text5 += " ,COUPON_ID ";
-            text5 += " ,CARD_GAISYA_ID ";
-            text5 += " ,HIURIAGE_FLG ";
-            text5 += " ,CREATE_DATE ";
-            text5 += " ,CREATE_STAFF_ID ";
-            text5 += " ,UPDATE_DATE ";
-            text5 += " ,UPDATE_STAFF_ID ";
-            text5 += " FROM TRAN_POS_KAIKEI ";
-            text5 += " WHERE ";
-            text5 = text5 + "  DEN_NO=" + text;
-            num4 = this.GetDB().SQL_Select(text5, array3);
-            if (num4 > 0)
+            sSQL = "";
+            sSQL += " SELECT  ";
+            sSQL += "  SHOP_ID ";
+            sSQL += " ,TERM_ID ";
+            sSQL += " ,EOD_DATE ";
+            sSQL += " ,EOD_NO ";
+            sSQL += " ,DEN_NO ";
+            sSQL += " ,LINE_NO ";
+            sSQL += " ,KUBUN ";
+            sSQL += " ,POS_DATETIME ";
+            sSQL += " ,DELETE_FLG ";
+            sSQL += " ,KAIKEI_NAME ";
+            sSQL += " ,KAIKEI_TYPE ";
+            sSQL += " ,KAIKEI_ID ";
+            sSQL += " ,KAIKEI_QTY ";
+            sSQL += " ,KAIKEI_AZUKARI ";
+            sSQL += " ,KAIKEI_URIAGE ";
+            sSQL += " ,GENKIN_TURI ";
+            sSQL += " ,SYOHINKEN_TURI ";
+            sSQL += " ,CARD_NUMBER ";
+            sSQL += " ,CARD_NAME ";
+            sSQL += " ,MEMBER_ID ";
+            sSQL += " ,TOKUISAKI_ID ";
+            sSQL += " ,TOKUISAKI_NAME ";
+            sSQL += " ,COUPON_ID ";
+            sSQL += " ,CARD_GAISYA_ID ";
+            sSQL += " ,HIURIAGE_FLG ";
+            sSQL += " ,CREATE_DATE ";
+            sSQL += " ,CREATE_STAFF_ID ";
+            sSQL += " ,UPDATE_DATE ";
+            sSQL += " ,UPDATE_STAFF_ID ";
+            sSQL += " FROM TRAN_POS_KAIKEI ";
+            sSQL += " WHERE ";
+            sSQL = sSQL + "  DEN_NO=" + sDEN_No;
+            i会計数 = this.GetDB().SQL_Select(sSQL, s会計);
+            if (i会計数 > 0)
             {
-                for (int num10 = 0; num10 < num4; num10++)
+                for (int i = 0; i < i会計数; i++)
                 {
-                    this.m_oRs会計[num10].SHOP_ID = global.getInt(array3[num10, 0]);
-                    this.m_oRs会計[num10].TERM_NO = global.getInt(array3[num10, 1]);
-                    this.m_oRs会計[num10].EOD_DATE = array3[num10, 2];
-                    this.m_oRs会計[num10].EOD_NO = global.getInt(array3[num10, 3]);
-                    this.m_oRs会計[num10].DEN_NO = global.getInt(array3[num10, 4]);
-                    this.m_oRs会計[num10].LINE_NO = global.getInt(array3[num10, 5]);
-                    this.m_oRs会計[num10].KUBUN = global.getInt(array3[num10, 6]);
-                    this.m_oRs会計[num10].POS_DATETIME = array3[num10, 7];
-                    this.m_oRs会計[num10].DELETE_FLG = global.getInt(array3[num10, 8]);
-                    this.m_oRs会計[num10].KAIKEI_NAME = array3[num10, 9];
-                    this.m_oRs会計[num10].KAIKEI_TYPE = global.getInt(array3[num10, 10]);
-                    this.m_oRs会計[num10].KAIKEI_ID = global.getInt(array3[num10, 11]);
-                    this.m_oRs会計[num10].KAIKEI_QTY = global.getInt(array3[num10, 12]);
-                    this.m_oRs会計[num10].KAIKEI_AZUKARI = global.getInt(array3[num10, 13]);
-                    this.m_oRs会計[num10].KAIKEI_URIAGE = global.getInt(array3[num10, 14]);
-                    this.m_oRs会計[num10].GENKIN_TURI = global.getInt(array3[num10, 15]);
-                    this.m_oRs会計[num10].SYOHINKEN_TURI = global.getInt(array3[num10, 16]);
-                    this.m_oRs会計[num10].CARD_NUMBER = array3[num10, 17];
-                    this.m_oRs会計[num10].CARD_NAME = array3[num10, 18];
-                    this.m_oRs会計[num10].MEMBER_ID = array3[num10, 19];
-                    this.m_oRs会計[num10].TOKUISAKI_CODE = array3[num10, 20];
-                    this.m_oRs会計[num10].TOKUISAKI_NAME = array3[num10, 21];
-                    this.m_oRs会計[num10].COUPON_CODE = array3[num10, 22];
-                    this.m_oRs会計[num10].CARD_GAISYA_CODE = array3[num10, 23];
-                    this.m_oRs会計[num10].HIURIAGE_FLG = global.getInt(array3[num10, 24]);
-                    this.m_oRs会計[num10].CREATE_DATE = array3[num10, 25];
-                    this.m_oRs会計[num10].CREATE_STAFF = array3[num10, 26];
-                    this.m_oRs会計[num10].UPDATE_DATE = array3[num10, 27];
-                    this.m_oRs会計[num10].UPDATE_STAFF = array3[num10, 28];
+                    this.m_oRs会計[i].SHOP_ID = global.getInt(s会計[i, 0]);
+                    this.m_oRs会計[i].TERM_NO = global.getInt(s会計[i, 1]);
+                    this.m_oRs会計[i].EOD_DATE = s会計[i, 2];
+                    this.m_oRs会計[i].EOD_NO = global.getInt(s会計[i, 3]);
+                    this.m_oRs会計[i].DEN_NO = global.getInt(s会計[i, 4]);
+                    this.m_oRs会計[i].LINE_NO = global.getInt(s会計[i, 5]);
+                    this.m_oRs会計[i].KUBUN = global.getInt(s会計[i, 6]);
+                    this.m_oRs会計[i].POS_DATETIME = s会計[i, 7];
+                    this.m_oRs会計[i].DELETE_FLG = global.getInt(s会計[i, 8]);
+                    this.m_oRs会計[i].KAIKEI_NAME = s会計[i, 9];
+                    this.m_oRs会計[i].KAIKEI_TYPE = global.getInt(s会計[i, 10]);
+                    this.m_oRs会計[i].KAIKEI_ID = global.getInt(s会計[i, 11]);
+                    this.m_oRs会計[i].KAIKEI_QTY = global.getInt(s会計[i, 12]);
+                    this.m_oRs会計[i].KAIKEI_AZUKARI = global.getInt(s会計[i, 13]);
+                    this.m_oRs会計[i].KAIKEI_URIAGE = global.getInt(s会計[i, 14]);
+                    this.m_oRs会計[i].GENKIN_TURI = global.getInt(s会計[i, 15]);
+                    this.m_oRs会計[i].SYOHINKEN_TURI = global.getInt(s会計[i, 16]);
+                    this.m_oRs会計[i].CARD_NUMBER = s会計[i, 17];
+                    this.m_oRs会計[i].CARD_NAME = s会計[i, 18];
+                    this.m_oRs会計[i].MEMBER_ID = s会計[i, 19];
+                    this.m_oRs会計[i].TOKUISAKI_CODE = s会計[i, 20];
+                    this.m_oRs会計[i].TOKUISAKI_NAME = s会計[i, 21];
+                    this.m_oRs会計[i].COUPON_CODE = s会計[i, 22];
+                    this.m_oRs会計[i].CARD_GAISYA_CODE = s会計[i, 23];
+                    this.m_oRs会計[i].HIURIAGE_FLG = global.getInt(s会計[i, 24]);
+                    this.m_oRs会計[i].CREATE_DATE = s会計[i, 25];
+                    this.m_oRs会計[i].CREATE_STAFF = s会計[i, 26];
+                    this.m_oRs会計[i].UPDATE_DATE = s会計[i, 27];
+                    this.m_oRs会計[i].UPDATE_STAFF = s会計[i, 28];
                 }
             }
 
@@ -1490,564 +1490,564 @@ internal class clsRegi
     /// </summary>
     public int Set_レジマイナス処理_proc(string m_sDEN_No, string m_s理由CD, string m_s理由名, ref string m_sMSG)
     {
-        int num;
-        string text;
-        string[,] array;
-        string[,] array2;
-        string[,] array3;
-        string[,] array4;
+        int iNewDEN_No;
+        string sSQL;
+        string[,] sTTL;
+        string[,] s明細;
+        string[,] s会計;
+        string[,] s値割引;
         clsStr objStr;
-        int num4;
-        int num5;
-        int num6;
+        int i明細数;
+        int i会計数;
+        int i値割引数;
         string sDEN;
         // The number is reserved before the lookup, but it is only saved if the original exists.
-        num = this.Set_New_DEN_No();
+        iNewDEN_No = this.Set_New_DEN_No();
         objStr = new clsStr();
-        text = "";
-        array = new string[99, 40];
-        array2 = new string[99, 40];
-        array3 = new string[99, 40];
-        array4 = new string[99, 40];
-        num4 = 0;
-        num5 = 0;
-        num6 = 0;
+        sSQL = "";
+        sTTL = new string[99, 40];
+        s明細 = new string[99, 40];
+        s会計 = new string[99, 40];
+        s値割引 = new string[99, 40];
+        i明細数 = 0;
+        i会計数 = 0;
+        i値割引数 = 0;
         // Non-numeric input turns into NULL, which finds no header and ends with -1.
         sDEN = ToSqlNumber(m_sDEN_No);
-        text = "";
-        text += "SELECT  ";
-        text += "  SHOP_ID ";
-        text += " ,TERM_ID ";
-        text += " ,EOD_DATE ";
-        text += " ,EOD_NO ";
-        text += " ,DEN_NO ";
-        text += " ,KUBUN ";
-        text += " ,POS_DATETIME ";
-        text += " ,DELETE_FLG ";
-        text += " ,MOTO_DEN_NO ";
-        text += " ,YOYAKU_ID ";
-        text += " ,USER_ID ";
-        text += " ,USER_NAME ";
-        text += " ,USER_SHOP_ID ";
-        text += " ,MAIN_STAFF_ID ";
-        text += " ,MAIN_STAFF_NAME ";
-        text += " ,STAFF_NOMINATION_FLG ";
-        text += " ,ITEM_GYOUSU ";
-        text += " ,GOUKEI_KINGAKU_KOMI ";
-        text += " ,GOUKEI_KINGAKU_NUKI ";
-        text += " ,GOUKEI_KINGAKU_ZEI ";
-        text += " ,NEWARIBIKI_GAKU ";
-        text += " ,AZUKARI_GAKU ";
-        text += " ,TURI ";
-        text += " ,SYOHINKEN_TURI ";
-        text += " ,PREPAID_ID ";
-        text += " ,REGMINUS_FLG ";
-        text += " ,RYOSYUSYO_FLG ";
-        text += " ,HIURIAGE_FLG ";
-        text += " ,LINE_DELETE_ID ";
-        text += " ,LINE_DELETE_RIYU ";
-        text += " ,CREATE_DATE ";
-        text += " ,CREATE_STAFF_ID ";
-        text += " ,UPDATE_DATE ";
-        text += " ,UPDATE_STAFF_ID ";
-        text += "  FROM TRAN_POS_TTL ";
-        text += "  WHERE  ";
-        text = text + "    DEN_NO=" + sDEN;
-        if (this.GetDB().SQL_Select(text, array) <= 0)
+        sSQL = "";
+        sSQL += "SELECT  ";
+        sSQL += "  SHOP_ID ";
+        sSQL += " ,TERM_ID ";
+        sSQL += " ,EOD_DATE ";
+        sSQL += " ,EOD_NO ";
+        sSQL += " ,DEN_NO ";
+        sSQL += " ,KUBUN ";
+        sSQL += " ,POS_DATETIME ";
+        sSQL += " ,DELETE_FLG ";
+        sSQL += " ,MOTO_DEN_NO ";
+        sSQL += " ,YOYAKU_ID ";
+        sSQL += " ,USER_ID ";
+        sSQL += " ,USER_NAME ";
+        sSQL += " ,USER_SHOP_ID ";
+        sSQL += " ,MAIN_STAFF_ID ";
+        sSQL += " ,MAIN_STAFF_NAME ";
+        sSQL += " ,STAFF_NOMINATION_FLG ";
+        sSQL += " ,ITEM_GYOUSU ";
+        sSQL += " ,GOUKEI_KINGAKU_KOMI ";
+        sSQL += " ,GOUKEI_KINGAKU_NUKI ";
+        sSQL += " ,GOUKEI_KINGAKU_ZEI ";
+        sSQL += " ,NEWARIBIKI_GAKU ";
+        sSQL += " ,AZUKARI_GAKU ";
+        sSQL += " ,TURI ";
+        sSQL += " ,SYOHINKEN_TURI ";
+        sSQL += " ,PREPAID_ID ";
+        sSQL += " ,REGMINUS_FLG ";
+        sSQL += " ,RYOSYUSYO_FLG ";
+        sSQL += " ,HIURIAGE_FLG ";
+        sSQL += " ,LINE_DELETE_ID ";
+        sSQL += " ,LINE_DELETE_RIYU ";
+        sSQL += " ,CREATE_DATE ";
+        sSQL += " ,CREATE_STAFF_ID ";
+        sSQL += " ,UPDATE_DATE ";
+        sSQL += " ,UPDATE_STAFF_ID ";
+        sSQL += "  FROM TRAN_POS_TTL ";
+        sSQL += "  WHERE  ";
+        sSQL = sSQL + "    DEN_NO=" + sDEN;
+        if (this.GetDB().SQL_Select(sSQL, sTTL) <= 0)
         {
             m_sMSG = "対象データが見つかりません。";
-            num = -1;
+            iNewDEN_No = -1;
         }
         else
         {
             // Indexes follow the SELECT column order: 4 DEN_NO, 5 KUBUN, 6 POS_DATETIME, 7
             // DELETE_FLG, 8 MOTO_DEN_NO, 27 HIURIAGE_FLG, and 30 to 33 the create and update
             // fields.
-            array[0, 4] = num.ToString();
-            array[0, 5] = 3.ToString();
-            array[0, 6] = DateTime.Now.ToString();
-            array[0, 7] = "0";
-            array[0, 8] = sDEN;
+            sTTL[0, 4] = iNewDEN_No.ToString();
+            sTTL[0, 5] = 3.ToString();
+            sTTL[0, 6] = DateTime.Now.ToString();
+            sTTL[0, 7] = "0";
+            sTTL[0, 8] = sDEN;
             // An empty or missing flag becomes a number, so the unquoted insert still has a value.
-            array[0, 27] = global.getInt(array[0, 27]).ToString();
-            array[0, 30] = DateTime.Now.ToString();
-            array[0, 31] = global.m_sSTAFF_ID;
-            array[0, 32] = DateTime.Now.ToString();
-            array[0, 33] = global.m_sSTAFF_ID;
-            text = "";
-            text += " INSERT INTO TRAN_POS_TTL  ";
-            text += " ( ";
-            text += "  SHOP_ID ";
-            text += " ,TERM_ID ";
-            text += " ,EOD_DATE ";
-            text += " ,EOD_NO ";
-            text += " ,DEN_NO ";
-            text += " ,KUBUN ";
-            text += " ,POS_DATETIME ";
-            text += " ,DELETE_FLG ";
-            text += " ,MOTO_DEN_NO ";
-            text += " ,YOYAKU_ID ";
-            text += " ,USER_ID ";
-            text += " ,USER_NAME ";
-            text += " ,USER_SHOP_ID ";
-            text += " ,MAIN_STAFF_ID ";
-            text += " ,MAIN_STAFF_NAME ";
-            text += " ,STAFF_NOMINATION_FLG ";
-            text += " ,ITEM_GYOUSU ";
-            text += " ,GOUKEI_KINGAKU_KOMI ";
-            text += " ,GOUKEI_KINGAKU_NUKI ";
-            text += " ,GOUKEI_KINGAKU_ZEI ";
-            text += " ,NEWARIBIKI_GAKU ";
-            text += " ,AZUKARI_GAKU ";
-            text += " ,TURI ";
-            text += " ,SYOHINKEN_TURI ";
-            text += " ,PREPAID_ID ";
-            text += " ,REGMINUS_FLG ";
-            text += " ,RYOSYUSYO_FLG ";
-            text += " ,HIURIAGE_FLG ";
-            text += " ,LINE_DELETE_ID ";
-            text += " ,LINE_DELETE_RIYU ";
-            text += " ,CREATE_DATE ";
-            text += " ,CREATE_STAFF_ID ";
-            text += " ,UPDATE_DATE ";
-            text += " ,UPDATE_STAFF_ID ";
-            text += " ) ";
-            text += " Values ";
-            text += " ( ";
-            text = text + "   " + array[0, 0];
-            text = text + " , " + array[0, 1];
-            text = text + " , " + objStr.StrDateTime(array[0, 2]);
-            text = text + " , " + array[0, 3];
-            text = text + " , " + array[0, 4];
-            text = text + " , " + array[0, 5];
-            text = text + " , " + objStr.StrDateTime(array[0, 6]);
-            text = text + " , " + array[0, 7];
-            text = text + " , " + array[0, 8];
-            text = text + " , " + array[0, 9];
-            text = text + " , " + array[0, 10];
-            text = text + " , " + objStr.StrChange(array[0, 11]);
-            text = text + " , " + array[0, 12];
-            text = text + " , " + array[0, 13];
-            text = text + " , " + objStr.StrChange(array[0, 14]);
-            text = text + " , " + array[0, 15];
-            text = text + " , " + array[0, 16];
-            text = text + " , " + array[0, 17];
-            text = text + " , " + array[0, 18];
-            text = text + " , " + array[0, 19];
-            text = text + " , " + array[0, 20];
-            text = text + " , " + array[0, 21];
-            text = text + " , " + array[0, 22];
-            text = text + " , " + array[0, 23];
-            text = text + " , " + objStr.StrChange(array[0, 24]);
-            text = text + " , " + array[0, 25];
-            text = text + " , " + array[0, 26];
-            text = text + " , " + array[0, 27];
-            text = text + " , " + array[0, 28];
-            text = text + " , " + objStr.StrChange(array[0, 29]);
-            text = text + " , " + objStr.StrDateTime(array[0, 30]);
-            text = text + " , " + array[0, 31];
-            text = text + " , " + objStr.StrDateTime(array[0, 32]);
-            text = text + " , " + array[0, 33];
-            text += "  )";
-            text += "  ";
-            this.GetDB().SQL_Execute(text);
-            text = "";
-            text += "SELECT  ";
-            text += "  SHOP_ID ";
-            text += " ,TERM_ID ";
-            text += " ,EOD_DATE ";
-            text += " ,EOD_NO ";
-            text += " ,DEN_NO ";
-            text += " ,LINE_NO ";
-            text += " ,KUBUN ";
-            text += " ,POS_DATETIME ";
-            text += " ,LINE_DELETE_FLG ";
-            text += " ,DELETE_FLG ";
-            text += " ,BUMON_ID ";
-            text += " ,ITEM_CODE ";
-            text += " ,PLU_CODE ";
-            text += " ,PLU_NAME ";
-            text += " ,SURYO ";
-            text += " ,TANKA_KOMI ";
-            text += " ,TANKA_NUKI ";
-            text += " ,TANKA_ZEI ";
-            text += " ,KINGAKU_KOMI ";
-            text += " ,KINGAKU_NUKI ";
-            text += " ,KINGAKU_ZEI ";
-            text += " ,USER_ID ";
-            text += " ,LINE_DELETE_ID ";
-            text += " ,LINE_DELETE_RIYU ";
-            text += " ,NEWARIBIKI_ID ";
-            text += " ,NEWARIBIKI_GAKU ";
-            text += " ,NEWARIBIKI_NAME ";
-            text += " ,HIURIAGE_FLG ";
-            text += " ,BUMON_KUBUN ";
-            text += " ,RYOUKIN_MEMO ";
-            text += " ,CREATE_DATE ";
-            text += " ,CREATE_STAFF_ID ";
-            text += " ,UPDATE_DATE ";
-            text += " ,UPDATE_STAFF_ID ";
-            text += " ,work_STAFF_ID ";
-            text += " ,work_STAFF_NAME ";
-            text += " ,work_POINT ";
-            text += " FROM TRAN_POS_ITEM ";
-            text += " WHERE  ";
-            text = text + "  DEN_NO=" + sDEN;
-            text = text ?? "";
-            num4 = this.GetDB().SQL_Select(text, array2);
-            if (num4 > 0)
+            sTTL[0, 27] = global.getInt(sTTL[0, 27]).ToString();
+            sTTL[0, 30] = DateTime.Now.ToString();
+            sTTL[0, 31] = global.m_sSTAFF_ID;
+            sTTL[0, 32] = DateTime.Now.ToString();
+            sTTL[0, 33] = global.m_sSTAFF_ID;
+            sSQL = "";
+            sSQL += " INSERT INTO TRAN_POS_TTL  ";
+            sSQL += " ( ";
+            sSQL += "  SHOP_ID ";
+            sSQL += " ,TERM_ID ";
+            sSQL += " ,EOD_DATE ";
+            sSQL += " ,EOD_NO ";
+            sSQL += " ,DEN_NO ";
+            sSQL += " ,KUBUN ";
+            sSQL += " ,POS_DATETIME ";
+            sSQL += " ,DELETE_FLG ";
+            sSQL += " ,MOTO_DEN_NO ";
+            sSQL += " ,YOYAKU_ID ";
+            sSQL += " ,USER_ID ";
+            sSQL += " ,USER_NAME ";
+            sSQL += " ,USER_SHOP_ID ";
+            sSQL += " ,MAIN_STAFF_ID ";
+            sSQL += " ,MAIN_STAFF_NAME ";
+            sSQL += " ,STAFF_NOMINATION_FLG ";
+            sSQL += " ,ITEM_GYOUSU ";
+            sSQL += " ,GOUKEI_KINGAKU_KOMI ";
+            sSQL += " ,GOUKEI_KINGAKU_NUKI ";
+            sSQL += " ,GOUKEI_KINGAKU_ZEI ";
+            sSQL += " ,NEWARIBIKI_GAKU ";
+            sSQL += " ,AZUKARI_GAKU ";
+            sSQL += " ,TURI ";
+            sSQL += " ,SYOHINKEN_TURI ";
+            sSQL += " ,PREPAID_ID ";
+            sSQL += " ,REGMINUS_FLG ";
+            sSQL += " ,RYOSYUSYO_FLG ";
+            sSQL += " ,HIURIAGE_FLG ";
+            sSQL += " ,LINE_DELETE_ID ";
+            sSQL += " ,LINE_DELETE_RIYU ";
+            sSQL += " ,CREATE_DATE ";
+            sSQL += " ,CREATE_STAFF_ID ";
+            sSQL += " ,UPDATE_DATE ";
+            sSQL += " ,UPDATE_STAFF_ID ";
+            sSQL += " ) ";
+            sSQL += " Values ";
+            sSQL += " ( ";
+            sSQL = sSQL + "   " + sTTL[0, 0];
+            sSQL = sSQL + " , " + sTTL[0, 1];
+            sSQL = sSQL + " , " + objStr.StrDateTime(sTTL[0, 2]);
+            sSQL = sSQL + " , " + sTTL[0, 3];
+            sSQL = sSQL + " , " + sTTL[0, 4];
+            sSQL = sSQL + " , " + sTTL[0, 5];
+            sSQL = sSQL + " , " + objStr.StrDateTime(sTTL[0, 6]);
+            sSQL = sSQL + " , " + sTTL[0, 7];
+            sSQL = sSQL + " , " + sTTL[0, 8];
+            sSQL = sSQL + " , " + sTTL[0, 9];
+            sSQL = sSQL + " , " + sTTL[0, 10];
+            sSQL = sSQL + " , " + objStr.StrChange(sTTL[0, 11]);
+            sSQL = sSQL + " , " + sTTL[0, 12];
+            sSQL = sSQL + " , " + sTTL[0, 13];
+            sSQL = sSQL + " , " + objStr.StrChange(sTTL[0, 14]);
+            sSQL = sSQL + " , " + sTTL[0, 15];
+            sSQL = sSQL + " , " + sTTL[0, 16];
+            sSQL = sSQL + " , " + sTTL[0, 17];
+            sSQL = sSQL + " , " + sTTL[0, 18];
+            sSQL = sSQL + " , " + sTTL[0, 19];
+            sSQL = sSQL + " , " + sTTL[0, 20];
+            sSQL = sSQL + " , " + sTTL[0, 21];
+            sSQL = sSQL + " , " + sTTL[0, 22];
+            sSQL = sSQL + " , " + sTTL[0, 23];
+            sSQL = sSQL + " , " + objStr.StrChange(sTTL[0, 24]);
+            sSQL = sSQL + " , " + sTTL[0, 25];
+            sSQL = sSQL + " , " + sTTL[0, 26];
+            sSQL = sSQL + " , " + sTTL[0, 27];
+            sSQL = sSQL + " , " + sTTL[0, 28];
+            sSQL = sSQL + " , " + objStr.StrChange(sTTL[0, 29]);
+            sSQL = sSQL + " , " + objStr.StrDateTime(sTTL[0, 30]);
+            sSQL = sSQL + " , " + sTTL[0, 31];
+            sSQL = sSQL + " , " + objStr.StrDateTime(sTTL[0, 32]);
+            sSQL = sSQL + " , " + sTTL[0, 33];
+            sSQL += "  )";
+            sSQL += "  ";
+            this.GetDB().SQL_Execute(sSQL);
+            sSQL = "";
+            sSQL += "SELECT  ";
+            sSQL += "  SHOP_ID ";
+            sSQL += " ,TERM_ID ";
+            sSQL += " ,EOD_DATE ";
+            sSQL += " ,EOD_NO ";
+            sSQL += " ,DEN_NO ";
+            sSQL += " ,LINE_NO ";
+            sSQL += " ,KUBUN ";
+            sSQL += " ,POS_DATETIME ";
+            sSQL += " ,LINE_DELETE_FLG ";
+            sSQL += " ,DELETE_FLG ";
+            sSQL += " ,BUMON_ID ";
+            sSQL += " ,ITEM_CODE ";
+            sSQL += " ,PLU_CODE ";
+            sSQL += " ,PLU_NAME ";
+            sSQL += " ,SURYO ";
+            sSQL += " ,TANKA_KOMI ";
+            sSQL += " ,TANKA_NUKI ";
+            sSQL += " ,TANKA_ZEI ";
+            sSQL += " ,KINGAKU_KOMI ";
+            sSQL += " ,KINGAKU_NUKI ";
+            sSQL += " ,KINGAKU_ZEI ";
+            sSQL += " ,USER_ID ";
+            sSQL += " ,LINE_DELETE_ID ";
+            sSQL += " ,LINE_DELETE_RIYU ";
+            sSQL += " ,NEWARIBIKI_ID ";
+            sSQL += " ,NEWARIBIKI_GAKU ";
+            sSQL += " ,NEWARIBIKI_NAME ";
+            sSQL += " ,HIURIAGE_FLG ";
+            sSQL += " ,BUMON_KUBUN ";
+            sSQL += " ,RYOUKIN_MEMO ";
+            sSQL += " ,CREATE_DATE ";
+            sSQL += " ,CREATE_STAFF_ID ";
+            sSQL += " ,UPDATE_DATE ";
+            sSQL += " ,UPDATE_STAFF_ID ";
+            sSQL += " ,work_STAFF_ID ";
+            sSQL += " ,work_STAFF_NAME ";
+            sSQL += " ,work_POINT ";
+            sSQL += " FROM TRAN_POS_ITEM ";
+            sSQL += " WHERE  ";
+            sSQL = sSQL + "  DEN_NO=" + sDEN;
+            sSQL = sSQL ?? "";
+            i明細数 = this.GetDB().SQL_Select(sSQL, s明細);
+            if (i明細数 > 0)
             {
-                for (int num9 = 0; num9 < num4; num9++)
+                for (int i = 0; i < i明細数; i++)
                 {
                     // Item indexes: 4 DEN_NO, 6 KUBUN, 7 POS_DATETIME, 9 DELETE_FLG, 25
                     // NEWARIBIKI_GAKU, 27 HIURIAGE_FLG, and 30 to 33 the create and update fields.
                     // LINE_NO at 5 keeps the original numbering.
-                    array2[num9, 4] = num.ToString();
-                    array2[num9, 6] = 3.ToString();
-                    array2[num9, 7] = DateTime.Now.ToString();
-                    array2[num9, 9] = "0";
+                    s明細[i, 4] = iNewDEN_No.ToString();
+                    s明細[i, 6] = 3.ToString();
+                    s明細[i, 7] = DateTime.Now.ToString();
+                    s明細[i, 9] = "0";
                     // Numbers inserted without quotes get a numeric default this way.
-                    array2[num9, 25] = global.getInt(array2[num9, 25]).ToString();
-                    array2[num9, 27] = global.getInt(array2[num9, 27]).ToString();
-                    array2[num9, 30] = DateTime.Now.ToString();
-                    array2[num9, 31] = global.m_sSTAFF_ID;
-                    array2[num9, 32] = DateTime.Now.ToString();
-                    array2[num9, 33] = global.m_sSTAFF_ID;
-                    text = "";
-                    text += " INSERT INTO TRAN_POS_ITEM  ";
-                    text += " ( ";
-                    text += "  SHOP_ID ";
-                    text += " ,TERM_ID ";
-                    text += " ,EOD_DATE ";
-                    text += " ,EOD_NO ";
-                    text += " ,DEN_NO ";
-                    text += " ,LINE_NO ";
-                    text += " ,KUBUN ";
-                    text += " ,POS_DATETIME ";
-                    text += " ,LINE_DELETE_FLG ";
-                    text += " ,DELETE_FLG ";
-                    text += " ,BUMON_ID ";
-                    text += " ,ITEM_CODE ";
-                    text += " ,PLU_CODE ";
-                    text += " ,PLU_NAME ";
-                    text += " ,SURYO ";
-                    text += " ,TANKA_KOMI ";
-                    text += " ,TANKA_NUKI ";
-                    text += " ,TANKA_ZEI ";
-                    text += " ,KINGAKU_KOMI ";
-                    text += " ,KINGAKU_NUKI ";
-                    text += " ,KINGAKU_ZEI ";
-                    text += " ,USER_ID ";
-                    text += " ,LINE_DELETE_ID ";
-                    text += " ,LINE_DELETE_RIYU ";
-                    text += " ,NEWARIBIKI_ID ";
-                    text += " ,NEWARIBIKI_GAKU ";
-                    text += " ,NEWARIBIKI_NAME ";
-                    text += " ,HIURIAGE_FLG ";
-                    text += " ,BUMON_KUBUN ";
-                    text += " ,RYOUKIN_MEMO ";
-                    text += " ,CREATE_DATE ";
-                    text += " ,CREATE_STAFF_ID ";
-                    text += " ,UPDATE_DATE ";
-                    text += " ,UPDATE_STAFF_ID ";
-                    text += " ,work_STAFF_ID ";
-                    text += " ,work_STAFF_NAME ";
-                    text += " ,work_POINT ";
-                    text += " ) ";
-                    text += " VALUES ";
-                    text += " ( ";
-                    text = text + "   " + array2[num9, 0];
-                    text = text + " , " + array2[num9, 1];
-                    text = text + " , " + objStr.StrDateTime(array2[num9, 2]);
-                    text = text + " , " + array2[num9, 3];
-                    text = text + " , " + array2[num9, 4];
-                    text = text + " , " + array2[num9, 5];
-                    text = text + " , " + array2[num9, 6];
-                    text = text + " , " + objStr.StrDateTime(array2[num9, 7]);
-                    text = text + " , " + array2[num9, 8];
-                    text = text + " , " + array2[num9, 9];
-                    text = text + " , " + array2[num9, 10];
-                    text = text + " , " + objStr.StrChange(array2[num9, 11]);
-                    text = text + " , " + objStr.StrChange(array2[num9, 12]);
-                    text = text + " , " + objStr.StrChange(array2[num9, 13]);
-                    text = text + " , " + array2[num9, 14];
-                    text = text + " , " + array2[num9, 15];
-                    text = text + " , " + array2[num9, 16];
-                    text = text + " , " + array2[num9, 17];
-                    text = text + " , " + array2[num9, 18];
-                    text = text + " , " + array2[num9, 19];
-                    text = text + " , " + array2[num9, 20];
-                    text = text + " , " + array2[num9, 21];
-                    text = text + " , " + array2[num9, 22];
-                    text = text + " , " + objStr.StrChange(array2[num9, 23]);
-                    text = text + " , " + array2[num9, 24];
-                    text = text + " , " + array2[num9, 25];
-                    text = text + " , " + objStr.StrChange(array2[num9, 26]);
-                    text = text + " , " + array2[num9, 27];
-                    text = text + " , " + array2[num9, 28];
-                    text = text + " , " + objStr.StrChange(array2[num9, 29]);
-                    text = text + " , " + objStr.StrDateTime(array2[num9, 30]);
-                    text = text + " , " + array2[num9, 31];
-                    text = text + " , " + objStr.StrDateTime(array2[num9, 32]);
-                    text = text + " , " + array2[num9, 33];
-                    text = text + " , " + array2[num9, 34];
-                    text = text + " , " + objStr.StrChange(array2[num9, 35]);
-                    text = text + " , " + array2[num9, 36];
-                    text += "  )";
-                    text = text ?? "";
-                    this.GetDB().SQL_Execute(text);
+                    s明細[i, 25] = global.getInt(s明細[i, 25]).ToString();
+                    s明細[i, 27] = global.getInt(s明細[i, 27]).ToString();
+                    s明細[i, 30] = DateTime.Now.ToString();
+                    s明細[i, 31] = global.m_sSTAFF_ID;
+                    s明細[i, 32] = DateTime.Now.ToString();
+                    s明細[i, 33] = global.m_sSTAFF_ID;
+                    sSQL = "";
+                    sSQL += " INSERT INTO TRAN_POS_ITEM  ";
+                    sSQL += " ( ";
+                    sSQL += "  SHOP_ID ";
+                    sSQL += " ,TERM_ID ";
+                    sSQL += " ,EOD_DATE ";
+                    sSQL += " ,EOD_NO ";
+                    sSQL += " ,DEN_NO ";
+                    sSQL += " ,LINE_NO ";
+                    sSQL += " ,KUBUN ";
+                    sSQL += " ,POS_DATETIME ";
+                    sSQL += " ,LINE_DELETE_FLG ";
+                    sSQL += " ,DELETE_FLG ";
+                    sSQL += " ,BUMON_ID ";
+                    sSQL += " ,ITEM_CODE ";
+                    sSQL += " ,PLU_CODE ";
+                    sSQL += " ,PLU_NAME ";
+                    sSQL += " ,SURYO ";
+                    sSQL += " ,TANKA_KOMI ";
+                    sSQL += " ,TANKA_NUKI ";
+                    sSQL += " ,TANKA_ZEI ";
+                    sSQL += " ,KINGAKU_KOMI ";
+                    sSQL += " ,KINGAKU_NUKI ";
+                    sSQL += " ,KINGAKU_ZEI ";
+                    sSQL += " ,USER_ID ";
+                    sSQL += " ,LINE_DELETE_ID ";
+                    sSQL += " ,LINE_DELETE_RIYU ";
+                    sSQL += " ,NEWARIBIKI_ID ";
+                    sSQL += " ,NEWARIBIKI_GAKU ";
+                    sSQL += " ,NEWARIBIKI_NAME ";
+                    sSQL += " ,HIURIAGE_FLG ";
+                    sSQL += " ,BUMON_KUBUN ";
+                    sSQL += " ,RYOUKIN_MEMO ";
+                    sSQL += " ,CREATE_DATE ";
+                    sSQL += " ,CREATE_STAFF_ID ";
+                    sSQL += " ,UPDATE_DATE ";
+                    sSQL += " ,UPDATE_STAFF_ID ";
+                    sSQL += " ,work_STAFF_ID ";
+                    sSQL += " ,work_STAFF_NAME ";
+                    sSQL += " ,work_POINT ";
+                    sSQL += " ) ";
+                    sSQL += " VALUES ";
+                    sSQL += " ( ";
+                    sSQL = sSQL + "   " + s明細[i, 0];
+                    sSQL = sSQL + " , " + s明細[i, 1];
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s明細[i, 2]);
+                    sSQL = sSQL + " , " + s明細[i, 3];
+                    sSQL = sSQL + " , " + s明細[i, 4];
+                    sSQL = sSQL + " , " + s明細[i, 5];
+                    sSQL = sSQL + " , " + s明細[i, 6];
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s明細[i, 7]);
+                    sSQL = sSQL + " , " + s明細[i, 8];
+                    sSQL = sSQL + " , " + s明細[i, 9];
+                    sSQL = sSQL + " , " + s明細[i, 10];
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 11]);
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 12]);
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 13]);
+                    sSQL = sSQL + " , " + s明細[i, 14];
+                    sSQL = sSQL + " , " + s明細[i, 15];
+                    sSQL = sSQL + " , " + s明細[i, 16];
+                    sSQL = sSQL + " , " + s明細[i, 17];
+                    sSQL = sSQL + " , " + s明細[i, 18];
+                    sSQL = sSQL + " , " + s明細[i, 19];
+                    sSQL = sSQL + " , " + s明細[i, 20];
+                    sSQL = sSQL + " , " + s明細[i, 21];
+                    sSQL = sSQL + " , " + s明細[i, 22];
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 23]);
+                    sSQL = sSQL + " , " + s明細[i, 24];
+                    sSQL = sSQL + " , " + s明細[i, 25];
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 26]);
+                    sSQL = sSQL + " , " + s明細[i, 27];
+                    sSQL = sSQL + " , " + s明細[i, 28];
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 29]);
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s明細[i, 30]);
+                    sSQL = sSQL + " , " + s明細[i, 31];
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s明細[i, 32]);
+                    sSQL = sSQL + " , " + s明細[i, 33];
+                    sSQL = sSQL + " , " + s明細[i, 34];
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 35]);
+                    sSQL = sSQL + " , " + s明細[i, 36];
+                    sSQL += "  )";
+                    sSQL = sSQL ?? "";
+                    this.GetDB().SQL_Execute(sSQL);
                 }
             }
 
-            text = "";
-            text += " SELECT  ";
-            text += "  SHOP_ID ";
-            text += " ,TERM_ID ";
-            text += " ,EOD_DATE ";
-            text += " ,EOD_NO ";
-            text += " ,DEN_NO ";
-            text += " ,LINE_NO ";
-            text += " ,KUBUN ";
-            text += " ,POS_DATETIME ";
-            text += " ,DELETE_FLG ";
-            text += " ,KAIKEI_NAME ";
-            text += " ,KAIKEI_TYPE ";
-            text += " ,KAIKEI_ID ";
-            text += " ,KAIKEI_QTY ";
-            text += " ,KAIKEI_AZUKARI ";
-            text += " ,KAIKEI_URIAGE ";
-            text += " ,GENKIN_TURI ";
-            text += " ,SYOHINKEN_TURI ";
-            text += " ,CARD_NUMBER ";
-            text += " ,CARD_NAME ";
-            text += " ,MEMBER_ID ";
-            text += " ,TOKUISAKI_ID ";
-            text += " ,TOKUISAKI_NAME ";
-            text += " ,COUPON_ID ";
-            text += " ,CARD_GAISYA_ID ";
-            text += " ,HIURIAGE_FLG ";
-            text += " ,CREATE_DATE ";
-            text += " ,CREATE_STAFF_ID ";
-            text += " ,UPDATE_DATE ";
-            text += " ,UPDATE_STAFF_ID ";
-            text += " FROM TRAN_POS_KAIKEI ";
-            text += " WHERE ";
-            text = text + "  DEN_NO=" + sDEN;
-            num5 = this.GetDB().SQL_Select(text, array3);
-            if (num5 > 0)
+            sSQL = "";
+            sSQL += " SELECT  ";
+            sSQL += "  SHOP_ID ";
+            sSQL += " ,TERM_ID ";
+            sSQL += " ,EOD_DATE ";
+            sSQL += " ,EOD_NO ";
+            sSQL += " ,DEN_NO ";
+            sSQL += " ,LINE_NO ";
+            sSQL += " ,KUBUN ";
+            sSQL += " ,POS_DATETIME ";
+            sSQL += " ,DELETE_FLG ";
+            sSQL += " ,KAIKEI_NAME ";
+            sSQL += " ,KAIKEI_TYPE ";
+            sSQL += " ,KAIKEI_ID ";
+            sSQL += " ,KAIKEI_QTY ";
+            sSQL += " ,KAIKEI_AZUKARI ";
+            sSQL += " ,KAIKEI_URIAGE ";
+            sSQL += " ,GENKIN_TURI ";
+            sSQL += " ,SYOHINKEN_TURI ";
+            sSQL += " ,CARD_NUMBER ";
+            sSQL += " ,CARD_NAME ";
+            sSQL += " ,MEMBER_ID ";
+            sSQL += " ,TOKUISAKI_ID ";
+            sSQL += " ,TOKUISAKI_NAME ";
+            sSQL += " ,COUPON_ID ";
+            sSQL += " ,CARD_GAISYA_ID ";
+            sSQL += " ,HIURIAGE_FLG ";
+            sSQL += " ,CREATE_DATE ";
+            sSQL += " ,CREATE_STAFF_ID ";
+            sSQL += " ,UPDATE_DATE ";
+            sSQL += " ,UPDATE_STAFF_ID ";
+            sSQL += " FROM TRAN_POS_KAIKEI ";
+            sSQL += " WHERE ";
+            sSQL = sSQL + "  DEN_NO=" + sDEN;
+            i会計数 = this.GetDB().SQL_Select(sSQL, s会計);
+            if (i会計数 > 0)
             {
-                for (int num11 = 0; num11 < num5; num11++)
+                for (int i = 0; i < i会計数; i++)
                 {
                     // Payment indexes: 24 is HIURIAGE_FLG, and 25 to 28 are the create and update
                     // fields.
-                    array3[num11, 4] = num.ToString();
-                    array3[num11, 6] = 3.ToString();
-                    array3[num11, 7] = DateTime.Now.ToString();
-                    array3[num11, 8] = "0";
-                    array3[num11, 24] = global.getInt(array3[num11, 24]).ToString();
-                    array3[num11, 25] = DateTime.Now.ToString();
-                    array3[num11, 26] = global.m_sSTAFF_ID;
-                    array3[num11, 27] = DateTime.Now.ToString();
-                    array3[num11, 28] = global.m_sSTAFF_ID;
-                    text = "";
-                    text += " INSERT INTO TRAN_POS_KAIKEI ";
-                    text += " ( ";
-                    text += "  SHOP_ID ";
-                    text += " ,TERM_ID ";
-                    text += " ,EOD_DATE ";
-                    text += " ,EOD_NO ";
-                    text += " ,DEN_NO ";
-                    text += " ,LINE_NO ";
-                    text += " ,KUBUN ";
-                    text += " ,POS_DATETIME ";
-                    text += " ,DELETE_FLG ";
-                    text += " ,KAIKEI_NAME ";
-                    text += " ,KAIKEI_TYPE ";
-                    text += " ,KAIKEI_ID ";
-                    text += " ,KAIKEI_QTY ";
-                    text += " ,KAIKEI_AZUKARI ";
-                    text += " ,KAIKEI_URIAGE ";
-                    text += " ,GENKIN_TURI ";
-                    text += " ,SYOHINKEN_TURI ";
-                    text += " ,CARD_NUMBER ";
-                    text += " ,CARD_NAME ";
-                    text += " ,MEMBER_ID ";
-                    text += " ,TOKUISAKI_ID ";
-                    text += " ,TOKUISAKI_NAME ";
-                    text += " ,COUPON_ID ";
-                    text += " ,CARD_GAISYA_ID ";
-                    text += " ,HIURIAGE_FLG ";
-                    text += " ,CREATE_DATE ";
-                    text += " ,CREATE_STAFF_ID ";
-                    text += " ,UPDATE_DATE ";
-                    text += " ,UPDATE_STAFF_ID ";
-                    text += " ) ";
-                    text += " values ";
-                    text += " ( ";
-                    text = text + "  " + array3[num11, 0];
-                    text = text + " ," + array3[num11, 1];
-                    text = text + " ," + objStr.StrDateTime(array3[num11, 2]);
-                    text = text + " ," + array3[num11, 3];
-                    text = text + " ," + array3[num11, 4];
-                    text = text + " ," + array3[num11, 5];
-                    text = text + " ," + array3[num11, 6];
-                    text = text + " ," + objStr.StrDateTime(array3[num11, 7]);
-                    text = text + " ," + array3[num11, 8];
-                    text = text + " ," + objStr.StrChange(array3[num11, 9]);
-                    text = text + " ," + array3[num11, 10];
-                    text = text + " ," + array3[num11, 11];
-                    text = text + " ," + array3[num11, 12];
-                    text = text + " ," + array3[num11, 13];
-                    text = text + " ," + array3[num11, 14];
-                    text = text + " ," + array3[num11, 15];
-                    text = text + " ," + array3[num11, 16];
-                    text = text + " ," + objStr.StrChange(array3[num11, 17]);
-                    text = text + " ," + objStr.StrChange(array3[num11, 18]);
-                    text = text + " ," + objStr.StrChange(array3[num11, 19]);
-                    text = text + " ," + objStr.StrChange(array3[num11, 20]);
-                    text = text + " ," + objStr.StrChange(array3[num11, 21]);
-                    text = text + " ," + objStr.StrChange(array3[num11, 22]);
-                    text = text + " ," + objStr.StrChange(array3[num11, 23]);
-                    text = text + " ," + array3[num11, 24];
-                    text = text + " ," + objStr.StrDateTime(array3[num11, 25]);
-                    text = text + " ," + array3[num11, 26];
-                    text = text + " ," + objStr.StrDateTime(array3[num11, 27]);
-                    text = text + " ," + array3[num11, 28];
-                    text += " ) ";
-                    this.GetDB().SQL_Execute(text);
+                    s会計[i, 4] = iNewDEN_No.ToString();
+                    s会計[i, 6] = 3.ToString();
+                    s会計[i, 7] = DateTime.Now.ToString();
+                    s会計[i, 8] = "0";
+                    s会計[i, 24] = global.getInt(s会計[i, 24]).ToString();
+                    s会計[i, 25] = DateTime.Now.ToString();
+                    s会計[i, 26] = global.m_sSTAFF_ID;
+                    s会計[i, 27] = DateTime.Now.ToString();
+                    s会計[i, 28] = global.m_sSTAFF_ID;
+                    sSQL = "";
+                    sSQL += " INSERT INTO TRAN_POS_KAIKEI ";
+                    sSQL += " ( ";
+                    sSQL += "  SHOP_ID ";
+                    sSQL += " ,TERM_ID ";
+                    sSQL += " ,EOD_DATE ";
+                    sSQL += " ,EOD_NO ";
+                    sSQL += " ,DEN_NO ";
+                    sSQL += " ,LINE_NO ";
+                    sSQL += " ,KUBUN ";
+                    sSQL += " ,POS_DATETIME ";
+                    sSQL += " ,DELETE_FLG ";
+                    sSQL += " ,KAIKEI_NAME ";
+                    sSQL += " ,KAIKEI_TYPE ";
+                    sSQL += " ,KAIKEI_ID ";
+                    sSQL += " ,KAIKEI_QTY ";
+                    sSQL += " ,KAIKEI_AZUKARI ";
+                    sSQL += " ,KAIKEI_URIAGE ";
+                    sSQL += " ,GENKIN_TURI ";
+                    sSQL += " ,SYOHINKEN_TURI ";
+                    sSQL += " ,CARD_NUMBER ";
+                    sSQL += " ,CARD_NAME ";
+                    sSQL += " ,MEMBER_ID ";
+                    sSQL += " ,TOKUISAKI_ID ";
+                    sSQL += " ,TOKUISAKI_NAME ";
+                    sSQL += " ,COUPON_ID ";
+                    sSQL += " ,CARD_GAISYA_ID ";
+                    sSQL += " ,HIURIAGE_FLG ";
+                    sSQL += " ,CREATE_DATE ";
+                    sSQL += " ,CREATE_STAFF_ID ";
+                    sSQL += " ,UPDATE_DATE ";
+                    sSQL += " ,UPDATE_STAFF_ID ";
+                    sSQL += " ) ";
+                    sSQL += " values ";
+                    sSQL += " ( ";
+                    sSQL = sSQL + "  " + s会計[i, 0];
+                    sSQL = sSQL + " ," + s会計[i, 1];
+                    sSQL = sSQL + " ," + objStr.StrDateTime(s会計[i, 2]);
+                    sSQL = sSQL + " ," + s会計[i, 3];
+                    sSQL = sSQL + " ," + s会計[i, 4];
+                    sSQL = sSQL + " ," + s会計[i, 5];
+                    sSQL = sSQL + " ," + s会計[i, 6];
+                    sSQL = sSQL + " ," + objStr.StrDateTime(s会計[i, 7]);
+                    sSQL = sSQL + " ," + s会計[i, 8];
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 9]);
+                    sSQL = sSQL + " ," + s会計[i, 10];
+                    sSQL = sSQL + " ," + s会計[i, 11];
+                    sSQL = sSQL + " ," + s会計[i, 12];
+                    sSQL = sSQL + " ," + s会計[i, 13];
+                    sSQL = sSQL + " ," + s会計[i, 14];
+                    sSQL = sSQL + " ," + s会計[i, 15];
+                    sSQL = sSQL + " ," + s会計[i, 16];
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 17]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 18]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 19]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 20]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 21]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 22]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 23]);
+                    sSQL = sSQL + " ," + s会計[i, 24];
+                    sSQL = sSQL + " ," + objStr.StrDateTime(s会計[i, 25]);
+                    sSQL = sSQL + " ," + s会計[i, 26];
+                    sSQL = sSQL + " ," + objStr.StrDateTime(s会計[i, 27]);
+                    sSQL = sSQL + " ," + s会計[i, 28];
+                    sSQL += " ) ";
+                    this.GetDB().SQL_Execute(sSQL);
                 }
             }
 
-            text = "";
-            text += " SELECT ";
-            text += "   SHOP_ID ";
-            text += "  ,TERM_ID ";
-            text += "  ,EOD_DATE ";
-            text += "  ,EOD_NO ";
-            text += "  ,DEN_NO ";
-            text += "  ,LINE_NO ";
-            text += "  ,KUBUN ";
-            text += "  ,POS_DATETIME ";
-            text += "  ,DELETE_FLG ";
-            text += "  ,NEWARIBIKI_TYPE ";
-            text += "  ,NEWARIBIKI_ID ";
-            text += "  ,NEWARIBIKI_GAKU ";
-            text += "  ,NEWARIBIKI_LINE_NO ";
-            text += "  ,WARIBIKI_RITSU ";
-            text += "  ,HIURIAGE_FLG ";
-            text += "  ,CREATE_DATE ";
-            text += "  ,CREATE_STAFF_ID ";
-            text += "  ,UPDATE_DATE ";
-            text += "  ,UPDATE_STAFF_ID ";
-            text += " From TRAN_POS_NEWARIBIKI ";
-            text += " WHERE ";
-            text = text + "  DEN_NO=" + sDEN;
-            num6 = this.GetDB().SQL_Select(text, array4);
-            if (num6 > 0)
+            sSQL = "";
+            sSQL += " SELECT ";
+            sSQL += "   SHOP_ID ";
+            sSQL += "  ,TERM_ID ";
+            sSQL += "  ,EOD_DATE ";
+            sSQL += "  ,EOD_NO ";
+            sSQL += "  ,DEN_NO ";
+            sSQL += "  ,LINE_NO ";
+            sSQL += "  ,KUBUN ";
+            sSQL += "  ,POS_DATETIME ";
+            sSQL += "  ,DELETE_FLG ";
+            sSQL += "  ,NEWARIBIKI_TYPE ";
+            sSQL += "  ,NEWARIBIKI_ID ";
+            sSQL += "  ,NEWARIBIKI_GAKU ";
+            sSQL += "  ,NEWARIBIKI_LINE_NO ";
+            sSQL += "  ,WARIBIKI_RITSU ";
+            sSQL += "  ,HIURIAGE_FLG ";
+            sSQL += "  ,CREATE_DATE ";
+            sSQL += "  ,CREATE_STAFF_ID ";
+            sSQL += "  ,UPDATE_DATE ";
+            sSQL += "  ,UPDATE_STAFF_ID ";
+            sSQL += " From TRAN_POS_NEWARIBIKI ";
+            sSQL += " WHERE ";
+            sSQL = sSQL + "  DEN_NO=" + sDEN;
+            i値割引数 = this.GetDB().SQL_Select(sSQL, s値割引);
+            if (i値割引数 > 0)
             {
-                for (int num13 = 0; num13 < num6; num13++)
+                for (int i = 0; i < i値割引数; i++)
                 {
                     // Rows are read until the first one without a shop id.
-                    if (array4[num13, 0] == null || array4[num13, 0] == "")
+                    if (s値割引[i, 0] == null || s値割引[i, 0] == "")
                     {
                         break;
                     }
 
-                    array4[num13, 4] = num.ToString();
-                    array4[num13, 6] = 3.ToString();
-                    array4[num13, 7] = DateTime.Now.ToString();
-                    array4[num13, 8] = "0";
-                    array4[num13, 15] = DateTime.Now.ToString();
-                    array4[num13, 16] = global.m_sSTAFF_ID;
-                    array4[num13, 17] = DateTime.Now.ToString();
-                    array4[num13, 18] = global.m_sSTAFF_ID;
-                    text = "";
-                    text += " INSERT INTO TRAN_POS_NEWARIBIKI ";
-                    text += " ( ";
-                    text += "   SHOP_ID ";
-                    text += "  ,TERM_ID ";
-                    text += "  ,EOD_DATE ";
-                    text += "  ,EOD_NO ";
-                    text += "  ,DEN_NO ";
-                    text += "  ,LINE_NO ";
-                    text += "  ,KUBUN ";
-                    text += "  ,POS_DATETIME ";
-                    text += "  ,DELETE_FLG ";
-                    text += "  ,NEWARIBIKI_TYPE ";
-                    text += "  ,NEWARIBIKI_ID ";
-                    text += "  ,NEWARIBIKI_GAKU ";
-                    text += "  ,NEWARIBIKI_LINE_NO ";
-                    text += "  ,WARIBIKI_RITSU ";
-                    text += "  ,HIURIAGE_FLG ";
-                    text += " , CREATE_DATE ";
-                    text += " , CREATE_STAFF_ID ";
-                    text += " , UPDATE_DATE ";
-                    text += " , UPDATE_STAFF_ID ";
-                    text += " ) ";
-                    text += " VALUES ";
-                    text += " ( ";
-                    text = text + "   " + array4[num13, 0];
-                    text = text + " , " + array4[num13, 1];
-                    text = text + " , " + objStr.StrDateTime(array4[num13, 2]);
-                    text = text + " , " + array4[num13, 3];
-                    text = text + " , " + array4[num13, 4];
-                    text = text + " , " + array4[num13, 5];
-                    text = text + " , " + array4[num13, 6];
-                    text = text + " , " + objStr.StrDateTime(array4[num13, 7]);
-                    text = text + " , " + array4[num13, 8];
-                    text = text + " , " + array4[num13, 9];
-                    text = text + " , " + array4[num13, 10];
-                    text = text + " , " + array4[num13, 11];
-                    text = text + " , " + array4[num13, 12];
-                    text = text + " , " + array4[num13, 13];
-                    text = text + " , " + array4[num13, 14];
-                    text = text + " , " + objStr.StrDateTime(array4[num13, 15]);
-                    text = text + " , " + array4[num13, 16];
-                    text = text + " , " + objStr.StrDateTime(array4[num13, 17]);
-                    text = text + " , " + array4[num13, 18];
-                    text += "  )";
-                    text += "  ";
-                    this.GetDB().SQL_Execute(text);
+                    s値割引[i, 4] = iNewDEN_No.ToString();
+                    s値割引[i, 6] = 3.ToString();
+                    s値割引[i, 7] = DateTime.Now.ToString();
+                    s値割引[i, 8] = "0";
+                    s値割引[i, 15] = DateTime.Now.ToString();
+                    s値割引[i, 16] = global.m_sSTAFF_ID;
+                    s値割引[i, 17] = DateTime.Now.ToString();
+                    s値割引[i, 18] = global.m_sSTAFF_ID;
+                    sSQL = "";
+                    sSQL += " INSERT INTO TRAN_POS_NEWARIBIKI ";
+                    sSQL += " ( ";
+                    sSQL += "   SHOP_ID ";
+                    sSQL += "  ,TERM_ID ";
+                    sSQL += "  ,EOD_DATE ";
+                    sSQL += "  ,EOD_NO ";
+                    sSQL += "  ,DEN_NO ";
+                    sSQL += "  ,LINE_NO ";
+                    sSQL += "  ,KUBUN ";
+                    sSQL += "  ,POS_DATETIME ";
+                    sSQL += "  ,DELETE_FLG ";
+                    sSQL += "  ,NEWARIBIKI_TYPE ";
+                    sSQL += "  ,NEWARIBIKI_ID ";
+                    sSQL += "  ,NEWARIBIKI_GAKU ";
+                    sSQL += "  ,NEWARIBIKI_LINE_NO ";
+                    sSQL += "  ,WARIBIKI_RITSU ";
+                    sSQL += "  ,HIURIAGE_FLG ";
+                    sSQL += " , CREATE_DATE ";
+                    sSQL += " , CREATE_STAFF_ID ";
+                    sSQL += " , UPDATE_DATE ";
+                    sSQL += " , UPDATE_STAFF_ID ";
+                    sSQL += " ) ";
+                    sSQL += " VALUES ";
+                    sSQL += " ( ";
+                    sSQL = sSQL + "   " + s値割引[i, 0];
+                    sSQL = sSQL + " , " + s値割引[i, 1];
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s値割引[i, 2]);
+                    sSQL = sSQL + " , " + s値割引[i, 3];
+                    sSQL = sSQL + " , " + s値割引[i, 4];
+                    sSQL = sSQL + " , " + s値割引[i, 5];
+                    sSQL = sSQL + " , " + s値割引[i, 6];
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s値割引[i, 7]);
+                    sSQL = sSQL + " , " + s値割引[i, 8];
+                    sSQL = sSQL + " , " + s値割引[i, 9];
+                    sSQL = sSQL + " , " + s値割引[i, 10];
+                    sSQL = sSQL + " , " + s値割引[i, 11];
+                    sSQL = sSQL + " , " + s値割引[i, 12];
+                    sSQL = sSQL + " , " + s値割引[i, 13];
+                    sSQL = sSQL + " , " + s値割引[i, 14];
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s値割引[i, 15]);
+                    sSQL = sSQL + " , " + s値割引[i, 16];
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s値割引[i, 17]);
+                    sSQL = sSQL + " , " + s値割引[i, 18];
+                    sSQL += "  )";
+                    sSQL += "  ";
+                    this.GetDB().SQL_Execute(sSQL);
                 }
             }
 
             // The new slip number is stored before the original is marked. If marking fails, the
             // number is still used.
             this.Set_New_DEN_No_UPDATE();
-            text = "";
-            text += " Update TRAN_POS_ITEM ";
-            text += "  Set ";
+            sSQL = "";
+            sSQL += " Update TRAN_POS_ITEM ";
+            sSQL += "  Set ";
             // Reason codes that are not numeric are written as NULL.
-            text = text + "      LINE_DELETE_ID=" + ToSqlNumber(m_s理由CD);
-            text = text + "     ,LINE_DELETE_RIYU=" + objStr.StrChange(m_s理由名);
-            text += " Where ";
+            sSQL = sSQL + "      LINE_DELETE_ID=" + ToSqlNumber(m_s理由CD);
+            sSQL = sSQL + "     ,LINE_DELETE_RIYU=" + objStr.StrChange(m_s理由名);
+            sSQL += " Where ";
             // The original is only marked when it belongs to the current business date. A slip
             // from another date gets its reversing rows but no mark.
-            text = text + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
-            text = text + "  and DEN_NO  =" + sDEN;
-            text = text ?? "";
-            this.GetDB().SQL_Execute(text);
-            text = "";
-            text += " Update TRAN_POS_TTL ";
-            text += "  Set ";
-            text += "      REGMINUS_FLG=1";
-            text = text + "     ,LINE_DELETE_ID=" + ToSqlNumber(m_s理由CD);
-            text = text + "     ,LINE_DELETE_RIYU=" + objStr.StrChange(m_s理由名);
-            text += " Where ";
-            text = text + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
-            text = text + "  and DEN_NO  =" + sDEN;
-            text = text ?? "";
+            sSQL = sSQL + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            sSQL = sSQL + "  and DEN_NO  =" + sDEN;
+            sSQL = sSQL ?? "";
+            this.GetDB().SQL_Execute(sSQL);
+            sSQL = "";
+            sSQL += " Update TRAN_POS_TTL ";
+            sSQL += "  Set ";
+            sSQL += "      REGMINUS_FLG=1";
+            sSQL = sSQL + "     ,LINE_DELETE_ID=" + ToSqlNumber(m_s理由CD);
+            sSQL = sSQL + "     ,LINE_DELETE_RIYU=" + objStr.StrChange(m_s理由名);
+            sSQL += " Where ";
+            sSQL = sSQL + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            sSQL = sSQL + "  and DEN_NO  =" + sDEN;
+            sSQL = sSQL ?? "";
             // Only the header update is checked. A failure returns -1 even though the reversing
             // rows were already inserted.
-            if (!this.GetDB().SQL_Execute(text))
+            if (!this.GetDB().SQL_Execute(sSQL))
             {
-                m_sMSG = "元伝票の更新に失敗しました。元伝票No=" + m_sDEN_No + "\tレジマイナス伝票No=" + num;
-                num = -1;
+                m_sMSG = "元伝票の更新に失敗しました。元伝票No=" + m_sDEN_No + "\tレジマイナス伝票No=" + iNewDEN_No;
+                iNewDEN_No = -1;
                 global.Set_Log("clsRegi", MethodBase.GetCurrentMethod().Name, " -->> Show_ErrorMessage:" + m_sMSG);
             }
         }
 
-        return num;
+        return iNewDEN_No;
     }
 
     /// <summary>
@@ -2057,393 +2057,393 @@ internal class clsRegi
     /// </summary>
     public int Set_領収書発行処理_proc(string m_sDEN_No, ref string m_sMSG)
     {
-        int num;
-        string text;
-        string[,] array;
-        string[,] array2;
-        string[,] array3;
+        int iNewDEN_No;
+        string sSQL;
+        string[,] sTTL;
+        string[,] s明細;
+        string[,] s会計;
         clsStr objStr;
-        int num4;
-        int num5;
+        int i明細数;
+        int i会計数;
         string sDEN;
-        num = this.Set_New_DEN_No();
+        iNewDEN_No = this.Set_New_DEN_No();
         objStr = new clsStr();
-        text = "";
-        array = new string[99, 40];
-        array2 = new string[99, 40];
-        array3 = new string[99, 40];
-        num4 = 0;
-        num5 = 0;
+        sSQL = "";
+        sTTL = new string[99, 40];
+        s明細 = new string[99, 40];
+        s会計 = new string[99, 40];
+        i明細数 = 0;
+        i会計数 = 0;
         sDEN = ToSqlNumber(m_sDEN_No);
-        text = "";
-        text += "  SELECT  ";
-        text += "    SHOP_ID ";
-        text += "   ,TERM_ID ";
-        text += "   ,EOD_DATE ";
-        text += "   ,EOD_NO ";
-        text += "   ,DEN_NO ";
-        text += "   ,KUBUN ";
-        text += "   ,POS_DATETIME ";
-        text += "   ,DELETE_FLG ";
-        text += "   ,MOTO_DEN_No ";
-        text += "   ,PARK_TICKET_NO ";
-        text += "   ,PARK_TOKUISAKI_CODE ";
-        text += "   ,PARK_TOKUISAKI_NAME ";
-        text += "   ,PARK_KUBUN ";
-        text += "   ,MAIN_STAFF_ID ";
-        text += "   ,PARK_MAIN_STAFF_NAME ";
-        text += "   ,Item_GyouSu ";
-        text += "   ,Goukei_Kingaku_Komi ";
-        text += "   ,Goukei_Kingaku_Nuki ";
-        text += "   ,Goukei_Kingaku_Zei ";
-        text += "   ,Newaribiki_Gaku ";
-        text += "   ,AZUKARI_Gaku ";
-        text += "   ,TURI ";
-        text += "   ,SYOHINKEN_TURI ";
-        text += "   ,PREPAID_ID ";
+        sSQL = "";
+        sSQL += "  SELECT  ";
+        sSQL += "    SHOP_ID ";
+        sSQL += "   ,TERM_ID ";
+        sSQL += "   ,EOD_DATE ";
+        sSQL += "   ,EOD_NO ";
+        sSQL += "   ,DEN_NO ";
+        sSQL += "   ,KUBUN ";
+        sSQL += "   ,POS_DATETIME ";
+        sSQL += "   ,DELETE_FLG ";
+        sSQL += "   ,MOTO_DEN_No ";
+        sSQL += "   ,PARK_TICKET_NO ";
+        sSQL += "   ,PARK_TOKUISAKI_CODE ";
+        sSQL += "   ,PARK_TOKUISAKI_NAME ";
+        sSQL += "   ,PARK_KUBUN ";
+        sSQL += "   ,MAIN_STAFF_ID ";
+        sSQL += "   ,PARK_MAIN_STAFF_NAME ";
+        sSQL += "   ,Item_GyouSu ";
+        sSQL += "   ,Goukei_Kingaku_Komi ";
+        sSQL += "   ,Goukei_Kingaku_Nuki ";
+        sSQL += "   ,Goukei_Kingaku_Zei ";
+        sSQL += "   ,Newaribiki_Gaku ";
+        sSQL += "   ,AZUKARI_Gaku ";
+        sSQL += "   ,TURI ";
+        sSQL += "   ,SYOHINKEN_TURI ";
+        sSQL += "   ,PREPAID_ID ";
         // 'DUMMY' keeps a placeholder at index 24, so the create and update fields sit at 25 to
         // 28. The placeholder is not inserted.
-        text += "   ,'DUMMY' ";
-        text += "   ,CREATE_DATE ";
-        text += "   ,CREATE_STAFF_ID ";
-        text += "   ,UPDATE_DATE ";
-        text += "   ,UPDATE_STAFF_ID ";
-        text += "  FROM TRAN_POS_TTL ";
-        text += "  WHERE  ";
-        text = text + "    DEN_NO=" + sDEN;
-        if (this.GetDB().SQL_Select(text, array) <= 0)
+        sSQL += "   ,'DUMMY' ";
+        sSQL += "   ,CREATE_DATE ";
+        sSQL += "   ,CREATE_STAFF_ID ";
+        sSQL += "   ,UPDATE_DATE ";
+        sSQL += "   ,UPDATE_STAFF_ID ";
+        sSQL += "  FROM TRAN_POS_TTL ";
+        sSQL += "  WHERE  ";
+        sSQL = sSQL + "    DEN_NO=" + sDEN;
+        if (this.GetDB().SQL_Select(sSQL, sTTL) <= 0)
         {
             m_sMSG = "対象データが見つかりません。";
-            num = -1;
+            iNewDEN_No = -1;
         }
         else
         {
             // This SELECT puts DELETE_FLG, MOTO_DEN_No and POS_DATETIME at 6, 7 and 8, matching
             // the insert column order below.
-            array[0, 4] = num.ToString();
-            array[0, 5] = 20.ToString();
-            array[0, 6] = "0";
-            array[0, 7] = sDEN;
-            array[0, 8] = DateTime.Now.ToString();
-            array[0, 25] = DateTime.Now.ToString();
-            array[0, 26] = global.m_sSTAFF_ID;
-            array[0, 27] = DateTime.Now.ToString();
-            array[0, 28] = global.m_sSTAFF_ID;
-            text = "";
-            text += " INSERT INTO TRAN_POS_TTL  ";
-            text += " ( ";
-            text += "   SHOP_ID ";
-            text += " , TERM_ID ";
-            text += " , EOD_DATE ";
-            text += " , EOD_NO ";
-            text += " , DEN_NO ";
-            text += " , KUBUN ";
-            text += " , DELETE_FLG ";
-            text += " , MOTO_DEN_No ";
-            text += " , POS_DATETIME ";
-            text += " , PARK_TICKET_NO ";
-            text += " , PARK_TOKUISAKI_CODE ";
-            text += " , PARK_TOKUISAKI_NAME ";
-            text += " , PARK_KUBUN ";
-            text += " , MAIN_STAFF_ID ";
-            text += " , PARK_MAIN_STAFF_NAME ";
-            text += " , Item_GyouSu ";
-            text += " , Goukei_Kingaku_Komi ";
-            text += " , Goukei_Kingaku_Nuki ";
-            text += " , Goukei_Kingaku_Zei ";
-            text += " , Newaribiki_Gaku ";
-            text += " , AZUKARI_Gaku ";
-            text += " , TURI ";
-            text += " , SYOHINKEN_TURI ";
-            text += " , PREPAID_ID ";
-            text += " , CREATE_DATE ";
-            text += " , CREATE_STAFF_ID ";
-            text += " , UPDATE_DATE ";
-            text += " , UPDATE_STAFF_ID ";
-            text += " ) ";
-            text += " Values ";
-            text += " ( ";
-            text = text + "   " + array[0, 0];
-            text = text + " , " + array[0, 1];
-            text = text + " , " + objStr.StrDateTime(array[0, 2]);
-            text = text + " , " + array[0, 3];
-            text = text + " , " + array[0, 4];
-            text = text + " , " + array[0, 5];
-            text = text + " , " + array[0, 6];
-            text = text + " , " + array[0, 7];
-            text = text + " , " + objStr.StrDateTime(array[0, 8]);
-            text = text + " , " + ToSqlNumber(array[0, 9]);
-            text = text + " , " + ToSqlNumber(array[0, 10]);
-            text = text + " , " + objStr.StrChange(array[0, 11]);
-            text = text + " , " + ToSqlNumber(array[0, 12]);
-            text = text + " , " + objStr.StrChange(array[0, 13]);
-            text = text + " , " + objStr.StrChange(array[0, 14]);
-            text = text + " , " + array[0, 15];
-            text = text + " , " + array[0, 16];
-            text = text + " , " + array[0, 17];
-            text = text + " , " + array[0, 18];
-            text = text + " , " + array[0, 19];
-            text = text + " , " + array[0, 20];
-            text = text + " , " + array[0, 21];
-            text = text + " , " + array[0, 22];
-            text = text + " , " + objStr.StrChange(array[0, 23]);
-            text = text + " , " + objStr.StrDateTime(array[0, 25]);
-            text = text + " , " + objStr.StrChange(array[0, 26]);
-            text = text + " , " + objStr.StrDateTime(array[0, 27]);
-            text = text + " , " + objStr.StrChange(array[0, 28]);
-            text += "  )";
-            text += "  ";
-            this.GetDB().SQL_Execute(text);
-            text = "";
-            text += "  SELECT  ";
-            text += "    SHOP_ID ";
-            text += "   ,TERM_ID ";
-            text += "   ,EOD_DATE ";
-            text += "   ,EOD_NO ";
-            text += "   ,DEN_NO ";
-            text += "   ,LINE_No ";
-            text += "   ,KUBUN ";
-            text += "   ,POS_DATETIME ";
-            text += "   ,Line_Delete_Flg ";
-            text += "   ,DELETE_FLG ";
-            text += "   ,PLU_CODE ";
-            text += "   ,PLU_NAME ";
-            text += "   ,Suryo ";
-            text += "   ,Tanka_Komi ";
-            text += "   ,Tanka_nuki ";
-            text += "   ,Tanka_Zei ";
-            text += "   ,Kingaku_Komi ";
-            text += "   ,Kingaku_nuki ";
-            text += "   ,Kingaku_Zei ";
-            text += "   ,PARK_TICKET_NO ";
-            text += "   ,RYOUKIN_CODE ";
-            text += "   ,RYOUKIN_NAME ";
-            text += "   ,LINE_DELETE_ID ";
-            text += "   ,LINE_DELETE_RIYU ";
-            text += "   ,NEWARIBIKI_GAKU ";
-            text += "   ,CREATE_DATE ";
-            text += "   ,CREATE_STAFF_ID ";
-            text += "   ,UPDATE_DATE ";
-            text += "   ,UPDATE_STAFF_ID ";
-            text += " FROM TRAN_POS_ITEM ";
-            text += " WHERE  ";
-            text = text + "  DEN_NO=" + sDEN;
-            text = text ?? "";
-            num4 = this.GetDB().SQL_Select(text, array2);
-            if (num4 > 0)
+            sTTL[0, 4] = iNewDEN_No.ToString();
+            sTTL[0, 5] = 20.ToString();
+            sTTL[0, 6] = "0";
+            sTTL[0, 7] = sDEN;
+            sTTL[0, 8] = DateTime.Now.ToString();
+            sTTL[0, 25] = DateTime.Now.ToString();
+            sTTL[0, 26] = global.m_sSTAFF_ID;
+            sTTL[0, 27] = DateTime.Now.ToString();
+            sTTL[0, 28] = global.m_sSTAFF_ID;
+            sSQL = "";
+            sSQL += " INSERT INTO TRAN_POS_TTL  ";
+            sSQL += " ( ";
+            sSQL += "   SHOP_ID ";
+            sSQL += " , TERM_ID ";
+            sSQL += " , EOD_DATE ";
+            sSQL += " , EOD_NO ";
+            sSQL += " , DEN_NO ";
+            sSQL += " , KUBUN ";
+            sSQL += " , DELETE_FLG ";
+            sSQL += " , MOTO_DEN_No ";
+            sSQL += " , POS_DATETIME ";
+            sSQL += " , PARK_TICKET_NO ";
+            sSQL += " , PARK_TOKUISAKI_CODE ";
+            sSQL += " , PARK_TOKUISAKI_NAME ";
+            sSQL += " , PARK_KUBUN ";
+            sSQL += " , MAIN_STAFF_ID ";
+            sSQL += " , PARK_MAIN_STAFF_NAME ";
+            sSQL += " , Item_GyouSu ";
+            sSQL += " , Goukei_Kingaku_Komi ";
+            sSQL += " , Goukei_Kingaku_Nuki ";
+            sSQL += " , Goukei_Kingaku_Zei ";
+            sSQL += " , Newaribiki_Gaku ";
+            sSQL += " , AZUKARI_Gaku ";
+            sSQL += " , TURI ";
+            sSQL += " , SYOHINKEN_TURI ";
+            sSQL += " , PREPAID_ID ";
+            sSQL += " , CREATE_DATE ";
+            sSQL += " , CREATE_STAFF_ID ";
+            sSQL += " , UPDATE_DATE ";
+            sSQL += " , UPDATE_STAFF_ID ";
+            sSQL += " ) ";
+            sSQL += " Values ";
+            sSQL += " ( ";
+            sSQL = sSQL + "   " + sTTL[0, 0];
+            sSQL = sSQL + " , " + sTTL[0, 1];
+            sSQL = sSQL + " , " + objStr.StrDateTime(sTTL[0, 2]);
+            sSQL = sSQL + " , " + sTTL[0, 3];
+            sSQL = sSQL + " , " + sTTL[0, 4];
+            sSQL = sSQL + " , " + sTTL[0, 5];
+            sSQL = sSQL + " , " + sTTL[0, 6];
+            sSQL = sSQL + " , " + sTTL[0, 7];
+            sSQL = sSQL + " , " + objStr.StrDateTime(sTTL[0, 8]);
+            sSQL = sSQL + " , " + ToSqlNumber(sTTL[0, 9]);
+            sSQL = sSQL + " , " + ToSqlNumber(sTTL[0, 10]);
+            sSQL = sSQL + " , " + objStr.StrChange(sTTL[0, 11]);
+            sSQL = sSQL + " , " + ToSqlNumber(sTTL[0, 12]);
+            sSQL = sSQL + " , " + objStr.StrChange(sTTL[0, 13]);
+            sSQL = sSQL + " , " + objStr.StrChange(sTTL[0, 14]);
+            sSQL = sSQL + " , " + sTTL[0, 15];
+            sSQL = sSQL + " , " + sTTL[0, 16];
+            sSQL = sSQL + " , " + sTTL[0, 17];
+            sSQL = sSQL + " , " + sTTL[0, 18];
+            sSQL = sSQL + " , " + sTTL[0, 19];
+            sSQL = sSQL + " , " + sTTL[0, 20];
+            sSQL = sSQL + " , " + sTTL[0, 21];
+            sSQL = sSQL + " , " + sTTL[0, 22];
+            sSQL = sSQL + " , " + objStr.StrChange(sTTL[0, 23]);
+            sSQL = sSQL + " , " + objStr.StrDateTime(sTTL[0, 25]);
+            sSQL = sSQL + " , " + objStr.StrChange(sTTL[0, 26]);
+            sSQL = sSQL + " , " + objStr.StrDateTime(sTTL[0, 27]);
+            sSQL = sSQL + " , " + objStr.StrChange(sTTL[0, 28]);
+            sSQL += "  )";
+            sSQL += "  ";
+            this.GetDB().SQL_Execute(sSQL);
+            sSQL = "";
+            sSQL += "  SELECT  ";
+            sSQL += "    SHOP_ID ";
+            sSQL += "   ,TERM_ID ";
+            sSQL += "   ,EOD_DATE ";
+            sSQL += "   ,EOD_NO ";
+            sSQL += "   ,DEN_NO ";
+            sSQL += "   ,LINE_No ";
+            sSQL += "   ,KUBUN ";
+            sSQL += "   ,POS_DATETIME ";
+            sSQL += "   ,Line_Delete_Flg ";
+            sSQL += "   ,DELETE_FLG ";
+            sSQL += "   ,PLU_CODE ";
+            sSQL += "   ,PLU_NAME ";
+            sSQL += "   ,Suryo ";
+            sSQL += "   ,Tanka_Komi ";
+            sSQL += "   ,Tanka_nuki ";
+            sSQL += "   ,Tanka_Zei ";
+            sSQL += "   ,Kingaku_Komi ";
+            sSQL += "   ,Kingaku_nuki ";
+            sSQL += "   ,Kingaku_Zei ";
+            sSQL += "   ,PARK_TICKET_NO ";
+            sSQL += "   ,RYOUKIN_CODE ";
+            sSQL += "   ,RYOUKIN_NAME ";
+            sSQL += "   ,LINE_DELETE_ID ";
+            sSQL += "   ,LINE_DELETE_RIYU ";
+            sSQL += "   ,NEWARIBIKI_GAKU ";
+            sSQL += "   ,CREATE_DATE ";
+            sSQL += "   ,CREATE_STAFF_ID ";
+            sSQL += "   ,UPDATE_DATE ";
+            sSQL += "   ,UPDATE_STAFF_ID ";
+            sSQL += " FROM TRAN_POS_ITEM ";
+            sSQL += " WHERE  ";
+            sSQL = sSQL + "  DEN_NO=" + sDEN;
+            sSQL = sSQL ?? "";
+            i明細数 = this.GetDB().SQL_Select(sSQL, s明細);
+            if (i明細数 > 0)
             {
-                for (int num8 = 0; num8 < num4; num8++)
+                for (int i = 0; i < i明細数; i++)
                 {
                     // Item indexes here: 4 DEN_NO, 6 KUBUN, 7 POS_DATETIME, 9 DELETE_FLG, 24
                     // NEWARIBIKI_GAKU, and 25 to 28 the create and update fields.
-                    array2[num8, 4] = num.ToString();
-                    array2[num8, 6] = 20.ToString();
-                    array2[num8, 7] = DateTime.Now.ToString();
-                    array2[num8, 9] = "0";
-                    array2[num8, 24] = global.getInt(array2[num8, 24]).ToString();
-                    array2[num8, 25] = DateTime.Now.ToString();
-                    array2[num8, 26] = global.m_sSTAFF_ID;
-                    array2[num8, 27] = DateTime.Now.ToString();
-                    array2[num8, 28] = global.m_sSTAFF_ID;
-                    text = "";
-                    text += " INSERT INTO TRAN_POS_ITEM  ";
-                    text += " ( ";
-                    text += "   SHOP_ID ";
-                    text += " , TERM_ID ";
-                    text += " , EOD_DATE ";
-                    text += " , EOD_NO ";
-                    text += " , DEN_NO ";
-                    text += " , LINE_No ";
-                    text += " , KUBUN ";
-                    text += " , POS_DATETIME ";
-                    text += " , Line_Delete_Flg ";
-                    text += " , DELETE_FLG ";
-                    text += " , PLU_CODE ";
-                    text += " , PLU_NAME ";
-                    text += " , Suryo ";
-                    text += " , Tanka_Komi ";
-                    text += " , Tanka_nuki ";
-                    text += " , Tanka_Zei ";
-                    text += " , Kingaku_Komi ";
-                    text += " , Kingaku_nuki ";
-                    text += " , Kingaku_Zei ";
-                    text += " , PARK_TICKET_NO ";
-                    text += " , RYOUKIN_CODE ";
-                    text += " , RYOUKIN_NAME  ";
-                    text += " , LINE_DELETE_ID ";
-                    text += " , LINE_DELETE_RIYU ";
-                    text += " , NEWARIBIKI_GAKU ";
-                    text += " , CREATE_DATE ";
-                    text += " , CREATE_STAFF_ID ";
-                    text += " , UPDATE_DATE ";
-                    text += " , UPDATE_STAFF_ID ";
-                    text += " ) ";
-                    text += " VALUES ";
-                    text += " ( ";
-                    text = text + "   " + array2[num8, 0];
-                    text = text + " , " + array2[num8, 1];
-                    text = text + " , " + objStr.StrDateTime(array2[num8, 2]);
-                    text = text + " , " + array2[num8, 3];
-                    text = text + " , " + array2[num8, 4];
-                    text = text + " , " + array2[num8, 5];
-                    text = text + " , " + array2[num8, 6];
-                    text = text + " , " + objStr.StrDateTime(array2[num8, 7]);
-                    text = text + " , " + array2[num8, 8];
-                    text = text + " , " + array2[num8, 9];
-                    text = text + " , " + objStr.StrChange(array2[num8, 10]);
-                    text = text + " , " + objStr.StrChange(array2[num8, 11]);
-                    text = text + " , " + array2[num8, 12];
-                    text = text + " , " + array2[num8, 13];
-                    text = text + " , " + array2[num8, 14];
-                    text = text + " , " + array2[num8, 15];
-                    text = text + " , " + array2[num8, 16];
-                    text = text + " , " + array2[num8, 17];
-                    text = text + " , " + array2[num8, 18];
-                    text = text + " , " + ToSqlNumber(array2[num8, 19]);
-                    text = text + " , " + ToSqlNumber(array2[num8, 20]);
-                    text = text + " , " + objStr.StrChange(array2[num8, 21]);
-                    text = text + " , " + objStr.StrChange(array2[num8, 22]);
-                    text = text + " , " + objStr.StrChange(array2[num8, 23]);
-                    text = text + " , " + array2[num8, 24];
-                    text = text + " , " + objStr.StrDateTime(array2[num8, 25]);
-                    text = text + " , " + objStr.StrChange(array2[num8, 26]);
-                    text = text + " , " + objStr.StrDateTime(array2[num8, 27]);
-                    text = text + " , " + objStr.StrChange(array2[num8, 28]);
-                    text += "  )";
-                    text = text ?? "";
-                    this.GetDB().SQL_Execute(text);
+                    s明細[i, 4] = iNewDEN_No.ToString();
+                    s明細[i, 6] = 20.ToString();
+                    s明細[i, 7] = DateTime.Now.ToString();
+                    s明細[i, 9] = "0";
+                    s明細[i, 24] = global.getInt(s明細[i, 24]).ToString();
+                    s明細[i, 25] = DateTime.Now.ToString();
+                    s明細[i, 26] = global.m_sSTAFF_ID;
+                    s明細[i, 27] = DateTime.Now.ToString();
+                    s明細[i, 28] = global.m_sSTAFF_ID;
+                    sSQL = "";
+                    sSQL += " INSERT INTO TRAN_POS_ITEM  ";
+                    sSQL += " ( ";
+                    sSQL += "   SHOP_ID ";
+                    sSQL += " , TERM_ID ";
+                    sSQL += " , EOD_DATE ";
+                    sSQL += " , EOD_NO ";
+                    sSQL += " , DEN_NO ";
+                    sSQL += " , LINE_No ";
+                    sSQL += " , KUBUN ";
+                    sSQL += " , POS_DATETIME ";
+                    sSQL += " , Line_Delete_Flg ";
+                    sSQL += " , DELETE_FLG ";
+                    sSQL += " , PLU_CODE ";
+                    sSQL += " , PLU_NAME ";
+                    sSQL += " , Suryo ";
+                    sSQL += " , Tanka_Komi ";
+                    sSQL += " , Tanka_nuki ";
+                    sSQL += " , Tanka_Zei ";
+                    sSQL += " , Kingaku_Komi ";
+                    sSQL += " , Kingaku_nuki ";
+                    sSQL += " , Kingaku_Zei ";
+                    sSQL += " , PARK_TICKET_NO ";
+                    sSQL += " , RYOUKIN_CODE ";
+                    sSQL += " , RYOUKIN_NAME  ";
+                    sSQL += " , LINE_DELETE_ID ";
+                    sSQL += " , LINE_DELETE_RIYU ";
+                    sSQL += " , NEWARIBIKI_GAKU ";
+                    sSQL += " , CREATE_DATE ";
+                    sSQL += " , CREATE_STAFF_ID ";
+                    sSQL += " , UPDATE_DATE ";
+                    sSQL += " , UPDATE_STAFF_ID ";
+                    sSQL += " ) ";
+                    sSQL += " VALUES ";
+                    sSQL += " ( ";
+                    sSQL = sSQL + "   " + s明細[i, 0];
+                    sSQL = sSQL + " , " + s明細[i, 1];
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s明細[i, 2]);
+                    sSQL = sSQL + " , " + s明細[i, 3];
+                    sSQL = sSQL + " , " + s明細[i, 4];
+                    sSQL = sSQL + " , " + s明細[i, 5];
+                    sSQL = sSQL + " , " + s明細[i, 6];
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s明細[i, 7]);
+                    sSQL = sSQL + " , " + s明細[i, 8];
+                    sSQL = sSQL + " , " + s明細[i, 9];
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 10]);
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 11]);
+                    sSQL = sSQL + " , " + s明細[i, 12];
+                    sSQL = sSQL + " , " + s明細[i, 13];
+                    sSQL = sSQL + " , " + s明細[i, 14];
+                    sSQL = sSQL + " , " + s明細[i, 15];
+                    sSQL = sSQL + " , " + s明細[i, 16];
+                    sSQL = sSQL + " , " + s明細[i, 17];
+                    sSQL = sSQL + " , " + s明細[i, 18];
+                    sSQL = sSQL + " , " + ToSqlNumber(s明細[i, 19]);
+                    sSQL = sSQL + " , " + ToSqlNumber(s明細[i, 20]);
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 21]);
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 22]);
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 23]);
+                    sSQL = sSQL + " , " + s明細[i, 24];
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s明細[i, 25]);
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 26]);
+                    sSQL = sSQL + " , " + objStr.StrDateTime(s明細[i, 27]);
+                    sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 28]);
+                    sSQL += "  )";
+                    sSQL = sSQL ?? "";
+                    this.GetDB().SQL_Execute(sSQL);
                 }
             }
 
-            text = "";
-            text += " SELECT  ";
-            text += "   SHOP_ID ";
-            text += "  ,TERM_ID ";
-            text += "  ,EOD_DATE ";
-            text += "  ,EOD_NO ";
-            text += "  ,DEN_NO ";
-            text += "  ,LINE_No ";
-            text += "  ,KUBUN ";
-            text += "  ,POS_DATETIME ";
-            text += "  ,DELETE_FLG ";
-            text += "  ,KAIKEI_NAME ";
-            text += "  ,KAIKEI_TYPE ";
-            text += "  ,KAIKEI_ID ";
-            text += "  ,KAIKEI_QTY ";
-            text += "  ,KAIKEI_AZUKARI ";
-            text += "  ,KAIKEI_URIAGE ";
-            text += "  ,GENKIN_TURI ";
-            text += "  ,SYOHINKEN_TURI ";
-            text += "  ,CARD_NUMBER ";
-            text += "  ,CARD_NAME ";
-            text += "  ,TOKUISAKI_CODE ";
-            text += "  ,TOKUISAKI_NAME ";
-            text += "  ,COUPON_CODE ";
-            text += "  ,CARD_GAISYA_CODE ";
-            text += "  ,CREATE_DATE ";
-            text += "  ,CREATE_STAFF_ID ";
-            text += "  ,UPDATE_DATE ";
-            text += "  ,UPDATE_STAFF_ID ";
-            text += " FROM TRAN_POS_KAIKEI ";
-            text += " WHERE ";
-            text = text + "  DEN_NO=" + sDEN;
-            num5 = this.GetDB().SQL_Select(text, array3);
-            if (num5 > 0)
+            sSQL = "";
+            sSQL += " SELECT  ";
+            sSQL += "   SHOP_ID ";
+            sSQL += "  ,TERM_ID ";
+            sSQL += "  ,EOD_DATE ";
+            sSQL += "  ,EOD_NO ";
+            sSQL += "  ,DEN_NO ";
+            sSQL += "  ,LINE_No ";
+            sSQL += "  ,KUBUN ";
+            sSQL += "  ,POS_DATETIME ";
+            sSQL += "  ,DELETE_FLG ";
+            sSQL += "  ,KAIKEI_NAME ";
+            sSQL += "  ,KAIKEI_TYPE ";
+            sSQL += "  ,KAIKEI_ID ";
+            sSQL += "  ,KAIKEI_QTY ";
+            sSQL += "  ,KAIKEI_AZUKARI ";
+            sSQL += "  ,KAIKEI_URIAGE ";
+            sSQL += "  ,GENKIN_TURI ";
+            sSQL += "  ,SYOHINKEN_TURI ";
+            sSQL += "  ,CARD_NUMBER ";
+            sSQL += "  ,CARD_NAME ";
+            sSQL += "  ,TOKUISAKI_CODE ";
+            sSQL += "  ,TOKUISAKI_NAME ";
+            sSQL += "  ,COUPON_CODE ";
+            sSQL += "  ,CARD_GAISYA_CODE ";
+            sSQL += "  ,CREATE_DATE ";
+            sSQL += "  ,CREATE_STAFF_ID ";
+            sSQL += "  ,UPDATE_DATE ";
+            sSQL += "  ,UPDATE_STAFF_ID ";
+            sSQL += " FROM TRAN_POS_KAIKEI ";
+            sSQL += " WHERE ";
+            sSQL = sSQL + "  DEN_NO=" + sDEN;
+            i会計数 = this.GetDB().SQL_Select(sSQL, s会計);
+            if (i会計数 > 0)
             {
-                for (int num10 = 0; num10 < num5; num10++)
+                for (int i = 0; i < i会計数; i++)
                 {
                     // Payment indexes here end at 22 (CARD_GAISYA_CODE), so the create and update
                     // fields are 23 to 26.
-                    array3[num10, 4] = num.ToString();
-                    array3[num10, 6] = 20.ToString();
-                    array3[num10, 7] = DateTime.Now.ToString();
-                    array3[num10, 8] = "0";
-                    array3[num10, 23] = DateTime.Now.ToString();
-                    array3[num10, 24] = global.m_sSTAFF_ID;
-                    array3[num10, 25] = DateTime.Now.ToString();
-                    array3[num10, 26] = global.m_sSTAFF_ID;
-                    text = "";
-                    text += " INSERT INTO TRAN_POS_KAIKEI ";
-                    text += " \t( ";
-                    text += " \t  SHOP_ID ";
-                    text += " \t, TERM_ID ";
-                    text += " \t, EOD_DATE ";
-                    text += " \t, EOD_NO ";
-                    text += " \t, DEN_NO ";
-                    text += " \t, LINE_No ";
-                    text += " \t, KUBUN ";
-                    text += " \t, POS_DATETIME ";
-                    text += " \t, DELETE_FLG ";
-                    text += " \t, KAIKEI_NAME ";
-                    text += " \t, KAIKEI_TYPE ";
-                    text += " \t, KAIKEI_ID ";
-                    text += " \t, KAIKEI_QTY ";
-                    text += " \t, KAIKEI_AZUKARI ";
-                    text += " \t, KAIKEI_URIAGE ";
-                    text += " \t, GENKIN_TURI ";
-                    text += " \t, SYOHINKEN_TURI ";
-                    text += " \t, CARD_NUMBER ";
-                    text += " \t, CARD_NAME ";
-                    text += " \t, TOKUISAKI_CODE ";
-                    text += " \t, TOKUISAKI_NAME ";
-                    text += " \t, COUPON_CODE ";
-                    text += " \t, CARD_GAISYA_CODE ";
-                    text += " \t, CREATE_DATE ";
-                    text += " \t, CREATE_STAFF_ID ";
-                    text += " \t, UPDATE_DATE ";
-                    text += " \t, UPDATE_STAFF_ID  ";
-                    text += " ) ";
-                    text += " values ";
-                    text += " ( ";
-                    text = text + "  " + array3[num10, 0];
-                    text = text + " ," + array3[num10, 1];
-                    text = text + " ," + objStr.StrDateTime(array3[num10, 2]);
-                    text = text + " ," + array3[num10, 3];
-                    text = text + " ," + array3[num10, 4];
-                    text = text + " ," + array3[num10, 5];
-                    text = text + " ," + array3[num10, 6];
-                    text = text + " ," + objStr.StrDateTime(array3[num10, 7]);
-                    text = text + " ," + array3[num10, 8];
-                    text = text + " ," + objStr.StrChange(array3[num10, 9]);
-                    text = text + " ," + array3[num10, 10];
-                    text = text + " ," + array3[num10, 11];
-                    text = text + " ," + array3[num10, 12];
-                    text = text + " ," + array3[num10, 13];
-                    text = text + " ," + array3[num10, 14];
-                    text = text + " ," + array3[num10, 15];
-                    text = text + " ," + array3[num10, 16];
-                    text = text + " ," + objStr.StrChange(array3[num10, 17]);
-                    text = text + " ," + objStr.StrChange(array3[num10, 18]);
-                    text = text + " ," + objStr.StrChange(array3[num10, 19]);
-                    text = text + " ," + objStr.StrChange(array3[num10, 20]);
-                    text = text + " ," + objStr.StrChange(array3[num10, 21]);
-                    text = text + " ," + objStr.StrChange(array3[num10, 22]);
-                    text = text + " ," + objStr.StrDateTime(array3[num10, 23]);
-                    text = text + " ," + objStr.StrChange(array3[num10, 24]);
-                    text = text + " ," + objStr.StrDateTime(array3[num10, 25]);
-                    text = text + " ," + objStr.StrChange(array3[num10, 26]);
-                    text += " \t) ";
-                    this.GetDB().SQL_Execute(text);
+                    s会計[i, 4] = iNewDEN_No.ToString();
+                    s会計[i, 6] = 20.ToString();
+                    s会計[i, 7] = DateTime.Now.ToString();
+                    s会計[i, 8] = "0";
+                    s会計[i, 23] = DateTime.Now.ToString();
+                    s会計[i, 24] = global.m_sSTAFF_ID;
+                    s会計[i, 25] = DateTime.Now.ToString();
+                    s会計[i, 26] = global.m_sSTAFF_ID;
+                    sSQL = "";
+                    sSQL += " INSERT INTO TRAN_POS_KAIKEI ";
+                    sSQL += " \t( ";
+                    sSQL += " \t  SHOP_ID ";
+                    sSQL += " \t, TERM_ID ";
+                    sSQL += " \t, EOD_DATE ";
+                    sSQL += " \t, EOD_NO ";
+                    sSQL += " \t, DEN_NO ";
+                    sSQL += " \t, LINE_No ";
+                    sSQL += " \t, KUBUN ";
+                    sSQL += " \t, POS_DATETIME ";
+                    sSQL += " \t, DELETE_FLG ";
+                    sSQL += " \t, KAIKEI_NAME ";
+                    sSQL += " \t, KAIKEI_TYPE ";
+                    sSQL += " \t, KAIKEI_ID ";
+                    sSQL += " \t, KAIKEI_QTY ";
+                    sSQL += " \t, KAIKEI_AZUKARI ";
+                    sSQL += " \t, KAIKEI_URIAGE ";
+                    sSQL += " \t, GENKIN_TURI ";
+                    sSQL += " \t, SYOHINKEN_TURI ";
+                    sSQL += " \t, CARD_NUMBER ";
+                    sSQL += " \t, CARD_NAME ";
+                    sSQL += " \t, TOKUISAKI_CODE ";
+                    sSQL += " \t, TOKUISAKI_NAME ";
+                    sSQL += " \t, COUPON_CODE ";
+                    sSQL += " \t, CARD_GAISYA_CODE ";
+                    sSQL += " \t, CREATE_DATE ";
+                    sSQL += " \t, CREATE_STAFF_ID ";
+                    sSQL += " \t, UPDATE_DATE ";
+                    sSQL += " \t, UPDATE_STAFF_ID  ";
+                    sSQL += " ) ";
+                    sSQL += " values ";
+                    sSQL += " ( ";
+                    sSQL = sSQL + "  " + s会計[i, 0];
+                    sSQL = sSQL + " ," + s会計[i, 1];
+                    sSQL = sSQL + " ," + objStr.StrDateTime(s会計[i, 2]);
+                    sSQL = sSQL + " ," + s会計[i, 3];
+                    sSQL = sSQL + " ," + s会計[i, 4];
+                    sSQL = sSQL + " ," + s会計[i, 5];
+                    sSQL = sSQL + " ," + s会計[i, 6];
+                    sSQL = sSQL + " ," + objStr.StrDateTime(s会計[i, 7]);
+                    sSQL = sSQL + " ," + s会計[i, 8];
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 9]);
+                    sSQL = sSQL + " ," + s会計[i, 10];
+                    sSQL = sSQL + " ," + s会計[i, 11];
+                    sSQL = sSQL + " ," + s会計[i, 12];
+                    sSQL = sSQL + " ," + s会計[i, 13];
+                    sSQL = sSQL + " ," + s会計[i, 14];
+                    sSQL = sSQL + " ," + s会計[i, 15];
+                    sSQL = sSQL + " ," + s会計[i, 16];
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 17]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 18]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 19]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 20]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 21]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 22]);
+                    sSQL = sSQL + " ," + objStr.StrDateTime(s会計[i, 23]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 24]);
+                    sSQL = sSQL + " ," + objStr.StrDateTime(s会計[i, 25]);
+                    sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 26]);
+                    sSQL += " \t) ";
+                    this.GetDB().SQL_Execute(sSQL);
                 }
             }
 
             this.Set_New_DEN_No_UPDATE();
-            text = "";
-            text += " Update TRAN_POS_TTL ";
-            text += "  Set RYOSYUSYO_FLG=1";
-            text += " Where ";
+            sSQL = "";
+            sSQL += " Update TRAN_POS_TTL ";
+            sSQL += "  Set RYOSYUSYO_FLG=1";
+            sSQL += " Where ";
             // Unlike the void, this update is not limited to the current business date.
-            text = text + "  DEN_NO=" + sDEN;
-            text = text ?? "";
-            if (!this.GetDB().SQL_Execute(text))
+            sSQL = sSQL + "  DEN_NO=" + sDEN;
+            sSQL = sSQL ?? "";
+            if (!this.GetDB().SQL_Execute(sSQL))
             {
-                m_sMSG = "元伝票の更新に失敗しました。元伝票No=" + m_sDEN_No + "\t領収書伝票No=" + num.ToString();
-                num = -1;
+                m_sMSG = "元伝票の更新に失敗しました。元伝票No=" + m_sDEN_No + "\t領収書伝票No=" + iNewDEN_No.ToString();
+                iNewDEN_No = -1;
                 global.Set_Log("clsRegi", MethodBase.GetCurrentMethod().Name, " -->> Show_ErrorMessage:" + m_sMSG);
             }
         }
 
-        return num;
+        return iNewDEN_No;
     }
 
     /// <summary>
@@ -2465,269 +2465,269 @@ internal class clsRegi
                 Directory.CreateDirectory(global.m_sRealTRAN_DIR);
             }
 
-            string text;
-            int num;
-            string text2;
-            string[,] array;
+            string sData;
+            int iCount;
+            string sSQL;
+            string[,] sRows;
             clsStr objStr;
-            string text3;
-            string text4;
-            string text5;
-            text = "";
-            text = text + "H0\t" + global.m_sAppFileVer + Environment.NewLine;
-            num = 0;
-            text2 = "";
+            string sLines;
+            string sTempFile;
+            string sFile;
+            sData = "";
+            sData = sData + "H0\t" + global.m_sAppFileVer + Environment.NewLine;
+            iCount = 0;
+            sSQL = "";
             // One buffer is reused for every query. Rows past the current result may still hold
             // data from the previous query, but only rows below the returned count are written.
-            array = new string[99, 99];
+            sRows = new string[99, 99];
             objStr = new clsStr();
-            text3 = "";
-            text2 = "";
-            text2 += " SELECT ";
-            text2 += "  SHOP_ID ";
-            text2 += " ,HIURIAGE_FLG ";
-            text2 += " ,TERM_ID ";
-            text2 += " ,EOD_DATE ";
-            text2 += " ,EOD_NO ";
-            text2 += " ,DEN_NO ";
-            text2 += " ,KUBUN ";
-            text2 += " ,POS_DATETIME ";
-            text2 += " ,DELETE_FLG ";
-            text2 += " ,MOTO_DEN_NO ";
-            text2 += " ,PARK_TICKET_NO ";
-            text2 += " ,PARK_TOKUISAKI_CODE ";
-            text2 += " ,PARK_TOKUISAKI_NAME ";
-            text2 += " ,PARK_KUBUN ";
-            text2 += " ,MAIN_STAFF_ID ";
-            text2 += " ,PARK_MAIN_STAFF_NAME ";
-            text2 += " ,ITEM_GYOUSU ";
-            text2 += " ,GOUKEI_KINGAKU_KOMI ";
-            text2 += " ,GOUKEI_KINGAKU_NUKI ";
-            text2 += " ,GOUKEI_KINGAKU_ZEI ";
-            text2 += " ,NEWARIBIKI_GAKU ";
-            text2 += " ,AZUKARI_GAKU ";
-            text2 += " ,TURI ";
-            text2 += " ,SYOHINKEN_TURI ";
-            text2 += " ,PREPAID_ID ";
+            sLines = "";
+            sSQL = "";
+            sSQL += " SELECT ";
+            sSQL += "  SHOP_ID ";
+            sSQL += " ,HIURIAGE_FLG ";
+            sSQL += " ,TERM_ID ";
+            sSQL += " ,EOD_DATE ";
+            sSQL += " ,EOD_NO ";
+            sSQL += " ,DEN_NO ";
+            sSQL += " ,KUBUN ";
+            sSQL += " ,POS_DATETIME ";
+            sSQL += " ,DELETE_FLG ";
+            sSQL += " ,MOTO_DEN_NO ";
+            sSQL += " ,PARK_TICKET_NO ";
+            sSQL += " ,PARK_TOKUISAKI_CODE ";
+            sSQL += " ,PARK_TOKUISAKI_NAME ";
+            sSQL += " ,PARK_KUBUN ";
+            sSQL += " ,MAIN_STAFF_ID ";
+            sSQL += " ,PARK_MAIN_STAFF_NAME ";
+            sSQL += " ,ITEM_GYOUSU ";
+            sSQL += " ,GOUKEI_KINGAKU_KOMI ";
+            sSQL += " ,GOUKEI_KINGAKU_NUKI ";
+            sSQL += " ,GOUKEI_KINGAKU_ZEI ";
+            sSQL += " ,NEWARIBIKI_GAKU ";
+            sSQL += " ,AZUKARI_GAKU ";
+            sSQL += " ,TURI ";
+            sSQL += " ,SYOHINKEN_TURI ";
+            sSQL += " ,PREPAID_ID ";
             // 'DUMMY' holds a fixed column position so the header keeps 34 fields.
-            text2 += " ,'DUMMY' ";
-            text2 += " ,REGMINUS_FLG ";
-            text2 += " ,RYOSYUSYO_FLG ";
-            text2 += " ,LINE_DELETE_ID ";
-            text2 += " ,LINE_DELETE_RIYU ";
-            text2 += " ,CREATE_DATE ";
-            text2 += " ,CREATE_STAFF_ID ";
-            text2 += " ,UPDATE_DATE ";
-            text2 += " ,UPDATE_STAFF_ID";
-            text2 += " From  TRAN_POS_TTL  ";
-            text2 += " Where ";
-            text2 = text2 + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
-            text2 = text2 + " and  DEN_No  =" + this.m_iDEN_No.ToString();
-            num = this.GetDB().SQL_Select(text2, array);
+            sSQL += " ,'DUMMY' ";
+            sSQL += " ,REGMINUS_FLG ";
+            sSQL += " ,RYOSYUSYO_FLG ";
+            sSQL += " ,LINE_DELETE_ID ";
+            sSQL += " ,LINE_DELETE_RIYU ";
+            sSQL += " ,CREATE_DATE ";
+            sSQL += " ,CREATE_STAFF_ID ";
+            sSQL += " ,UPDATE_DATE ";
+            sSQL += " ,UPDATE_STAFF_ID";
+            sSQL += " From  TRAN_POS_TTL  ";
+            sSQL += " Where ";
+            sSQL = sSQL + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            sSQL = sSQL + " and  DEN_No  =" + this.m_iDEN_No.ToString();
+            iCount = this.GetDB().SQL_Select(sSQL, sRows);
             // If no header row is found, this line carries only empty fields.
-            for (int i = 0; i < 34; i++)
+            for (int c = 0; c < 34; c++)
             {
-                text3 = text3 + array[0, i] + "\t";
+                sLines = sLines + sRows[0, c] + "\t";
             }
 
             // Trim drops the trailing tab, along with any trailing whitespace in the last value.
-            text = text + "H1\t" + text3.Trim();
-            text += Environment.NewLine;
-            text2 = "";
-            text2 += " SELECT ";
-            text2 += "  SHOP_ID ";
-            text2 += " ,TERM_ID ";
-            text2 += " ,EOD_DATE ";
-            text2 += " ,EOD_NO ";
-            text2 += " ,DEN_NO ";
-            text2 += " ,LINE_NO ";
-            text2 += " ,KUBUN ";
-            text2 += " ,POS_DATETIME ";
-            text2 += " ,DELETE_FLG ";
-            text2 += " ,KAIKEI_NAME ";
-            text2 += " ,KAIKEI_TYPE ";
-            text2 += " ,KAIKEI_ID ";
-            text2 += " ,KAIKEI_QTY ";
-            text2 += " ,KAIKEI_AZUKARI ";
-            text2 += " ,KAIKEI_URIAGE ";
-            text2 += " ,GENKIN_TURI ";
-            text2 += " ,SYOHINKEN_TURI ";
-            text2 += " ,CARD_NUMBER ";
-            text2 += " ,CARD_NAME ";
-            text2 += " ,MEMBER_ID ";
-            text2 += " ,TOKUISAKI_CODE ";
-            text2 += " ,TOKUISAKI_NAME ";
-            text2 += " ,COUPON_CODE ";
-            text2 += " ,CARD_GAISYA_CODE ";
-            text2 += " ,HIURIAGE_FLG ";
-            text2 += " ,CREATE_DATE ";
-            text2 += " ,CREATE_STAFF_ID ";
-            text2 += " ,UPDATE_DATE ";
-            text2 += " ,UPDATE_STAFF_ID ";
-            text2 += " From TRAN_POS_KAIKEI ";
-            text2 += " Where ";
-            text2 = text2 + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
-            text2 = text2 + " and  DEN_No  =" + this.m_iDEN_No.ToString();
-            num = this.GetDB().SQL_Select(text2, array);
-            text3 = "";
-            for (int j = 0; j < num; j++)
+            sData = sData + "H1\t" + sLines.Trim();
+            sData += Environment.NewLine;
+            sSQL = "";
+            sSQL += " SELECT ";
+            sSQL += "  SHOP_ID ";
+            sSQL += " ,TERM_ID ";
+            sSQL += " ,EOD_DATE ";
+            sSQL += " ,EOD_NO ";
+            sSQL += " ,DEN_NO ";
+            sSQL += " ,LINE_NO ";
+            sSQL += " ,KUBUN ";
+            sSQL += " ,POS_DATETIME ";
+            sSQL += " ,DELETE_FLG ";
+            sSQL += " ,KAIKEI_NAME ";
+            sSQL += " ,KAIKEI_TYPE ";
+            sSQL += " ,KAIKEI_ID ";
+            sSQL += " ,KAIKEI_QTY ";
+            sSQL += " ,KAIKEI_AZUKARI ";
+            sSQL += " ,KAIKEI_URIAGE ";
+            sSQL += " ,GENKIN_TURI ";
+            sSQL += " ,SYOHINKEN_TURI ";
+            sSQL += " ,CARD_NUMBER ";
+            sSQL += " ,CARD_NAME ";
+            sSQL += " ,MEMBER_ID ";
+            sSQL += " ,TOKUISAKI_CODE ";
+            sSQL += " ,TOKUISAKI_NAME ";
+            sSQL += " ,COUPON_CODE ";
+            sSQL += " ,CARD_GAISYA_CODE ";
+            sSQL += " ,HIURIAGE_FLG ";
+            sSQL += " ,CREATE_DATE ";
+            sSQL += " ,CREATE_STAFF_ID ";
+            sSQL += " ,UPDATE_DATE ";
+            sSQL += " ,UPDATE_STAFF_ID ";
+            sSQL += " From TRAN_POS_KAIKEI ";
+            sSQL += " Where ";
+            sSQL = sSQL + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            sSQL = sSQL + " and  DEN_No  =" + this.m_iDEN_No.ToString();
+            iCount = this.GetDB().SQL_Select(sSQL, sRows);
+            sLines = "";
+            for (int r = 0; r < iCount; r++)
             {
-                string text6 = "";
-                text6 += "H2\t";
-                for (int k = 0; k < 29; k++)
+                string sLine = "";
+                sLine += "H2\t";
+                for (int c = 0; c < 29; c++)
                 {
-                    text6 = text6 + array[j, k] + "\t";
+                    sLine = sLine + sRows[r, c] + "\t";
                 }
 
-                text3 = text3 + text6.Trim() + Environment.NewLine;
+                sLines = sLines + sLine.Trim() + Environment.NewLine;
             }
 
-            text += text3.Trim();
-            text += Environment.NewLine;
-            text2 = "";
-            text2 += " SELECT ";
-            text2 += "  SHOP_ID ";
-            text2 += " ,TERM_ID ";
-            text2 += " ,EOD_DATE ";
-            text2 += " ,EOD_NO ";
-            text2 += " ,DEN_NO ";
-            text2 += " ,LINE_NO ";
-            text2 += " ,KUBUN ";
-            text2 += " ,POS_DATETIME ";
-            text2 += " ,DELETE_FLG ";
-            text2 += " ,NEWARIBIKI_TYPE ";
-            text2 += " ,NEWARIBIKI_ID ";
-            text2 += " ,NEWARIBIKI_GAKU ";
-            text2 += " ,NEWARIBIKI_LINE_NO ";
-            text2 += " ,NEWARIBIKI_NAME ";
-            text2 += " ,WARIBIKI_RITSU ";
-            text2 += " ,HIURIAGE_FLG ";
-            text2 += " ,CREATE_DATE ";
-            text2 += " ,CREATE_STAFF_ID ";
-            text2 += " ,UPDATE_DATE ";
-            text2 += " ,UPDATE_STAFF_ID ";
-            text2 += " From TRAN_POS_NEWARIBIKI ";
-            text2 += " Where ";
-            text2 = text2 + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
-            text2 = text2 + " and  DEN_No  =" + this.m_iDEN_No.ToString();
-            num = this.GetDB().SQL_Select(text2, array);
-            text3 = "";
-            for (int l = 0; l < num; l++)
+            sData += sLines.Trim();
+            sData += Environment.NewLine;
+            sSQL = "";
+            sSQL += " SELECT ";
+            sSQL += "  SHOP_ID ";
+            sSQL += " ,TERM_ID ";
+            sSQL += " ,EOD_DATE ";
+            sSQL += " ,EOD_NO ";
+            sSQL += " ,DEN_NO ";
+            sSQL += " ,LINE_NO ";
+            sSQL += " ,KUBUN ";
+            sSQL += " ,POS_DATETIME ";
+            sSQL += " ,DELETE_FLG ";
+            sSQL += " ,NEWARIBIKI_TYPE ";
+            sSQL += " ,NEWARIBIKI_ID ";
+            sSQL += " ,NEWARIBIKI_GAKU ";
+            sSQL += " ,NEWARIBIKI_LINE_NO ";
+            sSQL += " ,NEWARIBIKI_NAME ";
+            sSQL += " ,WARIBIKI_RITSU ";
+            sSQL += " ,HIURIAGE_FLG ";
+            sSQL += " ,CREATE_DATE ";
+            sSQL += " ,CREATE_STAFF_ID ";
+            sSQL += " ,UPDATE_DATE ";
+            sSQL += " ,UPDATE_STAFF_ID ";
+            sSQL += " From TRAN_POS_NEWARIBIKI ";
+            sSQL += " Where ";
+            sSQL = sSQL + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            sSQL = sSQL + " and  DEN_No  =" + this.m_iDEN_No.ToString();
+            iCount = this.GetDB().SQL_Select(sSQL, sRows);
+            sLines = "";
+            for (int r = 0; r < iCount; r++)
             {
-                string text7 = "";
-                text7 += "H3\t";
-                for (int m = 0; m < 20; m++)
+                string sLine = "";
+                sLine += "H3\t";
+                for (int c = 0; c < 20; c++)
                 {
-                    text7 = text7 + array[l, m] + "\t";
+                    sLine = sLine + sRows[r, c] + "\t";
                 }
 
-                text3 = text3 + text7.Trim() + Environment.NewLine;
+                sLines = sLines + sLine.Trim() + Environment.NewLine;
             }
 
-            text += text3.Trim();
-            text += Environment.NewLine;
-            text2 = "";
-            text2 += " SELECT ";
-            text2 += "  SHOP_ID ";
-            text2 += " ,TERM_ID ";
-            text2 += " ,EOD_DATE ";
-            text2 += " ,EOD_NO ";
-            text2 += " ,DEN_NO ";
-            text2 += " ,LINE_NO ";
-            text2 += " ,KUBUN ";
-            text2 += " ,POS_DATETIME ";
-            text2 += " ,LINE_DELETE_FLG ";
-            text2 += " ,DELETE_FLG ";
-            text2 += " ,BUMON_ID ";
-            text2 += " ,PLU_CODE ";
-            text2 += " ,PLU_NAME ";
-            text2 += " ,SURYO ";
-            text2 += " ,TANKA_KOMI ";
-            text2 += " ,TANKA_NUKI ";
-            text2 += " ,TANKA_ZEI ";
-            text2 += " ,KINGAKU_KOMI ";
-            text2 += " ,KINGAKU_NUKI ";
-            text2 += " ,KINGAKU_ZEI ";
-            text2 += " ,PARK_TICKET_NO ";
-            text2 += " ,RYOUKIN_CODE ";
-            text2 += " ,RYOUKIN_NAME ";
-            text2 += " ,PARTS_NO ";
-            text2 += " ,LINE_DELETE_ID ";
-            text2 += " ,LINE_DELETE_RIYU ";
-            text2 += " ,NEWARIBIKI_ID ";
-            text2 += " ,NEWARIBIKI_GAKU ";
-            text2 += " ,NEWARIBIKI_NAME ";
-            text2 += " ,HIURIAGE_FLG ";
-            text2 += " ,BUMON_KUBUN ";
-            text2 += " ,RYOUKIN_MEMO ";
-            text2 += " ,CREATE_DATE ";
-            text2 += " ,CREATE_STAFF_ID ";
-            text2 += " ,UPDATE_DATE ";
-            text2 += " ,UPDATE_STAFF_ID ";
-            text2 += " From TRAN_POS_ITEM  ";
-            text2 += " Where ";
-            text2 = text2 + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
-            text2 = text2 + " and  DEN_No  =" + this.m_iDEN_No.ToString();
-            num = this.GetDB().SQL_Select(text2, array);
-            text3 = "";
-            for (int n = 0; n < num; n++)
+            sData += sLines.Trim();
+            sData += Environment.NewLine;
+            sSQL = "";
+            sSQL += " SELECT ";
+            sSQL += "  SHOP_ID ";
+            sSQL += " ,TERM_ID ";
+            sSQL += " ,EOD_DATE ";
+            sSQL += " ,EOD_NO ";
+            sSQL += " ,DEN_NO ";
+            sSQL += " ,LINE_NO ";
+            sSQL += " ,KUBUN ";
+            sSQL += " ,POS_DATETIME ";
+            sSQL += " ,LINE_DELETE_FLG ";
+            sSQL += " ,DELETE_FLG ";
+            sSQL += " ,BUMON_ID ";
+            sSQL += " ,PLU_CODE ";
+            sSQL += " ,PLU_NAME ";
+            sSQL += " ,SURYO ";
+            sSQL += " ,TANKA_KOMI ";
+            sSQL += " ,TANKA_NUKI ";
+            sSQL += " ,TANKA_ZEI ";
+            sSQL += " ,KINGAKU_KOMI ";
+            sSQL += " ,KINGAKU_NUKI ";
+            sSQL += " ,KINGAKU_ZEI ";
+            sSQL += " ,PARK_TICKET_NO ";
+            sSQL += " ,RYOUKIN_CODE ";
+            sSQL += " ,RYOUKIN_NAME ";
+            sSQL += " ,PARTS_NO ";
+            sSQL += " ,LINE_DELETE_ID ";
+            sSQL += " ,LINE_DELETE_RIYU ";
+            sSQL += " ,NEWARIBIKI_ID ";
+            sSQL += " ,NEWARIBIKI_GAKU ";
+            sSQL += " ,NEWARIBIKI_NAME ";
+            sSQL += " ,HIURIAGE_FLG ";
+            sSQL += " ,BUMON_KUBUN ";
+            sSQL += " ,RYOUKIN_MEMO ";
+            sSQL += " ,CREATE_DATE ";
+            sSQL += " ,CREATE_STAFF_ID ";
+            sSQL += " ,UPDATE_DATE ";
+            sSQL += " ,UPDATE_STAFF_ID ";
+            sSQL += " From TRAN_POS_ITEM  ";
+            sSQL += " Where ";
+            sSQL = sSQL + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            sSQL = sSQL + " and  DEN_No  =" + this.m_iDEN_No.ToString();
+            iCount = this.GetDB().SQL_Select(sSQL, sRows);
+            sLines = "";
+            for (int r = 0; r < iCount; r++)
             {
-                string text8 = "";
-                text8 += "H4\t";
-                for (int num14 = 0; num14 < 36; num14++)
+                string sLine = "";
+                sLine += "H4\t";
+                for (int c = 0; c < 36; c++)
                 {
-                    text8 = text8 + array[n, num14] + "\t";
+                    sLine = sLine + sRows[r, c] + "\t";
                 }
 
-                text3 = text3 + text8.Trim() + Environment.NewLine;
+                sLines = sLines + sLine.Trim() + Environment.NewLine;
             }
 
-            text += text3.Trim();
-            text += Environment.NewLine;
-            text2 = "";
-            text2 += " SELECT ";
-            text2 += "   SHOP_ID ";
-            text2 += "  ,TERM_ID ";
-            text2 += "  ,EOD_DATE ";
-            text2 += "  ,EOD_NO ";
-            text2 += "  ,DEN_NO ";
-            text2 += "  ,LINE_NO ";
-            text2 += "  ,POS_DATETIME ";
-            text2 += "  ,POS_TIME ";
-            text2 += "  ,KUBUN ";
-            text2 += "  ,LINE_STRING ";
-            text2 += "  ,CREATE_DATE ";
-            text2 += " From TRAN_POS_E_JNL ";
-            text2 += " Where ";
-            text2 = text2 + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
-            text2 = text2 + "  and DEN_No  =" + this.m_iDEN_No.ToString();
-            text2 += " Order by ";
-            text2 += "     DEN_NO ";
-            text2 += "    ,LINE_NO ";
-            num = this.GetDB().SQL_Select(text2, array);
-            text3 = "";
-            for (int num17 = 0; num17 < num; num17++)
+            sData += sLines.Trim();
+            sData += Environment.NewLine;
+            sSQL = "";
+            sSQL += " SELECT ";
+            sSQL += "   SHOP_ID ";
+            sSQL += "  ,TERM_ID ";
+            sSQL += "  ,EOD_DATE ";
+            sSQL += "  ,EOD_NO ";
+            sSQL += "  ,DEN_NO ";
+            sSQL += "  ,LINE_NO ";
+            sSQL += "  ,POS_DATETIME ";
+            sSQL += "  ,POS_TIME ";
+            sSQL += "  ,KUBUN ";
+            sSQL += "  ,LINE_STRING ";
+            sSQL += "  ,CREATE_DATE ";
+            sSQL += " From TRAN_POS_E_JNL ";
+            sSQL += " Where ";
+            sSQL = sSQL + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
+            sSQL = sSQL + "  and DEN_No  =" + this.m_iDEN_No.ToString();
+            sSQL += " Order by ";
+            sSQL += "     DEN_NO ";
+            sSQL += "    ,LINE_NO ";
+            iCount = this.GetDB().SQL_Select(sSQL, sRows);
+            sLines = "";
+            for (int r = 0; r < iCount; r++)
             {
-                string text9 = "";
-                text9 += "H5\t";
-                for (int num19 = 0; num19 < 11; num19++)
+                string sLine = "";
+                sLine += "H5\t";
+                for (int c = 0; c < 11; c++)
                 {
-                    text9 = text9 + array[num17, num19] + "\t";
+                    sLine = sLine + sRows[r, c] + "\t";
                 }
 
-                text3 = text3 + text9.Trim() + Environment.NewLine;
+                sLines = sLines + sLine.Trim() + Environment.NewLine;
             }
 
-            text += text3.Trim();
-            text += Environment.NewLine;
+            sData += sLines.Trim();
+            sData += Environment.NewLine;
             // The file is written under a temporary name and then copied to its final name, so the
             // final file appears only once it is complete. The temporary file is removed before
             // and after.
-            text4 = global.m_sRealTRAN_DIR + "~#temp#~TRAN_DATA.dat";
+            sTempFile = global.m_sRealTRAN_DIR + "~#temp#~TRAN_DATA.dat";
             // The name pattern is TRAN_<shop 4 digits>_<terminal 2 digits>_<yyyyMMdd>_<slip 6
             // digits>.dat. Shop 12, terminal 3 and slip 45 give
             // TRAN_0012_03_<yyyyMMdd>_000045.dat. The business date must parse as a date.
-            text5 = string.Concat(new string[]
+            sFile = string.Concat(new string[]
             {
                 global.m_sRealTRAN_DIR,
                 "TRAN_",
@@ -2740,16 +2740,16 @@ internal class clsRegi
                 this.m_iDEN_No.ToString("000000"),
                 ".dat"
             });
-            if (File.Exists(text4))
+            if (File.Exists(sTempFile))
             {
-                File.Delete(text4);
+                File.Delete(sTempFile);
             }
 
-            StreamWriter streamWriter = new StreamWriter(text4, false);
-            streamWriter.Write(text);
+            StreamWriter streamWriter = new StreamWriter(sTempFile, false);
+            streamWriter.Write(sData);
             streamWriter.Close();
-            File.Copy(text4, text5, true);
-            File.Delete(text4);
+            File.Copy(sTempFile, sFile, true);
+            File.Delete(sTempFile);
         }
         catch (Exception ex)
         {

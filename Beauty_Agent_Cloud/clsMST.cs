@@ -418,7 +418,6 @@ class clsMST
 
         m_s += " Order by ";
         m_s += "   STAFF_ID ";
-        m_s = m_s ?? "";
 
         GetDB().SQL_Select(m_s, m_sDATA);
 
@@ -594,7 +593,6 @@ class clsMST
         m_s += " FROM MST_USER ";
         m_s += " Where";
         m_s += "   USER_ID=" + m_lUSER_ID.ToString();
-        m_s = m_s ?? "";
 
         m_i件数 = global.m_objDB.SQL_Select(m_s, m_sDATA);
         // Zero rows leaves the ref outputs untouched; callers should test the returned count
@@ -1115,7 +1113,6 @@ class clsMST
         //　金券金額
         //--------------------
         m_s = "";
-        m_s = m_s ?? "";
         m_s += " SELECT  ";
         m_s += "   BCD.BARCODE ";                            //  (1) 
         m_s += "  ,KINKEN.GAKUMEN_GAKU ";               //  (2) 
@@ -1125,7 +1122,6 @@ class clsMST
         m_s += " FROM MST_POS_KINKEN_BARCODE AS BCD INNER JOIN MST_POS_KINKEN AS KINKEN ON (BCD.KINKEN_CODE = KINKEN.KINKEN_CODE) AND (BCD.SHOP_ID = KINKEN.SHOP_ID) ";
         m_s += " WHERE  ";
         m_s += "   BCD.BARCODE=" + m_clsStr.StrChange(m_sBCD);
-        m_s = m_s ?? "";
         // No matching barcode in the voucher master returns 0 with an error text; the ref name and
         // flag are left unchanged.
         if (GetDB().SQL_Select(m_s, m_sDATA) <= 0)

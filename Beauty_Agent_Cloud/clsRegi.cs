@@ -1362,7 +1362,6 @@ internal class clsRegi
             sSQL += " FROM TRAN_POS_ITEM ";
             sSQL += " WHERE  ";
             sSQL = sSQL + "   DEN_NO=" + sDEN_No;
-            sSQL = sSQL ?? "";
             i明細数 = this.GetDB().SQL_Select(sSQL, s明細);
             if (i明細数 > 0)
             {
@@ -1693,7 +1692,6 @@ internal class clsRegi
             sSQL += " FROM TRAN_POS_ITEM ";
             sSQL += " WHERE  ";
             sSQL = sSQL + "  DEN_NO=" + sDEN;
-            sSQL = sSQL ?? "";
             i明細数 = this.GetDB().SQL_Select(sSQL, s明細);
             if (i明細数 > 0)
             {
@@ -1794,7 +1792,6 @@ internal class clsRegi
                     sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 35]);
                     sSQL = sSQL + " , " + s明細[i, 36];
                     sSQL += "  )";
-                    sSQL = sSQL ?? "";
                     this.GetDB().SQL_Execute(sSQL);
                 }
             }
@@ -2025,7 +2022,6 @@ internal class clsRegi
             // from another date gets its reversing rows but no mark.
             sSQL = sSQL + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
             sSQL = sSQL + "  and DEN_NO  =" + sDEN;
-            sSQL = sSQL ?? "";
             this.GetDB().SQL_Execute(sSQL);
             sSQL = "";
             sSQL += " Update TRAN_POS_TTL ";
@@ -2036,7 +2032,6 @@ internal class clsRegi
             sSQL += " Where ";
             sSQL = sSQL + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
             sSQL = sSQL + "  and DEN_NO  =" + sDEN;
-            sSQL = sSQL ?? "";
             // Only the header update is checked. A failure returns -1 even though the reversing
             // rows were already inserted.
             if (!this.GetDB().SQL_Execute(sSQL))
@@ -2228,7 +2223,6 @@ internal class clsRegi
             sSQL += " FROM TRAN_POS_ITEM ";
             sSQL += " WHERE  ";
             sSQL = sSQL + "  DEN_NO=" + sDEN;
-            sSQL = sSQL ?? "";
             i明細数 = this.GetDB().SQL_Select(sSQL, s明細);
             if (i明細数 > 0)
             {
@@ -2310,7 +2304,6 @@ internal class clsRegi
                     sSQL = sSQL + " , " + objStr.StrDateTime(s明細[i, 27]);
                     sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 28]);
                     sSQL += "  )";
-                    sSQL = sSQL ?? "";
                     this.GetDB().SQL_Execute(sSQL);
                 }
             }
@@ -2434,7 +2427,6 @@ internal class clsRegi
             sSQL += " Where ";
             // Unlike the void, this update is not limited to the current business date.
             sSQL = sSQL + "  DEN_NO=" + sDEN;
-            sSQL = sSQL ?? "";
             if (!this.GetDB().SQL_Execute(sSQL))
             {
                 m_sMSG = "元伝票の更新に失敗しました。元伝票No=" + m_sDEN_No + "\t領収書伝票No=" + iNewDEN_No.ToString();

@@ -3797,7 +3797,6 @@ using System.Reflection;
 			m_sSQL += "  WHERE ";
 			m_sSQL += "       M_ITEM.ITEM_CODE   =" + m_sITEM_CD ;
 			m_sSQL += "   AND M_BUMON.BUMON_KUBUN=" + m_s部門区分CD ;
-			m_sSQL = m_sSQL ?? "";
 
 			string[,] strWK = new string[999,9];
 
@@ -3832,7 +3831,6 @@ using System.Reflection;
 			m_sSQL += "  FROM  MST_POS_KINKEN ";
 			m_sSQL += "  WHERE ";
 			m_sSQL += "     KINKEN_CODE=" + m_s金券CD;
-			m_sSQL = m_sSQL ?? "";
 
 			string[,] strWK = new string[999,9];
 
@@ -3864,7 +3862,6 @@ using System.Reflection;
 			m_sSQL += "  FROM  MST_TOKUISAKI ";
 			m_sSQL += "  WHERE ";
 			m_sSQL += "     TOKUISAKI_CODE=" + m_s掛先CD;
-			m_sSQL = m_sSQL ?? "";
 
 			string[,] strWK = new string[999,9];
 
@@ -3899,7 +3896,6 @@ using System.Reflection;
 			m_sSQL += "  FROM  MST_POS_TEIKI ";
 			m_sSQL += "  WHERE ";
 			m_sSQL += "     TEIKI_CODE=" + m_s定期CD;
-			m_sSQL = m_sSQL ?? "";
 
 			string[,] strWK = new string[999,9];
 
@@ -4206,7 +4202,6 @@ using System.Reflection;
 			m_sSQL += " and CODE_1  =" + clss.StrChange ( m_iCODE1.ToString() );
 
 			GetDB().SQL_Select(m_sSQL,strWK);
-			global.getInt ( strWK [0,0] );
 			int2 = global.getInt(strWK[0,1]);
 
 			int2 = int2 + (int)m_lg精算機現金;
@@ -4223,7 +4218,6 @@ using System.Reflection;
 			m_sSQL += " and EOD_DIV =" + m_sDIV;
 			m_sSQL += " and CODE_1  =" + clss.StrChange ( m_iCODE1.ToString() );
 
-			m_sSQL = m_sSQL ?? "";
 
 			return GetDB().SQL_Execute ( m_sSQL ) ;
 		}
@@ -4275,8 +4269,6 @@ using System.Reflection;
 			m_sSQL += " From temp_TRAN_POS_KAIKEI2 ";
 			m_sSQL += " Where   ";
 			m_sSQL += "   TOKUISAKI_CODE <> '' ";
-			m_sSQL = m_sSQL ?? "";
-			m_sSQL = m_sSQL ?? "";
 
 			Wkcnt = GetDB().SQL_Select(m_sSQL,strWK);
 			if ( Wkcnt <= 0 )
@@ -4365,7 +4357,6 @@ using System.Reflection;
 			m_sSQL += "  and DEN_NO= " + m_sDEN_No  ;
 			m_sSQL += " Order by ";
 			m_sSQL += "  LINE_NO ";
-			m_sSQL = m_sSQL ?? "";
 
 			cnt = GetDB().SQL_Select(m_sSQL,strWK);
 

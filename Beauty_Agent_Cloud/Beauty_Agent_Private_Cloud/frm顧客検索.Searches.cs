@@ -236,7 +236,6 @@ namespace Beauty_Agent_Private_Cloud
             str += "  AND T.POS_DATETIME Between " + clsStr.StrDateTime(Date_From) + " And " + clsStr.StrDateTime(Date_To) + " ";
             str += BUMON;
 
-            str = str ?? "";
 
             Ctrl_Initialize_List(str);
         }

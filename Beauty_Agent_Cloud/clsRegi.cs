@@ -329,7 +329,7 @@ internal class clsRegi
             // of 11000 gives floor(11000 * 10 / 110) = 1000. The value depends only on the total,
             // so every pass through this loop gives the same result. It is only set when at least
             // one payment line exists.
-            this.m_oRs合計.Goukei_Kingaku_Zei = Math.Floor(this.m_oRs合計.Goukei_Kingaku_Komi * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
+            this.m_oRs合計.Goukei_Kingaku_Zei = Math.Floor(this.m_oRs合計.Goukei_Kingaku_Komi * global.m_iTAX_RATE / (global.m_iTAX_RATE + 100));
         }
 
         // The sale is settled once the total tendered reaches the tax-inclusive total. A settled
@@ -475,9 +475,9 @@ internal class clsRegi
         dc値引後単価 = this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi - m_dcサ券値引額;
         this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi = dc値引後単価;
         this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi = decimal.One * dc値引後単価;
-        this.m_oRs明細[m_i対象明細_LineNo].Tanka_Nuki = dc値引後単価 - Math.Floor(dc値引後単価 * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
+        this.m_oRs明細[m_i対象明細_LineNo].Tanka_Nuki = dc値引後単価 - Math.Floor(dc値引後単価 * global.m_iTAX_RATE / (global.m_iTAX_RATE + 100));
         this.m_oRs明細[m_i対象明細_LineNo].Tanka_Zei = this.m_oRs明細[m_i対象明細_LineNo].Tanka_Komi - this.m_oRs明細[m_i対象明細_LineNo].Tanka_Nuki;
-        this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Nuki = this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi - Math.Floor(this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
+        this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Nuki = this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi - Math.Floor(this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi * global.m_iTAX_RATE / (global.m_iTAX_RATE + 100));
         this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Zei = this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Komi - this.m_oRs明細[m_i対象明細_LineNo].Kingaku_Nuki;
         this.m_oRsサ券値引[this.m_iサ券値引_LineNo].SHOP_ID = global.m_iShopCode;
         this.m_oRsサ券値引[this.m_iサ券値引_LineNo].TERM_NO = global.m_iTermCode;
@@ -533,11 +533,11 @@ internal class clsRegi
         // Splits the tax-inclusive price into net price and tax at the configured rate, rounding
         // the tax down. At a rate of 10, for 1100 the tax is 100 and the net is 1000. For 1000 the
         // tax is floor(90.90) = 90 and the net is 910.
-        this.m_oRs明細[this.m_i明細_LineNo].Tanka_Nuki = m_i単価税込 - Math.Floor(m_i単価税込 * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
+        this.m_oRs明細[this.m_i明細_LineNo].Tanka_Nuki = m_i単価税込 - Math.Floor(m_i単価税込 * global.m_iTAX_RATE / (global.m_iTAX_RATE + 100));
         this.m_oRs明細[this.m_i明細_LineNo].Tanka_Zei = this.m_oRs明細[this.m_i明細_LineNo].Tanka_Komi - this.m_oRs明細[this.m_i明細_LineNo].Tanka_Nuki;
         // The amount's tax is computed from the line total, not as quantity times unit tax. For 3
         // x 1000 at a rate of 10, the tax is floor(3000 * 10 / 110) = 272, whereas 3 x 90 = 270.
-        this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Nuki = this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi - Math.Floor(this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi * (decimal)global.m_iTAX_RATE / (decimal)(global.m_iTAX_RATE + 100));
+        this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Nuki = this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi - Math.Floor(this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi * global.m_iTAX_RATE / (global.m_iTAX_RATE + 100));
         this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Zei = this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Komi - this.m_oRs明細[this.m_i明細_LineNo].Kingaku_Nuki;
         // getInt is used because the user id arrives as text.
         this.m_oRs明細[this.m_i明細_LineNo].USER_ID = global.getInt(m_sUSER_ID);

@@ -199,7 +199,7 @@ Public Class MenuButton
                 End If
 
             Case ButtonState.Hover
-                DrawNormalButton(g)
+                DrawHoverButton(g)
 
             Case ButtonState.Pressed
                 DrawPressedButton(g)
@@ -277,9 +277,12 @@ Public Class MenuButton
         ' Shrinking by 1 pixel keeps the overlay off the outer edge, so a 1-pixel rim of plain
         ' background stays visible. The overlay fades from alpha 128 at the top to alpha 0 at
         ' the bottom.
-        Dim reg As New Region(GetButtonRegionPath(-1, 0))
+        Dim regPath As GraphicsPath = GetButtonRegionPath(-1, 0)
+        Dim reg As New Region(regPath)
+        regPath.Dispose()
 
         g.FillRegion(grBrush, reg)
+        reg.Dispose()
         grBrush.Dispose()
 
     End Sub
@@ -300,7 +303,7 @@ Public Class MenuButton
         End Get
         Set(ByVal Value As String)
             Me._Text2 = Value
-            Me.Update()
+            Me.Invalidate()
             ' The event is raised on every assignment, even when the value is unchanged.
             OnText2Changed(EventArgs.Empty)
         End Set
@@ -376,6 +379,7 @@ Public Class MenuButton
                 g.DrawString(strText2, fontText2, brushText, x, y)
 
                 brushText.Dispose()
+                fontText2.Dispose()
 
             Else
 
@@ -455,7 +459,13 @@ Public Class MenuButton
     Protected Overloads Overrides Sub OnResize(ByVal e As System.EventArgs)
         ' The clip region is rebuilt before the base call so that Resize handlers already see
         ' the new shape.
-        Me.Region = New Region(GetButtonRegionPath(0, 0))
+        Dim regionPath As GraphicsPath = GetButtonRegionPath(0, 0)
+        Dim oldRegion As Region = Me.Region
+        Me.Region = New Region(regionPath)
+        regionPath.Dispose()
+        If Not (oldRegion Is Nothing) Then
+            oldRegion.Dispose()
+        End If
 
         MyBase.OnResize(e)
 

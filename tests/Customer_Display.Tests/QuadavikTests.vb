@@ -50,9 +50,10 @@ Public Class QuadavikTests
 
         Raise(button, "OnMouseEnter", EventArgs.Empty)
         Assert.Equal(1, CInt(state.GetValue(button)))
-        ' Its own rounded Region must leave the face paintable (it was empty under Mono).
+        ' Its own rounded Region must leave the face paintable (it was empty under Mono), in the
+        ' navy hover look.
         Dim hover As Color = PaintControl(button).GetPixel(50, 30)
-        Assert.True(hover.G > 100 And hover.R < 100, hover.ToString())
+        Assert.True(hover.B > 100 And hover.R < 100 And hover.G < 100, hover.ToString())
 
         Raise(button, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 50, 20, 0))
         Assert.Equal(2, CInt(state.GetValue(button)))

@@ -57,14 +57,16 @@ Public Class MenuPanel
         rect.Inflate(-2, -2)
         ' The gradient runs from BackColor at the top-left to white at the bottom-right,
         ' inside a 2-pixel margin.
-        Dim grBrush As New LinearGradientBrush(rect, _
-                                               Me.BackColor, _
-                                               Color.White, _
-                                               LinearGradientMode.ForwardDiagonal)
+        If (rect.Width > 0 And rect.Height > 0) Then
+            Dim grBrush As New LinearGradientBrush(rect, _
+                                                   Me.BackColor, _
+                                                   Color.White, _
+                                                   LinearGradientMode.ForwardDiagonal)
 
-        'グラデーション
-        g.FillRectangle(grBrush, rect)
-        grBrush.Dispose()
+            'グラデーション
+            g.FillRectangle(grBrush, rect)
+            grBrush.Dispose()
+        End If
 
         'フレームの描画（内側）
         rect.Width -= 1
@@ -73,12 +75,16 @@ Public Class MenuPanel
         ' outside the fill.
         rect.Height -= 1
         rect.Inflate(1, 1)
-        g.DrawRectangle(New Pen(Color.White, 1), rect)
+        Using framePen As New Pen(Color.White, 1)
+            g.DrawRectangle(framePen, rect)
+        End Using
 
         'フレームの描画（外側）
         rect.Inflate(1, 1)
         ' In the same example this frame is (0,0,199,99), on the outermost client pixels.
-        g.DrawRectangle(New Pen(Me.BackColor, 1), rect)
+        Using outerPen As New Pen(Me.BackColor, 1)
+            g.DrawRectangle(outerPen, rect)
+        End Using
 
         'テキストの描画
         Dim brushText As New SolidBrush(Me.ForeColor)

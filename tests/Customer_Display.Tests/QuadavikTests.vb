@@ -41,6 +41,9 @@ Public Class QuadavikTests
         Assert.Equal(0, DarkPixels(PaintControl(panel)))
         panel.TitleText = "MENU"
         Assert.True(DarkPixels(PaintControl(panel)) > 20)
+        ' Too small for the gradient inside the frame: the frame and title are still painted.
+        panel.Size = New Size(4, 4)
+        PaintControl(panel)
     End Sub
 
     <Fact>

@@ -6,8 +6,8 @@ Friend Module App_ColorModule
     Public Function Get_ARBG_Str(ByVal mV As Color) As String
         ' &H0000FF
         Dim H As String
-        ' The value is the sum of the four channels, so at most 4 × 255 = 1020.
-        Dim d As Long = mV.A + mV.R + mV.G + mV.B
+        ' The value packs the four channels as A, R, G, B bytes, so at most &HFFFFFFFF.
+        Dim d As Long = (CLng(mV.A) << 24) Or (CLng(mV.R) << 16) Or (CLng(mV.G) << 8) Or CLng(mV.B)
         H = "&H" & Hex(d)
         Return H
     End Function

@@ -12,8 +12,15 @@ Partial Public Class clsVB
         Dim ImageStream As System.IO.FileStream
         ' Throws if the file is missing; opened read-only.
         ImageStream = New System.IO.FileStream(mPath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-        pctOBJ.Image = System.Drawing.Image.FromStream(ImageStream)
-        ImageStream.Close()
+        Try
+            ' The image keeps this in-memory copy open for as long as it lives.
+            Dim ImageData As New System.IO.MemoryStream()
+            ImageStream.CopyTo(ImageData)
+            ImageData.Position = 0
+            pctOBJ.Image = System.Drawing.Image.FromStream(ImageData)
+        Finally
+            ImageStream.Close()
+        End Try
     End Sub
 
 End Class

@@ -306,7 +306,7 @@ mSet_ListView_Next:
         Exit Sub
 Set_ListView_Err:
         MsgBox(Err.Description & ":" & Err.Number)
-        Stop
+        If System.Diagnostics.Debugger.IsAttached Then Stop
     End Sub
 
     Private Sub Set_ListItem(ByVal mCL_flg As Byte, ByVal m商品名 As String, ByVal m数量 As String, ByVal m価格 As String)
@@ -340,10 +340,10 @@ Set_ListView_Err:
         End If
         CType(Me.Controls("list_R0" & mT & "_F00"), Label).Text = m商品名
         CType(Me.Controls("list_R0" & mT & "_F00"), Label).ForeColor = mForeColor
-        ' A name starting with "*" leaves the quantity cell unwritten, so the cell keeps its
-        ' earlier text.
+        ' A name starting with "*" shows no quantity, so the quantity cell is cleared.
         If m商品名.Length > 0 AndAlso m商品名.Substring(0, 1) = "*" Then
             '金額のみ
+            CType(Me.Controls("list_R0" & mT & "_F01"), Label).Text = ""
         Else
             CType(Me.Controls("list_R0" & mT & "_F01"), Label).Text = m数量
             CType(Me.Controls("list_R0" & mT & "_F01"), Label).ForeColor = mForeColor

@@ -92,28 +92,31 @@ Public Class frmDisplay_800x600
             mRead = True
         End If
 
-        mDataFile = Get_DataFile()
-        ' On "NG" nothing changes and mDataOLD is kept, so the next good name is still compared
-        ' with the last one processed.
-        If mDataFile = "NG" Then                '**** エラー
-        Else
-            ' While there is no data file, the screen is reset on every tick.
-            If mDataFile = "" Then                 '**** データファイル無し
-                Call Set_ListView_Initialize()      '**** 初期画面
-            End If
-            If mDataFile <> mDataOLD Then          '**** 前回ファイルと異なっていれば
-                mDataNow = ""
-                ' Set_ListView clears the totals through Set_ListView_Initialize, so Set_Header
-                ' must run after it. mDataOLD is updated even when ReadFile fails, so the same
-                ' name is not retried.
-                If mFormat.ReadFile(mDataFile, mDataNow) Then
-                    Call Set_ListView()
-                    Call Set_Header()
+        Try
+            mDataFile = Get_DataFile()
+            ' On "NG" nothing changes and mDataOLD is kept, so the next good name is still compared
+            ' with the last one processed.
+            If mDataFile = "NG" Then                '**** エラー
+            Else
+                ' While there is no data file, the screen is reset on every tick.
+                If mDataFile = "" Then                 '**** データファイル無し
+                    Call Set_ListView_Initialize()      '**** 初期画面
                 End If
-                mDataOLD = mDataFile
+                If mDataFile <> mDataOLD Then          '**** 前回ファイルと異なっていれば
+                    mDataNow = ""
+                    ' Set_ListView clears the totals through Set_ListView_Initialize, so Set_Header
+                    ' must run after it. mDataOLD is updated even when ReadFile fails, so the same
+                    ' name is not retried.
+                    If mFormat.ReadFile(mDataFile, mDataNow) Then
+                        Call Set_ListView()
+                        Call Set_Header()
+                    End If
+                    mDataOLD = mDataFile
+                End If
             End If
-        End If
-        mRead = False
+        Finally
+            mRead = False
+        End Try
 
     End Sub
 
@@ -256,7 +259,7 @@ Public Class frmDisplay_800x600
         Exit Sub
 Err_Line:
         MsgBox(Err.Description & ":" & Err.Number)
-        Stop
+        If System.Diagnostics.Debugger.IsAttached Then Stop
     End Sub
 
     Private Sub Set_ListItem(ByVal mCL_flg As Byte, ByVal m商品名 As String, ByVal m数量 As String, ByVal m価格 As String)

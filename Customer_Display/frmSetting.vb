@@ -39,7 +39,7 @@ Public Class frmSetting
             Exit Sub
         Else
             ' CInt rounds a fractional entry before the check, e.g. 0.6 becomes 1.
-            work_i = CInt(txt_画面タイプ.Text)
+            work_i = CInt(Math.Min(Math.Max(CDbl(txt_画面タイプ.Text), Integer.MinValue), Integer.MaxValue))
             ' Range 1 to 5 matches Btn_Type1 to Btn_Type5.
             If work_i < 1 Or work_i > 5 Then
                 MessageBox.Show("タイプに正しい値を入力してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -50,7 +50,7 @@ Public Class frmSetting
             MessageBox.Show("アイテム行数に正しい値を入力してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         Else
-            work_i = CInt(txt_ItemRow.Text)
+            work_i = CInt(Math.Min(Math.Max(CDbl(txt_ItemRow.Text), Integer.MinValue), Integer.MaxValue))
             ' Range 1 to 9 matches the hint in Label12.
             If work_i < 1 Or work_i > 9 Then
                 MessageBox.Show("アイテム行数に正しい値を入力してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -61,7 +61,7 @@ Public Class frmSetting
             MessageBox.Show("スタッフ名表示に正しい値を入力してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         Else
-            work_i = CInt(txt_Staff.Text)
+            work_i = CInt(Math.Min(Math.Max(CDbl(txt_Staff.Text), Integer.MinValue), Integer.MaxValue))
             ' Range 0 to 3 matches the four meanings in Label11.
             If work_i < 0 Or work_i > 3 Then
                 MessageBox.Show("スタッフ名表示に正しい値を入力してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -96,6 +96,12 @@ Public Class CustomerDisplayTests
         Save(f, "10", "7")
         Assert.Equal("エラー", box)
         Assert.False(File.Exists(pINI_PATH))
+        ' A number past the Integer range is refused the same way.
+        box = Nothing
+        t.Start()
+        Save(f, "10", "99999999999")
+        Assert.Equal("エラー", box)
+        Assert.False(File.Exists(pINI_PATH))
 
         Save(f, "10", "5")
         f = New frmSetting

@@ -295,8 +295,9 @@ Err_Line:
 
         DirectCast(Controls("list_R0" & mT & "_F00"), Label).Text = m商品名
         DirectCast(Controls("list_R0" & mT & "_F00"), Label).ForeColor = mColor
-        ' Names starting with "*" leave the quantity cell as it already was. It is not cleared.
+        ' A name starting with "*" shows no quantity, so the quantity cell is cleared.
         If m商品名.Length > 0 AndAlso m商品名.Substring(0, 1) = "*" Then
+            DirectCast(Controls("list_R0" & mT & "_F01"), Label).Text = ""
         Else
             DirectCast(Controls("list_R0" & mT & "_F01"), Label).Text = m数量
             DirectCast(Controls("list_R0" & mT & "_F01"), Label).ForeColor = mColor

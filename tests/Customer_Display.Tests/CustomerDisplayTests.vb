@@ -68,6 +68,27 @@ Public Class CustomerDisplayTests
         Assert.False(File.Exists(pVFD_READING_PATH))
     End Sub
 
+    <Fact>
+    Public Sub FrmDisplay_ListsTheSale_AndAnAmountOnlyLineShowsNoQuantity()
+        Dim d As String = NewDir()
+        pVFD_PATH = d & "###_CDISPLAY.DAT"
+        pVFD_PATH_CPY = d & "###_CDISPLAY.~~~"
+        pVFD_WRITING_PATH = d & "WRITING.txt"
+        pVFD_READING_PATH = d & "READING.txt"
+        ' Eleven lines scroll the nine rows; the last, amount-only, lands in the row that held a "2".
+        Dim data As String = "<<HEADER>>" & vbCrLf & "<KUBUN> 1" & vbCrLf
+        For i As Integer = 1 To 11
+            data &= "<<MEISAI>>" & vbCrLf & "<PLU_NAME> " & If(i = 11, "*指名料", "カット" & i) & vbCrLf & "<SURYO> 2" & vbCrLf & "<KINGAKU> 500" & vbCrLf
+        Next
+        File.WriteAllText(pVFD_PATH, data & "<<FOOTER>>" & vbCrLf & "<GOUKEI_GAKU> 5500" & vbCrLf, Encoding.GetEncoding("Shift_JIS"))
+
+        Dim f As New frmDisplay_800x600
+        GetType(frmDisplay_800x600).GetMethod("Timer_Loader_Tick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, EventArgs.Empty})
+        Assert.Equal({"カット10", "2", "500"}, {f.list_R07_F00.Text, f.list_R07_F01.Text, f.list_R07_F02.Text})
+        Assert.Equal({"*指名料", "", "500"}, {f.list_R08_F00.Text, f.list_R08_F01.Text, f.list_R08_F02.Text})
+        Assert.Equal("\5,500", f.txt_合計.Text)
+    End Sub
+
     Private Shared Sub Save(ByVal f As frmSetting, ByVal top As String, ByVal type As String)
         f.txt_座標Top.Text = top
         f.txt_座標Left.Text = "20"

@@ -139,39 +139,43 @@ Public Class frmDisplay_1280x800_L
         Static mData As String
 
         ' mRead blocks re-entry when a tick arrives while the previous pass is still running.
-        ' Every exit must pass through Call_Data_End to clear it, or polling stops for good.
+        ' Finally clears it on every exit, also when an exception passes, or polling would stop
+        ' for good.
         If mRead = False Then
             mRead = True
 
-            mResult = Get_DataFile()
+            Try
+                mResult = Get_DataFile()
 
-            ' "NG" skips the mData update, so the next 500 ms tick reads the file again.
-            If mResult = "NG" Then
-                GoTo Call_Data_End
-            End If
+                ' "NG" skips the mData update, so the next 500 ms tick reads the file again.
+                If mResult = "NG" Then
+                    GoTo Call_Data_End
+                End If
 
-            '文字無し＝空行
-            If mResult = "" Then
-                ' Empty content clears the rows. If the previous content was also empty, the
-                ' duplicate check below then returns early.
-                Call Set_ListView_Initialize()
-            End If
+                '文字無し＝空行
+                If mResult = "" Then
+                    ' Empty content clears the rows. If the previous content was also empty, the
+                    ' duplicate check below then returns early.
+                    Call Set_ListView_Initialize()
+                End If
 
-            'ファイルの内容が前回の時は折り返し
-            If mResult = mData Then
-                GoTo Call_Data_End
-            End If
+                'ファイルの内容が前回の時は折り返し
+                If mResult = mData Then
+                    GoTo Call_Data_End
+                End If
 
-            Dim mStr As String = ""
-            If mFormat.ReadFile(mResult, mStr) = True Then
-                Call Set_ListView()
-                Call Set_Header()
-            End If
-            ' mData takes the new content even when ReadFile fails, so content that fails to parse
-            ' is not parsed again until the file changes.
-            mData = mResult
+                Dim mStr As String = ""
+                If mFormat.ReadFile(mResult, mStr) = True Then
+                    Call Set_ListView()
+                    Call Set_Header()
+                End If
+                ' mData takes the new content even when ReadFile fails, so content that fails to parse
+                ' is not parsed again until the file changes.
+                mData = mResult
 Call_Data_End:
-            mRead = False
+            Finally
+                mRead = False
+            End Try
         End If
 
     End Sub

@@ -11,6 +11,15 @@ Public Class CustomerDisplayTests
         Return d
     End Function
 
+    ' Points the display's data, copy and signal files into a new folder.
+    Private Shared Sub UseNewDataDir()
+        Dim d As String = NewDir()
+        pVFD_PATH = d & "###_CDISPLAY.DAT"
+        pVFD_PATH_CPY = d & "###_CDISPLAY.~~~"
+        pVFD_WRITING_PATH = d & "WRITING.txt"
+        pVFD_READING_PATH = d & "READING.txt"
+    End Sub
+
     ' A sale as clsPosPrint writes it (a return's amounts and every discount negated).
     Private Shared Function Sale(ByVal kubun As Integer, ByVal kingaku As Integer, ByVal nebiki As Integer, ByVal paid As Integer) As String
         Dim s As String = "<TYPE_URIAGE>" & vbCrLf & "<<HEADER>>" & vbCrLf & "<KUBUN>         " & kubun & vbCrLf &
@@ -52,11 +61,7 @@ Public Class CustomerDisplayTests
 
     <Fact>
     Public Sub Get_DataFile_SkipsWhileTheRegisterWrites()
-        Dim d As String = NewDir()
-        pVFD_PATH = d & "###_CDISPLAY.DAT"
-        pVFD_PATH_CPY = d & "###_CDISPLAY.~~~"
-        pVFD_WRITING_PATH = d & "WRITING.txt"
-        pVFD_READING_PATH = d & "READING.txt"
+        UseNewDataDir()
 
         Assert.Equal("", Get_DataFile())
         Dim data As String = Sale(1, 4000, 0, 0)
@@ -70,11 +75,7 @@ Public Class CustomerDisplayTests
 
     <Fact>
     Public Sub FrmDisplay_ListsTheSale_AndAnAmountOnlyLineShowsNoQuantity()
-        Dim d As String = NewDir()
-        pVFD_PATH = d & "###_CDISPLAY.DAT"
-        pVFD_PATH_CPY = d & "###_CDISPLAY.~~~"
-        pVFD_WRITING_PATH = d & "WRITING.txt"
-        pVFD_READING_PATH = d & "READING.txt"
+        UseNewDataDir()
         ' Eleven lines scroll the nine rows; the last, amount-only, lands in the row that held a "2".
         Dim data As String = "<<HEADER>>" & vbCrLf & "<KUBUN> 1" & vbCrLf
         For i As Integer = 1 To 11

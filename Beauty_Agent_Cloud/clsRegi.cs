@@ -351,12 +351,13 @@ internal class clsRegi
         this.m_oRs明細[m_iLine].LINE_DELETE_FLG = 1;
     }
 
-    public void Set_TRAM_POS_値割引_UPDATE()
+    public bool Set_TRAM_POS_値割引_UPDATE()
     {
         string sSQL;
         clsStr objStr;
         sSQL = "";
         objStr = new clsStr();
+        bool bOK = true;
         // Inserts one row per discount record, including ones marked deleted.
         for (int i = 0; i < this.m_i値割引_LineNo; i++)
         {
@@ -411,8 +412,9 @@ internal class clsRegi
             sSQL = sSQL + " , " + this.m_oRs値割引[i].UPDATE_STAFF;
             sSQL += "  )";
             sSQL += "  ";
-            this.GetDB().SQL_Execute(sSQL);
+            bOK &= this.GetDB().SQL_Execute(sSQL);
         }
+        return bOK;
     }
 
     /// <summary>
@@ -559,12 +561,13 @@ internal class clsRegi
     /// Inserts one TRAN_POS_ITEM row per item, up to the counter or the first empty slot. The slip
     /// number comes from the total, so Set_POS_Calc or Set_TRAM_POS_TTL_Add must run first.
     /// </summary>
-    public void Set_TRAM_POS_Item_UPDATE()
+    public bool Set_TRAM_POS_Item_UPDATE()
     {
         string sSQL;
         clsStr objStr;
         sSQL = "";
         objStr = new clsStr();
+        bool bOK = true;
         for (int i = 0; i < this.m_i明細_LineNo; i++)
         {
             if (this.m_oRs明細[i].SHOP_ID == 0)
@@ -657,8 +660,9 @@ internal class clsRegi
             sSQL = sSQL + " , " + this.m_oRs明細[i].UPDATE_STAFF;
             sSQL += "  )";
             sSQL += "  ";
-            this.GetDB().SQL_Execute(sSQL);
+            bOK &= this.GetDB().SQL_Execute(sSQL);
         }
+        return bOK;
     }
 
     public void Set_TRAM_POS_KAIKEI_Del(int m_iLineNo)
@@ -788,12 +792,13 @@ internal class clsRegi
     /// <summary>
     /// Inserts one payment row per line, up to the counter or the first empty slot.
     /// </summary>
-    public void Set_TRAM_POS_KAIKEI_UPDATE()
+    public bool Set_TRAM_POS_KAIKEI_UPDATE()
     {
         string sSQL;
         clsStr objStr;
         sSQL = "";
         objStr = new clsStr();
+        bool bOK = true;
         for (int i = 0; i < this.m_i会計_LineNo; i++)
         {
             if (this.m_oRs会計[i].SHOP_ID == 0)
@@ -866,8 +871,9 @@ internal class clsRegi
             sSQL = sSQL + " ," + objStr.StrDateTime(this.m_oRs会計[i].UPDATE_DATE);
             sSQL = sSQL + " ," + this.m_oRs会計[i].UPDATE_STAFF;
             sSQL += " ) ";
-            this.GetDB().SQL_Execute(sSQL);
+            bOK &= this.GetDB().SQL_Execute(sSQL);
         }
+        return bOK;
     }
 
     /// <summary>
@@ -907,7 +913,7 @@ internal class clsRegi
     /// Inserts the header row. REGMINUS_FLG and RYOSYUSYO_FLG always start at 0. The void and
     /// receipt procedures set them to 1 on the original slip.
     /// </summary>
-    public void Set_TRAM_POS_TTL_UPDATE()
+    public bool Set_TRAM_POS_TTL_UPDATE()
     {
         string sSQL;
         clsStr objStr;
@@ -992,7 +998,7 @@ internal class clsRegi
         sSQL = sSQL + " , " + this.m_oRs合計.NEW_FACE_FLG.ToString();
         sSQL += "  )";
         sSQL += "  ";
-        this.GetDB().SQL_Execute(sSQL);
+        return this.GetDB().SQL_Execute(sSQL);
     }
 
     /// <summary>
@@ -1020,30 +1026,39 @@ internal class clsRegi
 
     /// <summary>
     /// Writes items, total, payments and discounts, then stores the slip number last. If a write
-    /// fails earlier, the number is not advanced by the inserts themselves. The result is always 0.
+    /// fails, the error is shown with the slip number and -1 is returned; the number is still
+    /// stored, as rows of that slip may already be written. Otherwise the result is 0.
     /// </summary>
     public int Set_TRAN_DB_UpDate()
     {
         int iResult;
         iResult = 0;
-        this.Set_TRAM_POS_Item_UPDATE();
-        this.Set_TRAM_POS_TTL_UPDATE();
-        this.Set_TRAM_POS_KAIKEI_UPDATE();
-        this.Set_TRAM_POS_値割引_UPDATE();
+        if (!this.Set_TRAM_POS_Item_UPDATE()) iResult = -1;
+        if (!this.Set_TRAM_POS_TTL_UPDATE()) iResult = -1;
+        if (!this.Set_TRAM_POS_KAIKEI_UPDATE()) iResult = -1;
+        if (!this.Set_TRAM_POS_値割引_UPDATE()) iResult = -1;
+        if (iResult != 0)
+        {
+            MessageBox.Show("DB更新時にエラーが発生しました。\nエラー伝票No：>>" + this.m_iDEN_No.ToString());
+        }
         this.Set_New_DEN_No_UPDATE();
         return iResult;
     }
 
     /// <summary>
     /// Point-card variant. It writes only the total and payment rows, with no item or discount
-    /// rows.
+    /// rows, and reports a failed write as Set_TRAN_DB_UpDate does.
     /// </summary>
     public int Set_TRAN_DB_UpDate_Pカード()
     {
         int iResult;
         iResult = 0;
-        this.Set_TRAM_POS_TTL_UPDATE();
-        this.Set_TRAM_POS_KAIKEI_UPDATE();
+        if (!this.Set_TRAM_POS_TTL_UPDATE()) iResult = -1;
+        if (!this.Set_TRAM_POS_KAIKEI_UPDATE()) iResult = -1;
+        if (iResult != 0)
+        {
+            MessageBox.Show("DB更新時にエラーが発生しました。\nエラー伝票No：>>" + this.m_iDEN_No.ToString());
+        }
         this.Set_New_DEN_No_UPDATE();
         return iResult;
     }

@@ -116,15 +116,19 @@ internal class cls現金管理
     }
 
     /// <summary>
-    /// 現金レコードを TRAN_POS_GENKIN へ登録
+    /// 現金レコードを TRAN_POS_GENKIN へ登録（失敗は伝票No付きで表示して -1）
     /// </summary>
     public int Set_TRAN_DB_UpDate()
     {
-        this.Set_TRAM_POS_GENKIN_UPDATE();
+        if (!this.Set_TRAM_POS_GENKIN_UPDATE())
+        {
+            System.Windows.Forms.MessageBox.Show("DB更新時にエラーが発生しました。\nエラー伝票No：>>" + this.m_iDEN_No.ToString());
+            return -1;
+        }
         return 0;
     }
 
-    public void Set_TRAM_POS_GENKIN_UPDATE()
+    public bool Set_TRAM_POS_GENKIN_UPDATE()
     {
         string sSQL;
         sSQL = "";
@@ -140,7 +144,7 @@ internal class cls現金管理
         sSQL += " , @p8, @p9, @p10, @p11, @p12, @p13, @p14, @p15";
         sSQL += " , @p16, @p17, @p18, @p19, @p20, @p21, @p22, @p23, @p24, @p25, @p26, @p27";
         sSQL += " , 0, @p28 ) ";
-        this.GetDB().SQL_Execute(sSQL, this.m_oRs現金.SHOP_ID, this.m_oRs現金.TERM_ID, clsDB.DateValue(this.m_oRs現金.EOD_DATE),
+        return this.GetDB().SQL_Execute(sSQL, this.m_oRs現金.SHOP_ID, this.m_oRs現金.TERM_ID, clsDB.DateValue(this.m_oRs現金.EOD_DATE),
             this.m_oRs現金.EOD_NO, this.m_oRs現金.DEN_NO, this.m_oRs現金.KUBUN, clsDB.DateValue(this.m_oRs現金.POS_DATETIME), this.m_oRs現金.RIYUU_CODE,
             GetSu10000(), GetGenkin10000(), GetSu5000(), GetGenkin5000(), GetSu2000(), GetGenkin2000(), GetSu1000(), GetGenkin1000(),
             GetSu500(), GetGenkin500(), GetSu100(), GetGenkin100(), GetSu50(), GetGenkin50(), GetSu10(), GetGenkin10(),

@@ -1,3 +1,4 @@
+using System.Collections.Generic;
 using System.IO;
 using System.Text;
 using System.Threading;
@@ -102,6 +103,22 @@ public class CashTests
         Assert.Contains("<TYPE_GENKIN_SYUKKIN>", print);
         Assert.Contains("<DEN_NO>        42", print);
         Assert.Equal(42, global.Get_DB_INI_Int("SYSTEM", "DEN_No"));
+    }
+
+    [Fact]
+    public void Deposit_WhoseCashRecordFailsToSave_IsShown()
+    {
+        string dir = Setup();
+        Task<string> printer = AnswerPrinter(dir);
+        global.m_objDB.SQL_Execute("drop table TRAN_POS_GENKIN");   // a database error on the cash record
+        frm現金_入金 f = new frm現金_入金();
+        f.Show();
+        Click(f, "button_Kubun1");
+        Click(f, "button_Plus1_10000");
+        List<Form> shown = new List<Form>();
+        using (AnswerYes(shown)) Click(f, "Btn_登録");
+        Assert.Single(shown);
+        Assert.Contains("<TYPE_GENKIN_NYUUKIN>", printer.Result);
     }
 
     [Fact]

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
@@ -153,6 +154,19 @@ public class RegisterTests : IDisposable
         Assert.Equal("-3,800", Ctl(f, "Label_釣り").Text);
         Rows("select DEN_NO from TRAN_POS_TTL", 0);
         Assert.False(File.Exists(m_sDir + "Device/###_PRINT.DAT"));
+        f.Close();
+    }
+
+    [Fact]
+    public void FailedSave_IsShownWithTheSlip()
+    {
+        frm売上登録 f = Open();
+        global.m_objDB.SQL_Execute("drop table TRAN_POS_KAIKEI");   // a database error on the payment rows
+        List<Form> shown = new List<Form>();
+        Click(f, "Btn_商品01");
+        using (AnswerYes(shown)) Click(f, "CBtn_T_現計");
+        Assert.Single(shown);
+        Assert.Equal(1, global.Get_DB_INI_Int("SYSTEM", "DEN_No"));   // the number stays used: the slip's other rows are written
         f.Close();
     }
 

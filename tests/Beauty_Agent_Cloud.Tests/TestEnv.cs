@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Reflection;
@@ -61,14 +62,18 @@ internal static class TestEnv
         }
     }
 
-    // Answers はい / OK to every message box that the handlers pop.
-    public static Timer AnswerYes()
+    // Answers はい / OK to every message box that the handlers pop, counting them in `shown` if given.
+    public static Timer AnswerYes(List<Form> shown = null)
     {
         Timer t = new Timer { Interval = 100 };
         t.Tick += delegate
         {
             foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
-                if (f.Modal) f.DialogResult = DialogResult.Yes;
+            {
+                if (!f.Modal) continue;
+                if (shown != null && !shown.Contains(f)) shown.Add(f);
+                f.DialogResult = DialogResult.Yes;
+            }
         };
         t.Start();
         return t;

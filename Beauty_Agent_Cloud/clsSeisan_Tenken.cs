@@ -21,9 +21,9 @@ using System.Reflection;
 		}
 
 		/// <summary>
-		/// Returns 0 when the report has been built, and also when an exception is caught or the
-		/// row buffer fills. Returns -1 with iErrorCode and strErr set when no closing number can
-		/// be found (-998) or the day is already closed (-999).
+		/// Returns 0 when the report has been built, and also when the row buffer fills. Returns -1
+		/// with iErrorCode and strErr set when no closing number can be found (-998) or the day is
+		/// already closed (-999), and -1 with strErr set when an exception is caught.
 		/// </summary>
 		public int proc_Exec_Seisan_Tenken
 			(
@@ -2680,12 +2680,14 @@ using System.Reflection;
 		}
 		catch(Exception e)
 		{
-			// Failures are shown only in debug mode. Otherwise the method returns 0 and may
-			// already have written part of the staging tables.
+			// The details are shown only in debug mode. Either way the error is returned as -1
+			// with strErr set, as the staging tables may be only partly written.
 			if ( global.m_sDEBUG_MODE == "1" )
 			{
 				System.Windows.Forms.MessageBox.Show ( "★デバッグモード：ＯＮ" + "\n" + "\n" + e.Message,"Z/X計算" ) ;
 			}
+			strErr = e.Message ;
+			return (-1) ;
 		}
 
 		return(0);

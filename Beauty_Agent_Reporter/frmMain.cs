@@ -160,6 +160,8 @@ public class frmMain : System.Windows.Forms.Form
         }
         this.label_Task.Text = "解凍中…";
         this.Refresh();
+        // A database left by an earlier run of this session is removed first.
+        File.Delete(m_sTmpDir + "BeautyDB_S.mdb");
         // The backup archive is extracted into the temp folder. Success is judged only by whether
         // BeautyDB_S.mdb exists afterwards.
         LzhManager.fnExtract(m_sOLD_PATH, m_sTmpDir);
@@ -215,11 +217,11 @@ public class frmMain : System.Windows.Forms.Form
             sSql += " VALUES ";
             sSql += " ( ";
             sSql += "  " + ToSqlNumber(sList[i, 0]);
-            sSql += " ," + objStr.StrChange(sList[i, 1]);
+            // Passwords are not carried over: STAFF_PW is empty, as the finish message and the
+            // login message tell the user.
+            sSql += " ," + objStr.StrChange("");
             sSql += " ," + objStr.StrChange(sList[i, 2]);
-            // Every converted staff member gets permission level 100 and shop 1. Passwords are not
-            // carried over; the finish message tells the user that login works with an empty
-            // password.
+            // Every converted staff member gets permission level 100 and shop 1.
             sSql += " ,100";//権限
             sSql += " ,1";//店舗
             sSql += " ," + objStr.StrDateTime(System.DateTime.Now.ToString());
@@ -540,10 +542,10 @@ public class frmMain : System.Windows.Forms.Form
             sSql += "     SHOP_ID  =" + @global.m_iShopCode.ToString();
             sSql += " and USER_ID  =" + ToSqlNumber(sList[i, 0]);
             // The row was just inserted with HAIR_DATE equal to the full old date and time. The
-            // update finds it by matching the whole calendar day from 00:00 to 23:59:59. If one
-            // customer has two records on the same day, each update also changes the other row of
-            // that day.
-            sSql += " and HAIR_DATE between " + objStr.StrDateTime(@global.getDateString(sList[i, 1])) + "and " + objStr.StrDateTime(@global.getDateString(sList[i, 1]) + " 23:59:59");
+            // update finds it by the whole calendar day from 00:00 to 23:59:59 and by EOD_DATE,
+            // which is still empty only on that new row, so an earlier record of the same customer
+            // and day keeps its own details.
+            sSql += " and HAIR_DATE between " + objStr.StrDateTime(@global.getDateString(sList[i, 1])) + "and " + objStr.StrDateTime(@global.getDateString(sList[i, 1]) + " 23:59:59") + " and EOD_DATE is null";
             sSql += "  ";
 
 
@@ -698,7 +700,7 @@ public class frmMain : System.Windows.Forms.Form
             sSql += " Where";
             sSql += "     SHOP_ID  =" + @global.m_iShopCode.ToString();
             sSql += " and USER_ID  =" + ToSqlNumber(sList[i, 0]);
-            sSql += " and HAIR_DATE between " + objStr.StrDateTime(@global.getDateString(sList[i, 1])) + "and " + objStr.StrDateTime(@global.getDateString(sList[i, 1]) + " 23:59:59");
+            sSql += " and HAIR_DATE between " + objStr.StrDateTime(@global.getDateString(sList[i, 1])) + "and " + objStr.StrDateTime(@global.getDateString(sList[i, 1]) + " 23:59:59") + " and EOD_DATE is null";
             sSql += "  ";
 
 
@@ -863,7 +865,7 @@ public class frmMain : System.Windows.Forms.Form
             sSql += " Where";
             sSql += "     SHOP_ID  =" + @global.m_iShopCode.ToString();
             sSql += " and USER_ID  =" + ToSqlNumber(sList[i, 0]);
-            sSql += " and HAIR_DATE between " + objStr.StrDateTime(@global.getDateString(sList[i, 1])) + "and " + objStr.StrDateTime(@global.getDateString(sList[i, 1]) + " 23:59:59");
+            sSql += " and HAIR_DATE between " + objStr.StrDateTime(@global.getDateString(sList[i, 1])) + "and " + objStr.StrDateTime(@global.getDateString(sList[i, 1]) + " 23:59:59") + " and EOD_DATE is null";
             sSql += "  ";
 
 
@@ -979,7 +981,7 @@ public class frmMain : System.Windows.Forms.Form
             sSql += " Where";
             sSql += "     SHOP_ID  =" + @global.m_iShopCode.ToString();
             sSql += " and USER_ID  =" + ToSqlNumber(sList[i, 0]);
-            sSql += " and HAIR_DATE between " + objStr.StrDateTime(@global.getDateString(sList[i, 1])) + "and " + objStr.StrDateTime(@global.getDateString(sList[i, 1]) + " 23:59:59");
+            sSql += " and HAIR_DATE between " + objStr.StrDateTime(@global.getDateString(sList[i, 1])) + "and " + objStr.StrDateTime(@global.getDateString(sList[i, 1]) + " 23:59:59") + " and EOD_DATE is null";
             sSql += "  ";
 
 
@@ -1202,10 +1204,10 @@ public class frmMain : System.Windows.Forms.Form
             sSql += "VALUES";
             sSql += "(";
             sSql += " " + @global.m_iShopCode.ToString();
-            // The item code is the ViewNo text with the row index appended as digits, not added to
-            // it. For example, ViewNo "5" at row 12 becomes "512". If ViewNo is empty or not
-            // numeric, the parsed value is NULL.
-            sSql += "," + ToSqlNumber(sList[i, 0] + i.ToString());
+            // The item code is the ViewNo text with the row index appended as five digits, not
+            // added to it. For example, ViewNo "5" at row 12 becomes "500012". The fixed width
+            // keeps the codes of different rows apart; an empty ViewNo gives the row index alone.
+            sSql += "," + ToSqlNumber(sList[i, 0] + i.ToString("00000"));
             sSql += ",''";
             sSql += "," + objStr.StrChange(sList[i, 2]);
             sSql += "," + objStr.StrChange(sList[i, 2]);

@@ -1500,7 +1500,7 @@ internal class clsRegi
     /// Voids a slip. It copies its header, items, payments and discounts under a new slip number
     /// with KUBUN 3 and MOTO_DEN_NO set to the original. Then it stores the new number and marks
     /// the original rows with the reason. Amounts are copied as stored. It returns the new slip
-    /// number, or -1 when the original is missing or its header update fails.
+    /// number, or -1 when the original is missing or a copy insert or its header update fails.
     /// </summary>
     public int Set_レジマイナス処理_proc(string m_sDEN_No, string m_s理由CD, string m_s理由名, ref string m_sMSG)
     {
@@ -1515,6 +1515,7 @@ internal class clsRegi
         int i会計数;
         int i値割引数;
         string sDEN;
+        bool bOK = true;
         // The number is reserved before the lookup, but it is only saved if the original exists.
         iNewDEN_No = this.Set_New_DEN_No();
         objStr = new clsStr();
@@ -1664,7 +1665,7 @@ internal class clsRegi
             sSQL = sSQL + " , " + sTTL[0, 33];
             sSQL += "  )";
             sSQL += "  ";
-            this.GetDB().SQL_Execute(sSQL);
+            bOK &= this.GetDB().SQL_Execute(sSQL);
             sSQL = "";
             sSQL += "SELECT  ";
             sSQL += "  SHOP_ID ";
@@ -1807,7 +1808,7 @@ internal class clsRegi
                     sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 35]);
                     sSQL = sSQL + " , " + s明細[i, 36];
                     sSQL += "  )";
-                    this.GetDB().SQL_Execute(sSQL);
+                    bOK &= this.GetDB().SQL_Execute(sSQL);
                 }
             }
 
@@ -1926,7 +1927,7 @@ internal class clsRegi
                     sSQL = sSQL + " ," + objStr.StrDateTime(s会計[i, 27]);
                     sSQL = sSQL + " ," + s会計[i, 28];
                     sSQL += " ) ";
-                    this.GetDB().SQL_Execute(sSQL);
+                    bOK &= this.GetDB().SQL_Execute(sSQL);
                 }
             }
 
@@ -2019,7 +2020,7 @@ internal class clsRegi
                     sSQL = sSQL + " , " + s値割引[i, 18];
                     sSQL += "  )";
                     sSQL += "  ";
-                    this.GetDB().SQL_Execute(sSQL);
+                    bOK &= this.GetDB().SQL_Execute(sSQL);
                 }
             }
 
@@ -2047,9 +2048,8 @@ internal class clsRegi
             sSQL += " Where ";
             sSQL = sSQL + "      EOD_DATE=" + objStr.StrDateTime(global.m_sEOD_DATE);
             sSQL = sSQL + "  and DEN_NO  =" + sDEN;
-            // Only the header update is checked. A failure returns -1 even though the reversing
-            // rows were already inserted.
-            if (!this.GetDB().SQL_Execute(sSQL))
+            // A failed copy insert or header update returns -1; rows already written are kept.
+            if (!this.GetDB().SQL_Execute(sSQL) || !bOK)
             {
                 m_sMSG = "元伝票の更新に失敗しました。元伝票No=" + m_sDEN_No + "\tレジマイナス伝票No=" + iNewDEN_No;
                 iNewDEN_No = -1;
@@ -2076,6 +2076,7 @@ internal class clsRegi
         int i明細数;
         int i会計数;
         string sDEN;
+        bool bOK = true;
         iNewDEN_No = this.Set_New_DEN_No();
         objStr = new clsStr();
         sSQL = "";
@@ -2203,7 +2204,7 @@ internal class clsRegi
             sSQL = sSQL + " , " + objStr.StrChange(sTTL[0, 28]);
             sSQL += "  )";
             sSQL += "  ";
-            this.GetDB().SQL_Execute(sSQL);
+            bOK &= this.GetDB().SQL_Execute(sSQL);
             sSQL = "";
             sSQL += "  SELECT  ";
             sSQL += "    SHOP_ID ";
@@ -2319,7 +2320,7 @@ internal class clsRegi
                     sSQL = sSQL + " , " + objStr.StrDateTime(s明細[i, 27]);
                     sSQL = sSQL + " , " + objStr.StrChange(s明細[i, 28]);
                     sSQL += "  )";
-                    this.GetDB().SQL_Execute(sSQL);
+                    bOK &= this.GetDB().SQL_Execute(sSQL);
                 }
             }
 
@@ -2431,7 +2432,7 @@ internal class clsRegi
                     sSQL = sSQL + " ," + objStr.StrDateTime(s会計[i, 25]);
                     sSQL = sSQL + " ," + objStr.StrChange(s会計[i, 26]);
                     sSQL += " \t) ";
-                    this.GetDB().SQL_Execute(sSQL);
+                    bOK &= this.GetDB().SQL_Execute(sSQL);
                 }
             }
 
@@ -2442,7 +2443,7 @@ internal class clsRegi
             sSQL += " Where ";
             // Unlike the void, this update is not limited to the current business date.
             sSQL = sSQL + "  DEN_NO=" + sDEN;
-            if (!this.GetDB().SQL_Execute(sSQL))
+            if (!this.GetDB().SQL_Execute(sSQL) || !bOK)
             {
                 m_sMSG = "元伝票の更新に失敗しました。元伝票No=" + m_sDEN_No + "\t領収書伝票No=" + iNewDEN_No.ToString();
                 iNewDEN_No = -1;

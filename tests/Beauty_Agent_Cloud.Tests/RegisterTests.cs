@@ -187,6 +187,24 @@ public class RegisterTests : IDisposable
     }
 
     [Fact]
+    public void VoidAndReceipt_WhoseCopyFailsToSave_AreShownAndNotPrinted()
+    {
+        frm売上登録 f = Open();
+        Sale(f);
+        // a database error on the copied payment rows
+        global.m_objDB.SQL_Execute("create trigger FAIL before insert on TRAN_POS_KAIKEI begin select raise(fail, 'disk full'); end");
+        List<Form> shown = new List<Form>();
+        using (AnswerYes(shown))
+        {
+            Other(f, "レジマイナス");
+            Other(f, "領収書");
+        }
+        Assert.Equal(new[] { "frmError", "frmError" }, shown.Select(m => m.GetType().Name));
+        Assert.Single(Directory.GetFiles(m_sDir + "Device/receipts"));   // the sale's slip only
+        f.Close();
+    }
+
+    [Fact]
     public void Receipt_ForASavedSlip()
     {
         frm売上登録 f = Open();
